@@ -158,6 +158,7 @@ Partial Public Class frmItemSaleParameter
     ''' the same names LoadBCNImage reads, so it shows again later.
     ''' </summary>
     Private Sub ItemImage_LoadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage Then
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
                 ' Overwrites any file already saved under that code.
@@ -195,7 +196,7 @@ Partial Public Class frmItemSaleParameter
             ItemImage.Focus()
             Dim FD As New OpenFileDialog
             FD.Title = "Choose a Profile Photo"
-            FD.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            FD.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             FD.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             FD.FilterIndex = 2
             FD.RestoreDirectory = True
@@ -223,7 +224,7 @@ Partial Public Class frmItemSaleParameter
                     End Try
                 End If
             Else
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try

@@ -146,7 +146,9 @@ Partial Public Class frmItemSaleParameter
             Else
                 ' Moving to the next row lands on the BCN manual column if that column is visible,
                 ' otherwise on the Param1 column.
-                If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
+                If (KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1) Then
+                    cmdSave.Focus()
+                ElseIf KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_BCN_Manual)
                     KpGridW1.Focus()
                     ' Save gets focus only when the cell just moved to is empty and the label's

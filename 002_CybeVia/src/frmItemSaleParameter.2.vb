@@ -46,7 +46,7 @@ Partial Public Class frmItemSaleParameter
     Private Sub frmItemSaleParameter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         ' While any pick list or inline editor is open, Escape only hides them all and returns
         ' focus to the grid. Exit Sub keeps the later Escape check from closing the window.
-        If e.KeyCode = Keys.Escape And (txtParaPredifine.Visible Or txtRefListBatch.Visible Or batchList.Visible Or txtRefListBCN.Visible Or BCNList.Visible Or txtRefList.Visible Or ParameterList.Visible Or txtDate.Visible Or txtNumber.Visible Or txtParaOpen.Visible Or txtLotNarration.Visible Or ListSupplier.Visible Or txtParaPredifine.Visible Or LotNoList.Visible) Then
+        If e.KeyCode = Keys.Escape And (txtParaPredifine.Visible Or txtRefListBatch.Visible Or batchList.Visible Or txtRefListBCN.Visible Or BCNList.Visible Or txtRefList.Visible Or ParameterList.Visible Or txtDate.Visible Or txtNumber.Visible Or txtParaOpen.Visible Or txtLotNarration.Visible Or ListSupplier.Visible Or txtRefListLotNo.Visible Or lblMasterInfo.Visible Or LotNoList.Visible) Then
             If txtRefListBatch.Visible = True Then
                 txtRefListBatch.Visible = False
             End If

@@ -170,7 +170,7 @@ Partial Public Class frmItemSaleParameter
             ' And binds tighter than Or, so a StartCol beyond 85 always takes this branch,
             ' whatever the current column is.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> StartCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or StartCol > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(EndCol)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(StartCol)
                 KpGridW1.Focus()
                 Exit Sub
 

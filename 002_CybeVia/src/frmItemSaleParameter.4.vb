@@ -3,7 +3,7 @@ Partial Public Class frmItemSaleParameter
 
     Private Sub InsertGridChanges()
         ' Any runtime error, such as CDbl on a blank quantity cell or CDate on an unparseable
-        ' date, jumps to UI and ends the method with no message. Statements already run stay
+        ' date, jumps to UI and ends the method with a message. Statements already run stay
         ' applied, so the detail table can be left partly rewritten.
         On Error GoTo UI
         Dim rstbl1ref As ADODB.Recordset
@@ -231,8 +231,8 @@ Partial Public Class frmItemSaleParameter
 
 
             ' Amount is written twice with a 0 between, and the expiry and manufacture dates use
-            ' dd-MM-yyyy. The statement is completed and run once per grid row.
-            tmpStrBinItem = tmpStrBinItem & GlobalConstant.C_MS.MasterName2Code(Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Value, 2, 0) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value) & ", 0, " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_GrdPrice).Value) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_GrdAmount).Value) & " , #" & Format(CDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_ExpDate).Value), "dd-MM-yyyy") & "# , #" & Format(CDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_ManufDate).Value), "dd-MM-yyyy") & "# , '" & _
+            ' dd-MMM-yyyy. The statement is completed and run once per grid row.
+            tmpStrBinItem = tmpStrBinItem & GlobalConstant.C_MS.MasterName2Code(Me.KpGridW1.Grid.Rows(i).Cells(GrdTag_SupplierName).Value, 2, 0) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value) & ", 0, " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_Amount).Value) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_GrdPrice).Value) & " , " & CDbl(KpGridW1.Grid.Rows(i).Cells(GrdTag_GrdAmount).Value) & " , #" & Format(CDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_ExpDate).Value), "dd-MMM-yyyy") & "# , #" & Format(CDate(KpGridW1.Grid.Rows(i).Cells(GrdTag_ManufDate).Value), "dd-MMM-yyyy") & "# , '" & _
                 Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_Batch).Value).Replace("'", "''") & "', " & ProcessCode & "," & WorkingArea & "," & ModeType & "," & TargetMCCode & "," & TargetBinCode & ",'" & Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_TrackingNo).Value).Replace("'", "''") & "','','','" & Convert.ToString(KpGridW1.Grid.Rows(i).Cells(GrdTag_HSNNo).Value).Replace("'", "''") & "') "
 
             rstbl1ref = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(tmpStrBinItem, 1)
@@ -296,10 +296,10 @@ Partial Public Class frmItemSaleParameter
         rstbl1ref = GlobalConstant.C_EQ.RunTmpSqlQueryReturn(tmpStrBinItem, 1)
         If (IsDBNull(rstbl1ref.Fields("tmpRefMain").Value) = False) Then
             If (rstbl1ref.Fields("tmpRefMain").Value > 0) Then
-                rRefMCMainQty = rstbl1ref.Fields("tmpRefMain").Value * (-1)
+                rRefMCMainQty = rstbl1ref.Fields("tmpRefMain").Value
             End If
             If (rstbl1ref.Fields("tmpRefMain").Value < 0) Then
-                rRefMCMainQty = rstbl1ref.Fields("tmpRefMain").Value
+                rRefMCMainQty = rstbl1ref.Fields("tmpRefMain").Value * (-1)
             End If
         End If
 
@@ -319,7 +319,9 @@ Partial Public Class frmItemSaleParameter
         End If
 
 
+        Exit Sub
 UI:
+        MsgBox(Err.Description)
 
     End Sub
 

@@ -105,6 +105,7 @@ Partial Public Class frmItemSaleParameter
             ' loop never ends.
             RsP.MoveNext()
         Loop
+        RsP.Close()
         ' The font is built once, after all rows are read. A size or type row can appear in any
         ' order relative to the column rows.
         If FontType = "BOLD" Then

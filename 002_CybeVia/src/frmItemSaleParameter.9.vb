@@ -16,6 +16,7 @@ Partial Public Class frmItemSaleParameter
     Private Sub KpGridW1_Grid_CellGotFocus(sender As Object, e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus
         txtRefList.Visible = False
         ParameterList.Visible = False
+        Dim oldImage As System.Drawing.Image = ItemImage.Image
         If ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' The barcode column takes precedence. The manual barcode column is used only when the
             ' barcode column is hidden in this row.
@@ -102,6 +103,10 @@ Partial Public Class frmItemSaleParameter
                     End Try
                 End If
             End If
+        End If
+
+        If oldImage IsNot Nothing AndAlso oldImage IsNot ItemImage.Image AndAlso oldImage IsNot ItemImage.ErrorImage AndAlso oldImage IsNot ItemImage.InitialImage Then
+            oldImage.Dispose()
         End If
 
     End Sub

@@ -57,6 +57,7 @@ Partial Public Class frmItemSalesBatch
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Narr).Value = rsData.Fields("Narration").Value
 
         End If
+        rsData.Close()
     End Sub
     Private Sub txtRefList_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtRefList.KeyPress
     
@@ -120,6 +121,7 @@ Partial Public Class frmItemSalesBatch
         If e.KeyCode = Keys.Enter Then
             ' The tag holds semicolon-separated fields: 0 is the batch number, 1 the pending
             ' stock, 7 the MRP and 8 the sale price.
+            If batchList.SelectedItems.Count = 0 Then Exit Sub
             If batchList.SelectedItems(0).Tag = Nothing Then Exit Sub
             Dim tArr = Split(batchList.SelectedItems(0).Tag, ";")
 

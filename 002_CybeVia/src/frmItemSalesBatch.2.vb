@@ -36,8 +36,8 @@ Partial Public Class frmItemSalesBatch
             ElseIf rs.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' Val reads only the leading number, so "10.5pt" gives 10.5, while blank or
                 ' non-numeric text gives 0, and the Font constructor below does not accept a size
-                ' of 0.
-                fontSize = Val(rs.Fields("Width").Value)
+                ' of 0, so such a value keeps the current size.
+                If Val(rs.Fields("Width").Value) > 0 Then fontSize = Val(rs.Fields("Width").Value)
             ElseIf rs.Fields("tagname").Value = "Grid_Header_Height_Out" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(rs.Fields("Width").Value)
             ElseIf rs.Fields("tagname").Value = "GrdTag_B_Out_Reff" Then
@@ -125,6 +125,7 @@ Partial Public Class frmItemSalesBatch
             ' Without this step the loop never reaches EOF and runs forever on the first row.
             rs.MoveNext()
         Loop
+        rs.Close()
 
         ' The font is built after the loop, so the size and style rows can come in any order. Both
         ' rows affect this one font.

@@ -216,12 +216,12 @@ Partial Public Class frmItemSalesBatch
         KpGridW1.Grid.Columns(GrdTag_ManufactureName).Visible = False
         KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = False
 
-        If Not ConfInventoryVij.udtInvBatchDet.MaintainManufactureName = True Then
-            KpGridW1.Grid.Columns(GrdTag_ManufactureName).Visible = False
+        If ConfInventoryVij.udtInvBatchDet.MaintainManufactureName = True Then
+            KpGridW1.Grid.Columns(GrdTag_ManufactureName).Visible = True
         End If
 
-        If Not ConfInventoryVij.udtInvBatchDet.MaintainSupplier = True Then
-            KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = False
+        If ConfInventoryVij.udtInvBatchDet.MaintainSupplier = True Then
+            KpGridW1.Grid.Columns(GrdTag_SupplierName).Visible = True
         End If
         ' Alt Qty is shown only when the alt unit differs from the main unit.
         If Not MainUnit = AltUnit Then

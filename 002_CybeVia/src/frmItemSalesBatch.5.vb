@@ -9,9 +9,11 @@ Partial Public Class frmItemSalesBatch
     ''' </summary>
     Private Sub KpGridW1_RowColEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KpGridW1.RowColEnter
         If e.KeyCode = Keys.F7 And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1).Value = Nothing Then
-            For j = 1 To KpGridW1.Grid.ColumnCount - 1
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(j).Value
-            Next
+            If KpGridW1.Grid.CurrentRow.Index > 0 Then
+                For j = 1 To KpGridW1.Grid.ColumnCount - 1
+                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(j).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index - 1).Cells(j).Value
+                Next
+            End If
 
         ElseIf e.KeyCode = Keys.F9 Then
             RecalculateGrid()

@@ -32,8 +32,8 @@ Partial Public Class frmItemSalesBatch
                 End If
             Next
 
-            ' The typed name is stored before the defaults, so it is never overwritten by the copy
-            ' from the row above.
+            ' The typed name is stored before the defaults and stored again once they are in place,
+            ' so it is never overwritten by the copy from the row above.
             KpGridW1.Grid.CurrentCell.Value = txtName.TextBox1.Text
 
             ' Defaults are filled only while the main quantity cell is empty. Pressing Enter again
@@ -121,6 +121,8 @@ Partial Public Class frmItemSalesBatch
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
                 ' The grid amount mirrors the amount, so both must be written after it.
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value
+
+                KpGridW1.Grid.CurrentCell.Value = txtName.TextBox1.Text
 
                 ' Runs only on a row's first fill, after all defaults are in place, so it sees the
                 ' finished row.

@@ -148,10 +148,18 @@ Partial Public Class frmItemSalesBatch
             End If
         End If
 
-        ' Only an amount edit derives the price backwards, dividing by MainQty. Example: amount
-        ' 150 over MainQty 4 gives a price of 37.5. The closing steps below then rebuild the
-        ' amount from that price.
-        If ColNumber = GrdTag_GrdAmount Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value), 2)
+        ' Only an amount edit derives the price backwards, dividing by the quantity that
+        ' ListPriceAppliedOn selects. Example: amount 150 over a quantity of 4 gives a price of
+        ' 37.5. A zero quantity leaves the price as it was. The closing steps below then rebuild
+        ' the amount from that price.
+        If ColNumber = GrdTag_GrdAmount Then
+            Dim qtyCol As Integer = GrdTag_MainQty
+            If ListPriceAppliedOn = 1 Then qtyCol = GrdTag_AltQty
+            If ListPriceAppliedOn = 2 Then qtyCol = GrdTag_SubQty
+            If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(qtyCol).Value) <> 0 Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(qtyCol).Value), 2)
+            End If
+        End If
         ' These closing steps run after every column edit, quantity edits included, so the line
         ' amount always follows the current quantities and GrdPrice. Amount is first priced on
         ' MainQty and copied into GrdAmount. That result stands only when ListPriceAppliedOn is

@@ -39,6 +39,7 @@ Public Class frmItemSerialDescription
             intRow += 1
             RsItemDet.MoveNext()
         Loop
+        RsItemDet.Close()
     End Sub
 
     Private Sub KpGridW1_Grid_CellGotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles KpGridW1.Grid_CellGotFocus

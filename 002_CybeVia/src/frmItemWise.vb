@@ -76,11 +76,11 @@ Public Class frmItemWise
         Total_Amt = KPCurrencyFormat(ItmTaxableAmt + txtIGSTAmt.TextBox1.Text + txtCGSTAmt.TextBox1.Text + txtSGSTAmt.TextBox1.Text, 2)
         ' The base is backed out of a tax-inclusive figure as amount × 100 / (100 + SGST% + CGST%
         ' + IGST%). For example, 118.00 at 9% + 9% gives 100.00. Cess and additional cess rates
-        ' are not in the divisor, and rate text that is not a number makes CDbl throw.
-        MasterStuctures.ItmV.TaxCalOn = KPCurrencyFormat(CDbl(txtFinalAmt.TextBox1.Text) * 100 / (100 + CDbl(txtSGSTPer.TextBox1.Text) + CDbl(txtCGSTPer.TextBox1.Text) + CDbl(txtIGSTPer.TextBox1.Text)), 2)
+        ' are not in the divisor, and rate text that is not a number counts as zero.
+        MasterStuctures.ItmV.TaxCalOn = KPCurrencyFormat(CDbl(txtFinalAmt.TextBox1.Text) * 100 / (100 + Val(txtSGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtIGSTPer.TextBox1.Text)), 2)
 
         'BaseAmt
-        MasterStuctures.ItmV.TaxCalOn = KPCurrencyFormat(Total_Amt * 100 / (100 + CDbl(txtSGSTPer.TextBox1.Text) + CDbl(txtCGSTPer.TextBox1.Text) + CDbl(txtIGSTPer.TextBox1.Text)), 2)
+        MasterStuctures.ItmV.TaxCalOn = KPCurrencyFormat(Total_Amt * 100 / (100 + Val(txtSGSTPer.TextBox1.Text) + Val(txtCGSTPer.TextBox1.Text) + Val(txtIGSTPer.TextBox1.Text)), 2)
 
         MasterStuctures.ItmV.IGSTAmt = KPCurrencyFormat(txtIGSTAmt.TextBox1.Text, 2)
         MasterStuctures.ItmV.CGSTAmt = KPCurrencyFormat(txtCGSTAmt.TextBox1.Text, 2)
@@ -109,6 +109,7 @@ Public Class frmItemWise
             Me.Close()
         End If
         If e.KeyCode = Keys.F2 Then
+            cmdOk.Focus()
             cmdOk_Click(sender, e)
         End If
     End Sub

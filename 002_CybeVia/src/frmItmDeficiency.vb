@@ -68,9 +68,14 @@ Public Class frmItmDeficiency
         ' Reset so that an item with no critical-level row yields 0, not the previous run's value.
         tempBal = 0
         If Me.txtDefItemMaster.TextBox1.Text = "Deficiency" Then
-            ' The percentage text converts implicitly, so text that is not numeric throws.
+            ' The percentage text must be numeric before it is used.
             ' Example: tempqty 40 at 50 gives 20.
-            tempBal = tempqty * (Me.txtDefPer.TextBox1.Text / 100)
+            Dim defPer As Double
+            If Not Double.TryParse(Me.txtDefPer.TextBox1.Text, defPer) Then
+                MsgBox("Enter a numeric percentage.")
+                Exit Sub
+            End If
+            tempBal = tempqty * (defPer / 100)
         Else
             str2 = "select code,minqty,reordqty,maxqty from itemcriticallevel as m where m.code=" & tempitemcode & ""
             mrs2 = New ADODB.Recordset
@@ -93,11 +98,19 @@ Public Class frmItmDeficiency
         ' literal.
         str = "select code from master1 as m where m.name='" & Replace(txtSeriesList.TextBox1.Text, "'", "''") & "' and m.mastertype=21 and m.v1 = " & GlobalConstant.PURCHASE_ORDER & ""
         mrs = C_EQ.RunSqlQueryExecute(str, 1, 0, "")
+        If mrs.EOF Then
+            MsgBox("The selected series was not found.")
+            Exit Sub
+        End If
         tempseriescode = mrs.Fields("code").Value
         str = "select b21,V37 from master1 as m where m.code=" & tempitemcode & " and m.mastertype=6"
         mrs = New ADODB.Recordset
         mrs = C_EQ.RunSqlQueryReturn(str, 1)
-        temppartycode = mrs.Fields("V37").Value
+        If mrs.EOF OrElse IsDBNull(mrs.Fields("V37").Value) Then
+            temppartycode = 0
+        Else
+            temppartycode = mrs.Fields("V37").Value
+        End If
         Me.Close()
     End Sub
 
@@ -136,14 +149,14 @@ Public Class frmItmDeficiency
     ''' </summary>
     Private Sub txtDefItemMaster_Text_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDefItemMaster.Text_LostFocus
         If Me.txtDefItemMaster.TextBox1.Text = "Deficiency" Then
+            If Not Me.txtDefPer.Visible Then Me.txtDefPer.TextBox1.Text = 100
             Me.txtDefPer.Visible = True
-            Me.txtDefPer.TextBox1.Text = 100
             Label2.Visible = True
             Me.txtMasterFld.Visible = False
             Label3.Visible = False
         ElseIf Me.txtDefItemMaster.TextBox1.Text = "Item Master Field" Then
+            If Not Me.txtMasterFld.Visible Then Me.txtMasterFld.TextBox1.Text = "Minimum"
             Me.txtMasterFld.Visible = True
-            Me.txtMasterFld.TextBox1.Text = "Minimum"
             Label3.Visible = True
             Me.txtDefPer.Visible = False
             Label2.Visible = False

@@ -211,10 +211,8 @@ Partial Public Class frmItmGrp
         udt.TaxCate = Code(txtTaxCategory)
         udt.OptionalFldOption = Math.Max(txtOptFldConfig.ListBox1.SelectedIndex, 0)
         udt.SpcBillRefGrp = MasterYesNo2TrueFalse(txtSpcBillRefGrp.TextBox1.Text)
-        ' The load shows CreditSale in the purchase-days box and CreditPur in the sale-days box;
-        ' they go back the same way.
-        udt.CreditSale = Val(txtCrDaysPur.TextBox1.Text)
-        udt.CreditPur = Val(txtCrSaleDays.TextBox1.Text)
+        udt.CreditSale = Val(txtCrSaleDays.TextBox1.Text)
+        udt.CreditPur = Val(txtCrDaysPur.TextBox1.Text)
         udt.BillRefGrpName = Code(txtBillRefGrp)
         udt.Prefix = txtPrefix.TextBox1.Text
         udt.Suffix = txtSuffix.TextBox1.Text

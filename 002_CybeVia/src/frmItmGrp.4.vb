@@ -41,8 +41,8 @@ Partial Public Class frmItmGrp
         txtOptFldConfig.TextBox1.Text = txtOptFldConfig.ListBox1.Text
         txtSpcBillRefGrp.TextBox1.Text = MasterTrueFalse2YesNo(udt.SpcBillRefGrp)
 
-        txtCrDaysPur.TextBox1.Text = udt.CreditSale
-        txtCrSaleDays.TextBox1.Text = udt.CreditPur
+        txtCrDaysPur.TextBox1.Text = udt.CreditPur
+        txtCrSaleDays.TextBox1.Text = udt.CreditSale
         txtBillRefGrp.TextBox1.Text = C_MS.MasterCode2Name(udt.BillRefGrpName)
 
         txtPrefix.TextBox1.Text = udt.Prefix
@@ -737,6 +737,7 @@ Partial Public Class frmItmGrp
             If q.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & q.Fields("username").Value & "  " & q.Fields("entrydate").Value
             End If
+            q.Close()
             ' "(" alone has a length of 1, so this is true only after the "Added By" part was
             ' appended, and the separator appears only between two entries.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then
@@ -749,6 +750,7 @@ Partial Public Class frmItmGrp
             If q.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & q.Fields("username").Value & "  " & q.Fields("entrydate").Value
             End If
+            q.Close()
             ' If neither query returns a row, the label reads "()".
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else

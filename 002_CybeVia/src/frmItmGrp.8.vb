@@ -185,6 +185,11 @@ Partial Public Class frmItmGrp
             RBImage3.Visible = False
             RBImage4.Visible = False
             RBImage5.Visible = False
+            RBP1.Visible = False
+            RBP2.Visible = False
+            RBP3.Visible = False
+            RBP4.Visible = False
+            RBP5.Visible = False
             Exit Sub
         End If
         ' This text must match the list entry character for character, spelling included. Any
@@ -520,8 +525,9 @@ Partial Public Class frmItmGrp
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' SelectTab raises SelectedIndexChanged before returning, and that handler sets focus by
-        ' tab name; the checks below may then move focus again. On the last tab, SelectedIndex + 1
-        ' equals TabCount, which SelectTab rejects with ArgumentOutOfRangeException.
+        ' tab name; the checks below may then move focus again. On the last tab there is no next
+        ' tab, so nothing is done.
+        If TabControl1.SelectedIndex + 1 >= TabControl1.TabCount Then Exit Sub
         TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
         ' With three or four tabs, only arrival on TabPage4 sets focus here. Every other tab keeps
         ' the focus chosen by SelectedIndexChanged.

@@ -497,7 +497,7 @@ Partial Public Class frmItmGrp
             txtMaxChar5.Visible = False
             txtEntryType5.Visible = False
             ' Unlike the 1 to 5 branches, this branch hides the configuration controls whatever
-            ' txtEnableBCN holds. It does not touch the tax-code or image options.
+            ' txtEnableBCN holds. It also hides every tax-code and image option.
             Label38.Visible = False
             TxtParamterConfig.Visible = False
             cmdParaConfig.Visible = False
@@ -506,6 +506,16 @@ Partial Public Class frmItmGrp
             txtPredefine3.Visible = False
             txtPredefine4.Visible = False
             txtPredefine5.Visible = False
+            RBP1.Visible = False
+            RBP2.Visible = False
+            RBP3.Visible = False
+            RBP4.Visible = False
+            RBP5.Visible = False
+            RBImage1.Visible = False
+            RBImage2.Visible = False
+            RBImage3.Visible = False
+            RBImage4.Visible = False
+            RBImage5.Visible = False
         End If
 
     End Sub

@@ -212,6 +212,7 @@ Partial Public Class frmJobCardCreation
 
                 RsTmpPara.MoveNext()
             End While
+            RsTmpPara.Close()
 
 
             Application.DoEvents()
@@ -221,6 +222,7 @@ Partial Public Class frmJobCardCreation
             RSA.MoveNext()
 
         End While
+        RSA.Close()
         KpGridW1.Focus()
 
     End Sub

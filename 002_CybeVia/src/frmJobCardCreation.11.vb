@@ -15,8 +15,8 @@ Partial Public Class frmJobCardCreation
 
     Private Sub InsertRefFrom_JobWorkIn(ByRef RefcodePending As String)
 
-        ' Any runtime error jumps to ErrPart and ends the sub without a message, so rows written
-        ' before the error stay in place.
+        ' Any runtime error jumps to ErrPart, which removes this form's temporary rows and raises
+        ' the error again to the caller.
         On Error GoTo ErrPart
         Dim RefData As ADODB.Recordset
         Dim qr, tSql As String
@@ -81,7 +81,7 @@ Partial Public Class frmJobCardCreation
             Dim w As New List(Of Galaxy)
             w.Add(New Galaxy("Vchcode", ModVchCode))
 
-            w.Add(New Galaxy("SrNo", KP_LongValue(i)))
+            w.Add(New Galaxy("SrNo", KP_LongValue(i + 1)))
             w.Add(New Galaxy("RefNo", KP_StringValue(RefData.Fields("RefNo").Value)))
             w.Add(New Galaxy("ItemSrNo", 1))
             w.Add(New Galaxy("RefCode", KP_LongValue(RefData.Fields("RefCode").Value)))
@@ -196,12 +196,19 @@ Partial Public Class frmJobCardCreation
             Application.DoEvents()
 
             C_EQ.RunTmpSqlQueryExecute(tSql, 1)
+            i = i + 1
             RefData.MoveNext()
         Loop
 
-        InsertRefParameter_JobworkIn(1, 1, 2, 20, 20, 20)
+        Exit Sub
 
 ErrPart:
+        Dim errNum As Integer = Err.Number
+        Dim errSrc As String = Err.Source
+        Dim errDesc As String = Err.Description
+        C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where  FormID = '" & FormID & "'", 1)
+        C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where  FormID = '" & FormID & "' and method = 3  ", 1)
+        Err.Raise(errNum, errSrc, errDesc)
 
     End Sub
 

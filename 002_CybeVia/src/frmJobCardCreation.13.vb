@@ -208,7 +208,7 @@ Partial Public Class frmJobCardCreation
         ' Picks the voucher of this type with the highest vchcode. Its process rows are copied in
         ' srno order.
         RS2 = C_EQ.RunSqlQueryReturn("SELECT top 1 vchcode from tran2 where vchtype = 42 group by vchcode  order by vchcode desc")
-        If IsDBNull(RS2.Fields("vchcode").Value) = False Then
+        If RS2.EOF = False AndAlso IsDBNull(RS2.Fields("vchcode").Value) = False Then
             RS1 = C_EQ.RunSqlQueryReturn("SELECT (select name from master1 where code=tran2.mastercode1) as nm FROM tran2 where  vchcode = " & RS2.Fields("vchcode").Value & " order by srno ")
             Dim r1 As Integer = 0
             Do While RS1.EOF = False

@@ -378,8 +378,10 @@ Partial Public Class frmJobCardCreation
         ListProcess.TextBox1.Text = C_MS.MasterCode2Name(C_MS.MasterName2Code(ListProcess.ListBox1.Text, ConstMasters.ProcessMaster, 0))
 
         KpGridW1.Grid.CurrentCell.Value = ListProcess.TextBox1.Text
-        ' After a pick, the cursor moves down to the process column of the next row.
-        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+        ' After a pick, the cursor moves down to the process column of the next row, when there is one.
+        If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Process)
+        End If
         KpGridW1.Focus()
         WaitAsyncEnterResponse = False
 
@@ -420,7 +422,7 @@ Partial Public Class frmJobCardCreation
             frmMsgYesNo.lblMsg.Text = "Do you want to Activate this Voucher ?"
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
-            If YesNoClick = 0 Then
+            If YesNoClick = 0 Or YesNoClick = 27 Then
                 Exit Sub
             End If
             ' Activating re-enables the entry fields and turns the shortcut back into Cancel.
@@ -442,7 +444,7 @@ Partial Public Class frmJobCardCreation
             frmMsgYesNo.lblMsg.Text = "Do you want to Cancel this Voucher ?"
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
-            If YesNoClick = 0 Then
+            If YesNoClick = 0 Or YesNoClick = 27 Then
                 Exit Sub
             End If
             ' The job card is cancelled before its inventory transaction, then the form closes.

@@ -134,6 +134,7 @@ Partial Public Class frmJobCardCreation
                 GetMaxRefcode = rsTmp.Fields("vcode").Value + 1
             End If
         End If
+        rsTmp.Close()
 
 
     End Function
@@ -164,6 +165,7 @@ Partial Public Class frmJobCardCreation
             ' earliest method=1 entry as "Added By".
             rsTmp1 = C_EQ.RunSqlQueryReturn("select username,entrydate from checklist where type=2 and method=1 and vchcode=" & ModVchCode & " order by entrydate1 asc,entrydate asc", 1)
             If rsTmp1.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By : " & rsTmp1.Fields("username").Value & "  " & rsTmp1.Fields("entrydate").Value
+            rsTmp1.Close()
             ' The separator is added only when the text is longer than the bare "(". A voucher
             ' with no "added" row gets no leading ";".
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "  ;  "
@@ -171,6 +173,7 @@ Partial Public Class frmJobCardCreation
             ' By".
             rsTmp1 = C_EQ.RunSqlQueryReturn("select top 1 username,entrydate from checklist where type=2 and method=2 and vchcode=" & ModVchCode & " order by entrydate1 desc,entrydate desc", 1)
             If rsTmp1.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modified By : " & rsTmp1.Fields("username").Value & "  " & rsTmp1.Fields("entrydate").Value
+            rsTmp1.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -200,6 +203,7 @@ Partial Public Class frmJobCardCreation
             Next
             rsTmp.MoveNext()
         Loop
+        rsTmp.Close()
 
         vchData = LoadModify_InvVch_DLL(ModVchCode, FormID)
         Call LoadModify_InvVch_GridInfo_DLL(ModVchCode, InventryVchtype, vchOtherInfo, FormID)

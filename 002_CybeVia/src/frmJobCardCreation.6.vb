@@ -77,10 +77,6 @@ Partial Public Class frmJobCardCreation
       rRsSet = .RunTmpSqlQueryExecute(SqlString, 1)
       SqlString = "UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex -1 where GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index & "  and GridRowIndex < 1000  and FormID = '" & FormID & "'"
       rRsSet = .RunTmpSqlQueryReturn(SqlString, 1)
-      SqlString = "delete from  VchBatchDetails  where  FormID = '" & FormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1
-      rRsSet = .RunTmpSqlQueryExecute(SqlString, 1)
-      SqlString = "UPDATE VchBatchDetails SET  ItemSrno = ItemSrno -1 where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and ItemSrno < 1000  and FormID = '" & FormID & "'"
-      rRsSet = .RunTmpSqlQueryReturn(SqlString, 1)
       SqlString = "delete from  VchItemParameterDetails  where  FormID = '" & FormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1
       rRsSet = .RunTmpSqlQueryExecute(SqlString, 1)
       SqlString = "UPDATE VchItemParameterDetails SET  ItemSrno = ItemSrno -1 where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and ItemSrno < 1000  and FormID = '" & FormID & "'"
@@ -207,7 +203,7 @@ ErrHand:
       ' F9 runs the same delete as the grid's own delete-row event.
       If e.KeyCode = Keys.F9 Then KpGridW1_Row_DeleteRow(sender)
       ' Enter on a filled cell moves to the first column of the next row.
-      If e.KeyCode = Keys.Enter Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+      If e.KeyCode = Keys.Enter AndAlso KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
     End If
   End Sub
   Private Sub KpGridW1_RowColKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles KpGridW1.RowColKeyPress

@@ -55,7 +55,7 @@ Partial Public Class frmJobCardCreation
             rs2 = C_EQ.RunTmpSqlQueryExecute(Sql1, 1)
             cmn = New List(Of Galaxy)
             cmn.Add(New Galaxy("Vchcode", ModVchCode))
-            cmn.Add(New Galaxy("SrNo", KP_LongValue(i)))
+            cmn.Add(New Galaxy("SrNo", KP_LongValue(i + 1)))
             cmn.Add(New Galaxy("RefNo", KP_StringValue(Rs("RefNo").Value)))
             cmn.Add(New Galaxy("ItemSrNo", 1))
             cmn.Add(New Galaxy("RefCode", KP_LongValue(Rs("RefCode").Value)))
@@ -134,12 +134,13 @@ Partial Public Class frmJobCardCreation
             InsertRefParameter_JobworkIn(Rs("ItemSrNo").Value, Rs("ParaItemSrno").Value, Rs("Vchcode").Value, Rs("MQty").Value, Rs("AQty").Value, Rs("SQty").Value)
             System.Windows.Forms.Application.DoEvents()
             C_EQ.RunTmpSqlQueryExecute(Sql1, 1)
+            i = i + 1
             Rs.MoveNext()
         End While
-        InsertRefParameter_JobworkIn(1, 1, 2, 20, 20, 20)
         System.Windows.Forms.Application.DoEvents()
         Exit Sub
 ErrHnd:
+        MsgBox(Err.Description)
         Exit Sub
     End Sub
 

@@ -32,7 +32,7 @@ Partial Public Class frmJobCardCreation
 
                 LocGalaxy = New List(Of Galaxy)
                 LocGalaxy.Add(New Galaxy("Vchcode", CStr(ModVchCode)))
-                LocGalaxy.Add(New Galaxy("SrNo", CStr(KP_LongValue(SrNo))))
+                LocGalaxy.Add(New Galaxy("SrNo", CStr(KP_LongValue(SrNo + 1))))
                 LocGalaxy.Add(New Galaxy("RefNo", KP_StringValue(CStr(Locarc.Fields("RefNo").Value)))) '-- Item Detailed Ref No
                 LocGalaxy.Add(New Galaxy("ItemSrNo", CStr(1)))
                 LocGalaxy.Add(New Galaxy("RefCode", CStr(KP_LongValue(Locarc.Fields("RefCode").Value))))
@@ -116,9 +116,11 @@ Partial Public Class frmJobCardCreation
 
                 C_EQ.RunTmpSqlQueryExecute(SqlStr, 1)
 
+                SrNo = SrNo + 1
                 Locarc.MoveNext()
             End While
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 

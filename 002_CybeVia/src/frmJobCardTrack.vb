@@ -34,15 +34,25 @@ Public Class frmJobCardTrack
             txtJobCardNo.Focus()
             Exit Sub
         End If
-        Call InsertGridChanges()
+        Try
+            Call InsertGridChanges()
+        Catch ex As Exception
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Save Failed !"
+            frmMsgOk.lblMsg.Text = ex.Message
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Exit Sub
+        End Try
         ' YesNoClick stays 0 when the save is refused and becomes 1 only after InsertGridChanges
         ' returns.
         YesNoClick = 1
         Me.Close()
     End Sub
     Private Sub InsertGridChanges()
-        ' Any runtime error jumps to Err_Handle, which returns without raising, so cmdSave_Click
-        ' goes on to set YesNoClick = 1 and close as if the save had worked.
+        ' Any runtime error jumps to Err_Handle, which passes it back to cmdSave_Click, so the
+        ' form stays open and YesNoClick is not set to 1.
         On Error GoTo Err_Handle
         Dim Rs As New ADODB.Recordset
         Dim RsTmpSqlQuery As New ADODB.Recordset
@@ -91,7 +101,9 @@ Public Class frmJobCardTrack
 
         Exit Sub
 Err_Handle:
+        Dim SaveErr As Exception = Err.GetException()
         On Error GoTo 0
+        Throw SaveErr
     End Sub
     Private Sub LoadGridModify()
         Dim Chk As Integer
@@ -111,6 +123,7 @@ Err_Handle:
             txtStatus.TextBox1.Text = MasterTrueFalse2YesNo(Rs.Fields("Status").Value)
             If Not IsDBNull(Rs.Fields("JobCardProcess").Value) Then txtJobProcess.TextBox1.Text = C_MS.MasterCode2Name(Rs.Fields("JobCardProcess").Value)
         End If
+        Rs.Close()
     End Sub
     Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label4.Click
         Me.Close()

@@ -159,7 +159,6 @@ Public Class frmJobWorkDueRef
             ItemGrpCode = -1
         End If
 
-        ItemGrpCode = -1
         ConfigParam = C_Config.LoadConfigParameter(ItemGrpCode)
 
         ' The list box must use the same group code that was used to load ConfigParam.
@@ -476,8 +475,15 @@ Public Class frmJobWorkDueRef
                 ' This branch runs only when the loop exited early, so at this point i equals Col.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
             Else
-                ' From the last visible column, Enter moves to the Param1 cell of the next row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                ' From the last visible column, Enter moves to the first visible column from Param1
+                ' onward in the next row.
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                    Dim NextCol As Integer = GrdTag_Param1
+                    Do While Not KpGridW1.Grid.Columns(NextCol).Visible
+                        NextCol = NextCol + 1
+                    Loop
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(NextCol)
+                End If
                 KpGridW1.Focus()
 
                 Exit Sub
@@ -493,11 +499,18 @@ Public Class frmJobWorkDueRef
     Private Sub KpGridW1_RowColKeyPress(sender As Object, e As KeyPressEventArgs) Handles KpGridW1.RowColKeyPress
 
         If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param1 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param2 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param3 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param4 Or KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_Param5 Then
-            ' For all five parameter columns, the choice between free text and a predefined list,
-            ' and the maximum length, come from Predefine1 and ParaMaxChr1.
-            If ConfigParam.Predefine1 = 0 Then
+            ' For each parameter column, the choice between free text and a predefined list, and
+            ' the maximum length, come from that column's own Predefine and ParaMaxChr settings.
+            Dim CurCol As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
+            Dim ColOpen As Boolean = (CurCol = GrdTag_Param1 And ConfigParam.Predefine1 = 0) Or (CurCol = GrdTag_Param2 And ConfigParam.Predefine2 = 0) Or (CurCol = GrdTag_Param3 And ConfigParam.Predefine3 = 0) Or (CurCol = GrdTag_Param4 And ConfigParam.Predefine4 = 0) Or (CurCol = GrdTag_Param5 And ConfigParam.Predefine5 = 0)
+            Dim ColList As Boolean = (CurCol = GrdTag_Param1 And ConfigParam.Predefine1 = 1) Or (CurCol = GrdTag_Param2 And ConfigParam.Predefine2 = 1) Or (CurCol = GrdTag_Param3 And ConfigParam.Predefine3 = 1) Or (CurCol = GrdTag_Param4 And ConfigParam.Predefine4 = 1) Or (CurCol = GrdTag_Param5 And ConfigParam.Predefine5 = 1)
+            If ColOpen Then
                 txtParaOpen.TextLoadType = TextLoadType.ProperCase
                 txtParaOpen.TextMaxLength = ConfigParam.ParaMaxChr1
+                If CurCol = GrdTag_Param2 Then txtParaOpen.TextMaxLength = ConfigParam.ParaMaxChr2
+                If CurCol = GrdTag_Param3 Then txtParaOpen.TextMaxLength = ConfigParam.ParaMaxChr3
+                If CurCol = GrdTag_Param4 Then txtParaOpen.TextMaxLength = ConfigParam.ParaMaxChr4
+                If CurCol = GrdTag_Param5 Then txtParaOpen.TextMaxLength = ConfigParam.ParaMaxChr5
                 txtParaOpen.TextBox1.SelectionStart = 1
                 txtParaOpen.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left
                 txtParaOpen.Top = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Top + KpGridW1.Top
@@ -511,7 +524,7 @@ Public Class frmJobWorkDueRef
                 txtParaOpen.TextBox1.Text = e.KeyChar
                 txtParaOpen.TextBox1.SelectionStart = 1
 
-            ElseIf ConfigParam.Predefine1 = 1 Then
+            ElseIf ColList Then
                 txtParaPredifine.TextBox1.Text = ""
                 txtParaPredifine.TextBox1.SelectionStart = 1
                 txtParaPredifine.Left = KpGridW1.Grid.GetCellDisplayRectangle(KpGridW1.Grid.CurrentCell.ColumnIndex, KpGridW1.Grid.CurrentCell.RowIndex, False).Left + KpGridW1.Left

@@ -446,7 +446,7 @@ Partial Public Class frmLabourCharges
             txtProcess.ListBox1.Items.Clear()
             txtProcess.ListBox1.Items.Add(GlobalConstant.Master_F3)
             txtProcess.ListBox1.SelectedIndex = 0
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = GlobalConstant.Master_F3
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Process).Value = GlobalConstant.Master_F3
             GlobalConstant.Master_F3 = ""
             GlobalConstant.Master_AltM = ""
             EnterKey_GridList = True
@@ -480,7 +480,7 @@ Partial Public Class frmLabourCharges
             txtProcess.ListBox1.Items.Clear()
             txtProcess.ListBox1.Items.Add(GlobalConstant.Master_AltM)
             txtProcess.ListBox1.SelectedIndex = 0
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = GlobalConstant.Master_AltM
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Process).Value = GlobalConstant.Master_AltM
             GlobalConstant.Master_AltM = ""
         End If
 
@@ -742,7 +742,7 @@ Partial Public Class frmLabourCharges
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amt).Value = KPCurrencyFormat(0, 2)
             Else
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value = KPCurrencyFormat(C_MS.Labourcharges(ItemCode, C_MS.MasterName2Code(txtWorker.TextBox1.Text, 210, 0), C_MS.MasterName2Code(VchProcessName, 206, 0), Dated), 2)
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amt).Value = KPCurrencyFormat(Grid_TagQty * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value, 2)
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amt).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Price).Value, 2)
             End If
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value = KPCurrencyFormat(Me.Grid_MainQty, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPCurrencyFormat(Me.Grid_AltQty, 2)
@@ -891,7 +891,7 @@ Partial Public Class frmLabourCharges
 
         If e.KeyCode = Keys.Enter Then
             ' A zero entry is normalised to "0.00"; the text is compared as a number.
-            If txtGrid1Qty.TextBox1.Text = 0 Then
+            If Val(txtGrid1Qty.TextBox1.Text) = 0 Then
                 txtGrid1Qty.TextBox1.Text = "0.00"
             End If
 

@@ -239,6 +239,7 @@ Partial Public Class frmLoadParamFilter
             End If
 
         End If
+        If Not rsHelpFilter Is Nothing Then rsHelpFilter.Close()
         ' Preselection is chosen by ParamFilterAsOn1, not by the criterion currently in
         ' txtFilterOn1. Its conversion must match the one used to fill the list. Setting
         ' ListBox1.Text selects only an item whose text matches exactly; otherwise nothing is

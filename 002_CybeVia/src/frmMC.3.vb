@@ -174,8 +174,8 @@ Partial Public Class frmMC
         udt1.Add4 = txtAdd4.TextBox1.Text
         udt1.SpcBillRefGrp = MasterYesNo2TrueFalse(txtSpcBillRefGrp.TextBox1.Text)
         ' Val reads blank or non-numeric text in the day fields as 0; a successful save resets them to "0".
-        udt1.CreditSale = Val(txtCrDaysPur.TextBox1.Text)
-        udt1.CreditPur = Val(txtCrSaleDays.TextBox1.Text)
+        udt1.CreditSale = Val(txtCrSaleDays.TextBox1.Text)
+        udt1.CreditPur = Val(txtCrDaysPur.TextBox1.Text)
         udt1.BillRefGrpName = C_MS.MasterName2Code(txtBillRefGrp.TextBox1.Text, 115, 0)
         udt1.Station = txtStation.TextBox1.Text
         udt1.Pincode = txtPinCode.TextBox1.Text

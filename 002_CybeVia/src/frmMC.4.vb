@@ -177,7 +177,7 @@ Partial Public Class frmMC
                 If cmdSave.Enabled = False Then Exit Sub
 
                 cmdSave_Click(sender, e)
-            ElseIf e.KeyCode = Keys.S And e.Alt Or e.KeyCode = Keys.F2 Then
+            ElseIf (e.KeyCode = Keys.S And e.Alt Or e.KeyCode = Keys.F2) And TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then
                 ' Only plain F2 reaches this line, since Alt+S is taken by the save branch. It
                 ' moves to the next tab.
                 TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
@@ -263,8 +263,8 @@ Partial Public Class frmMC
 
         LoadOptionalText()
         txtSpcBillRefGrp.TextBox1.Text = MasterTrueFalse2YesNo(udtMC.SpcBillRefGrp)
-        txtCrDaysPur.TextBox1.Text = (udtMC.CreditSale)
-        txtCrSaleDays.TextBox1.Text = (udtMC.CreditPur)
+        txtCrDaysPur.TextBox1.Text = (udtMC.CreditPur)
+        txtCrSaleDays.TextBox1.Text = (udtMC.CreditSale)
         txtBillRefGrp.TextBox1.Text = C_MS.MasterCode2Name(udtMC.BillRefGrpName)
 
 
@@ -281,6 +281,7 @@ Partial Public Class frmMC
             If RS.RecordCount > 0 Then
                 LblCheckListDetail.Text = (LblCheckListDetail.Text) & "Added By - " & RS.Fields("username").Value & "  " & (RS.Fields("entrydate").Value)
             End If
+            RS.Close()
             ' A length over 5 means the "Added By" part was appended, because "(" alone is 1
             ' character.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then
@@ -291,6 +292,7 @@ Partial Public Class frmMC
             If RS.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text + " Modify By - " & RS.Fields("username").Value & "  " & RS.Fields("entrydate").Value
             End If
+            RS.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text + ")"
         Else
             LblCheckListDetail.Visible = False

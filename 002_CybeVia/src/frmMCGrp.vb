@@ -287,6 +287,7 @@ Partial Public Class frmMC
                         LM(j).Visible = True
                         LM(j).TabIndex = TB(j).TabIndex
                         LM(j).BringToFront()
+                        RemoveHandler LM(j).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(j).Text_KeyDown, AddressOf Text_KeyDown
                         LM(j).Width = 305
                         LM(j).Top = TB(j).Top
@@ -368,6 +369,7 @@ Partial Public Class frmMC
                         LM(j).Visible = True
                         LM(j).TabIndex = TB(j).TabIndex
                         LM(j).BringToFront()
+                        RemoveHandler LM(j).Text_KeyDown, AddressOf Text_KeyDown
                         AddHandler LM(j).Text_KeyDown, AddressOf Text_KeyDown
                         LM(j).Width = 305
                         LM(j).Top = TB(j).Top
@@ -397,7 +399,7 @@ Partial Public Class frmMC
                     End If
 
                 Next
-                For Temp = ConfMCMasterOpnFldVij.udtMasterOpFldConfigMC(0).NoofOptFld To 1 Step -1
+                For Temp = udtConfigOptFld_MasterConfig(0).NoofOptFld To 1 Step -1
                     LM(Temp - 1).BringToFront()
                 Next
             End If

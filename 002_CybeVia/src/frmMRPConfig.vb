@@ -326,7 +326,7 @@ Public Class frmMRPConfig
         rsTemp = New ADODB.Recordset
         ' Shows the last recorded MRP and sale prices for this item, taken from one row of voucher
         ' types 0 and 2 chosen by this ORDER BY. The label stays empty when no row is returned.
-        rsTemp = C_EQ.RunSqlQueryReturn("select top 1 mrp,saleprice1,saleprice2,saleprice3 from itemmrpwisedetails where itemcode=" & ItemCode & " and vchtype in (0,2)  order by dated,vchcode  desc,srno  desc", 1)
+        rsTemp = C_EQ.RunSqlQueryReturn("select top 1 mrp,saleprice1,saleprice2,saleprice3 from itemmrpwisedetails where itemcode=" & ItemCode & " and vchtype in (0,2)  order by dated desc,vchcode  desc,srno  desc", 1)
         If rsTemp.RecordCount > 0 Then
 
             lblLastMRP.Text = "MRP : " & KPCurrencyFormat(rsTemp.Fields("mrp").Value, 2)
@@ -343,6 +343,7 @@ Public Class frmMRPConfig
             End If
 
         End If
+        rsTemp.Close()
 
         Me.RecalculateGrid()
 
@@ -504,7 +505,7 @@ Public Class frmMRPConfig
             Me.KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 _
             Or currcol > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
-            Else
+            ElseIf KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
                 Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
 
 

@@ -32,7 +32,6 @@ Partial Public Class frmMain
                 ' Nodes(c).Nodes(n) refer to the current node. Both counters must advance on every
                 ' pass, including for nodes that have no children.
                 If BulkPrintTV.Nodes(c).IsExpanded Then
-                    i = i + BulkPrintTV.Nodes(c).Nodes.Count
                     n = 0
                     For Each Node2 In BulkPrintTV.Nodes(c).Nodes
                         i = i + 1
@@ -112,6 +111,7 @@ Partial Public Class frmMain
             KP_Model = CStr(Microsoft.Win32.Registry.GetValue("HKEY_CURRENT_USER\CybeVia\", "StringModel", vbNullString))
             Dim regKey As Microsoft.Win32.RegistryKey
             regKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("CybeVia")
+            If regKey IsNot Nothing Then regKey.Close()
             ' A missing or empty StringModel value is handled like Acc_Model, since VB compares
             ' Nothing as equal to an empty string.
             If KP_Model = vbNullString Or KP_Model = "Acc_Model" Then

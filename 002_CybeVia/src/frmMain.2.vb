@@ -77,7 +77,6 @@ Partial Public Class frmMain
             i = i + 1
             If mnode.nodes.count > 0 Then
                 If DispTV.Nodes(masters).IsExpanded Then
-                    i = i + DispTV.Nodes(masters).Nodes.Count
                     slaves = 0
                     For Each node In DispTV.Nodes(masters).Nodes
                         i = i + 1
@@ -147,7 +146,6 @@ Partial Public Class frmMain
             i = i + 1
             If mnode.nodes.count > 0 Then
                 If TransTV.Nodes(masters).IsExpanded Then
-                    i = i + TransTV.Nodes(masters).Nodes.Count
                     slaves = 0
                     For Each node In TransTV.Nodes(masters).Nodes
                         i = i + 1

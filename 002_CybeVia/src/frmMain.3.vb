@@ -26,7 +26,6 @@ Partial Public Class frmMain
             i = i + 1
             If G.Nodes.Count > 0 Then
                 If AdminTV.Nodes(j).IsExpanded Then
-                    i = i + AdminTV.Nodes(j).Nodes.Count
                     k = 0
                     For Each GG In AdminTV.Nodes(j).Nodes
                         i = i + 1

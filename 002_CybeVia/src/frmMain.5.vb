@@ -40,6 +40,7 @@ Partial Public Class frmMain
             tmpFyRs.MoveNext()
 
         End While
+        tmpFyRs.Close()
         AdNewFyVisible = False
         If AdNewFyVisible = False Then
             tmysql = "SELECT max(fybegin) as maxDate FROM CompanyInfo "
@@ -57,6 +58,7 @@ Partial Public Class frmMain
                 End If
 
             End If
+            tmpFyRs.Close()
         End If
         ResizeAdminTV()
         Exit Sub
@@ -272,7 +274,6 @@ eHandle:
             Temp = Temp + 1
             If tempNode.Nodes.Count > 0 Then
                 If AddonsTV.Nodes(Counter1).IsExpanded = True Then
-                    Temp = Temp + AddonsTV.Nodes(Counter1).Nodes.Count
                     Counter = 0
                     For Each tempSNode In AddonsTV.Nodes(Counter1).Nodes
                         Temp = Temp + 1
@@ -317,7 +318,6 @@ eHandle:
                 ' Counter1 tracks the For Each position, so Nodes(Counter1) is the same node as
                 ' tempNode.
                 If MasterTV.Nodes(Counter1).IsExpanded = True Then
-                    Temp = Temp + MasterTV.Nodes(Counter1).Nodes.Count
                     Counter = 0
                     For Each tempSNode In MasterTV.Nodes(Counter1).Nodes
                         Temp = Temp + 1

@@ -297,6 +297,7 @@ Partial Public Class frmMain
 
         Dim RegKey As Microsoft.Win32.RegistryKey
         RegKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("CybeVia")
+        If RegKey IsNot Nothing Then RegKey.Close()
         ' A missing registry value comes back as Nothing, which VB treats as equal to
         ' vbNullString. So a first run with no stored model gets the same buttons as "Acc_Model".
         If strModel = vbNullString Or strModel = "Acc_Model" Then

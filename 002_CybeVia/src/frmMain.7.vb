@@ -92,6 +92,7 @@ Partial Public Class frmMain
                 ' The chosen series code is stored in the shared SelectVchSeriesCode as well as on
                 ' the form.
                 SelectVchSeriesCode = SalesRs.Fields("Code").Value
+                SalesRs.Close()
                 newSaleVch.tmpSeriescode = SelectVchSeriesCode
                 newSaleVch.ShowDialog()
                 newSaleVch.Dispose()
@@ -117,6 +118,7 @@ Partial Public Class frmMain
                 newPurVch.KpBackScreen1.lblTitle.Text = "Add Purchase Voucher"
                 newPurVch.InventryVchtype = 2
                 SelectVchSeriesCode = PurcRs.Fields("Code").Value
+                PurcRs.Close()
                 newPurVch.tmpSeriescode = SelectVchSeriesCode
                 newPurVch.ShowDialog()
                 newPurVch.Dispose()
@@ -142,6 +144,7 @@ Partial Public Class frmMain
                 newAccountigVch.tmpSeriesName = RecRs.Fields("Name").Value
                 newAccountigVch.KpBackScreen1.lblTitle.Text = "Add Receipt Voucher"
                 SelectVchSeriesCode = RecRs.Fields("Code").Value
+                RecRs.Close()
                 newAccountigVch.tmpSeriescode = SelectVchSeriesCode
                 newAccountigVch.Vchtype = 14
                 newAccountigVch.ShowDialog()
@@ -170,6 +173,7 @@ Partial Public Class frmMain
                 newAccountigVch.tmpSeriesName = PayRs.Fields("Name").Value
                 newAccountigVch.KpBackScreen1.lblTitle.Text = "Add Payment Voucher"
                 SelectVchSeriesCode = PayRs.Fields("Code").Value
+                PayRs.Close()
                 newAccountigVch.tmpSeriescode = SelectVchSeriesCode
                 newAccountigVch.Vchtype = 19
                 newAccountigVch.ShowDialog()
@@ -197,6 +201,7 @@ Partial Public Class frmMain
                 newAccountigVch.tmpSeriesName = JourRs.Fields("Name").Value
                 newAccountigVch.KpBackScreen1.lblTitle.Text = "Add Journal Voucher"
                 SelectVchSeriesCode = JourRs.Fields("Code").Value
+                JourRs.Close()
                 newAccountigVch.tmpSeriescode = SelectVchSeriesCode
                 newAccountigVch.Vchtype = 16
                 newAccountigVch.ShowDialog()
@@ -225,6 +230,7 @@ Partial Public Class frmMain
                 newAccountigVch.tmpSeriesName = ConRs.Fields("Name").Value
                 newAccountigVch.KpBackScreen1.lblTitle.Text = "Add Contra Voucher"
                 SelectVchSeriesCode = ConRs.Fields("Code").Value
+                ConRs.Close()
                 newAccountigVch.tmpSeriescode = SelectVchSeriesCode
                 newAccountigVch.Vchtype = 15
                 newAccountigVch.ShowDialog()
@@ -299,6 +305,7 @@ Partial Public Class frmMain
             reTable1 = GlobalConstant.C_EQ.RunSqlQueryReturn("SELECT count(fybegin) as rcount FROM CompanyInfo", 0)
             Dim rcountF As Integer = 0
             If reTable1.RecordCount > 0 Then rcountF = reTable1.Fields("rcount").Value
+            reTable1.Close()
             If rcountF > 1 Then
                 frmChangeFY.ShowDialog(Me)
                 frmChangeFY.Dispose()

@@ -269,6 +269,7 @@ aaa:
                 Timer1.Enabled = False
                 RSSTK0.MoveNext()
             Loop
+            RSSTK0.Close()
         End If
 
     End Sub

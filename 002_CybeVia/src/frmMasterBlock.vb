@@ -7,6 +7,11 @@ Public Class frmMasterBlock
     ''' </summary>
     Dim k As Integer
     Dim b As Integer
+    ''' <summary>
+    ''' Master type text the grid was last loaded for by SetupGrid_Master; the save resolves names
+    ''' under it.
+    ''' </summary>
+    Dim GridMasterType As String
 
     Public Sub New()
         InitializeComponent()
@@ -176,6 +181,7 @@ Public Class frmMasterBlock
 
     Private Sub SetupGrid_Master()
         k = 0
+        GridMasterType = txtMasterType.TextBox1.Text
         Dim SqlQryResult As ADODB.Recordset
         Dim sql As String
         Dim sql1 As String
@@ -325,15 +331,15 @@ Public Class frmMasterBlock
         Else
             ' These type codes (2, 1, 6, 5) must match the mastertype values SetupGrid_Master
             ' filters on, or names resolve to the wrong masters.
-            If txtMasterType.TextBox1.Text = "Account" Then
+            If GridMasterType = "Account" Then
                 SelectType = 2
-            ElseIf txtMasterType.TextBox1.Text = "Account Group" Then
+            ElseIf GridMasterType = "Account Group" Then
                 SelectType = 1
-            ElseIf txtMasterType.TextBox1.Text = "Item" Then
+            ElseIf GridMasterType = "Item" Then
                 SelectType = 6
-            ElseIf txtMasterType.TextBox1.Text = "Item Group" Then
+            ElseIf GridMasterType = "Item Group" Then
                 SelectType = 5
-            ElseIf txtMasterType.TextBox1.Text = "" Then
+            ElseIf GridMasterType = "" Then
                 SelectType = 0
             End If
 
@@ -350,7 +356,7 @@ Public Class frmMasterBlock
                 sql = ""
                 SqlQryResult = New ADODB.Recordset
                 ' Rows are matched back to MasterHelp by name only, resolved under the master type
-                ' selected now, so the grid must have been loaded for that same type.
+                ' the grid was loaded for.
                 sql = "select * from MasterHelp where Mastercode=" & C_MS.MasterName2Code(KpGridW1.Grid.Rows(RowCnt).Cells(0).Value, SelectType, 0) & ""
                 SqlQryResult = C_EQ.RunSqlQueryReturn(sql, 1)
                 ' An existing MasterHelp row is updated in place; otherwise one is inserted, so

@@ -12,6 +12,7 @@ Public Class frmMasterBlockDeactive
     ''' </summary>
     Dim tmpCol, tmpRow, k As Integer
     Dim b As Integer
+    Dim LoadedMasterType As String = ""
     Dim ConfInv As MasterStuctures.udtConfigInventory
     Dim ConfAcct As MasterStuctures.udtConfigAccount
     Dim ConfMisc As MasterStuctures.udtConfigMisc
@@ -183,6 +184,7 @@ Public Class frmMasterBlockDeactive
         Dim ctr As Integer
         ' Resets the row counter before refilling.
         k = 0
+        LoadedMasterType = KpListDefault1.TextBox1.Text
         strSQL = ""
         strSQLAllActive = " "
         ' Copies the highlighted list entry into the text box so the filter below reads the
@@ -243,7 +245,7 @@ Public Class frmMasterBlockDeactive
             strSQL = "select name,b44,t99 from master1 where mastertype=" & 16 & " " & strSQLAllActive & "  order by name"
 
         ElseIf KpListDefault1.TextBox1.Text = "Bill Sundry" Then
-            strSQL = "select name from master1 where mastertype=" & 9 & " " & strSQLAllActive & "  order by name"
+            strSQL = "select name,b44,t99 from master1 where mastertype=" & 9 & " " & strSQLAllActive & "  order by name"
 
         ElseIf KpListDefault1.TextBox1.Text = "Sale Type" Then
             strSQL = "select name,b44,t99 from master1 where mastertype=" & 13 & " " & strSQLAllActive & "  order by name"
@@ -408,6 +410,8 @@ Public Class frmMasterBlockDeactive
             Button1.Enabled = True
             Exit Sub
         Else
+            ' The grid rows belong to the type they were loaded with.
+            KpListDefault1.TextBox1.Text = LoadedMasterType
             If KpListDefault1.TextBox1.Text = "Account" Then
                 mt = 2
             ElseIf KpListDefault1.TextBox1.Text = "Account Group" Then

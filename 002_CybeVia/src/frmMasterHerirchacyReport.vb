@@ -244,6 +244,7 @@ Public Class frmMasterHerirchacyReport
                                                                     MasterTV.Nodes(larr).Nodes(i1).Nodes(i2).Nodes(i3).Nodes(i4).Nodes(i5).Nodes(i6).Nodes(i7).Nodes(i8).Nodes(i9).Nodes(i10).Nodes(i11).Nodes(i12).Nodes(i13).Nodes.Add(node15)
                                                                     TvRs15.MoveNext()
                                                                 End While
+                                                                TvRs15.Close()
                                                                 ' Advances to the next sibling at this depth. It
                                                                 ' must happen after the inner loop, so the deeper
                                                                 ' paths use the index of the node they were built
@@ -251,6 +252,7 @@ Public Class frmMasterHerirchacyReport
                                                                 i13 = i13 + 1
                                                                 TvRs14.MoveNext()
                                                             End While
+                                                            TvRs14.Close()
                                                             ' Reset after the parent's loop ends. The next
                                                             ' parent's children then start at index 0 again.
                                                             ' Moving this reset inside the loop, or dropping it,
@@ -260,56 +262,69 @@ Public Class frmMasterHerirchacyReport
                                                             i12 = i12 + 1
                                                             TvRs13.MoveNext()
                                                         End While
+                                                        TvRs13.Close()
                                                         i12 = 0
                                                         i11 = i11 + 1
                                                         TvRs12.MoveNext()
                                                     End While
+                                                    TvRs12.Close()
                                                     i11 = 0
                                                     i10 = i10 + 1
                                                     TvRs11.MoveNext()
                                                 End While
+                                                TvRs11.Close()
                                                 i10 = 0
                                                 i9 = i9 + 1
                                                 TvRs10.MoveNext()
                                             End While
+                                            TvRs10.Close()
                                             i9 = 0
                                             i8 = i8 + 1
                                             TvRs9.MoveNext()
                                         End While
+                                        TvRs9.Close()
                                         i8 = 0
                                         i7 = i7 + 1
                                         TvRs8.MoveNext()
                                     End While
+                                    TvRs8.Close()
                                     i7 = 0
                                     i6 = i6 + 1
                                     TvRs7.MoveNext()
                                 End While
+                                TvRs7.Close()
                                 i6 = 0
                                 i5 = i5 + 1
                                 TvRs6.MoveNext()
                             End While
+                            TvRs6.Close()
                             i5 = 0
                             i4 = i4 + 1
                             TvRs5.MoveNext()
                         End While
+                        TvRs5.Close()
                         i4 = 0
                         i3 = i3 + 1
                         TvRs4.MoveNext()
                     End While
+                    TvRs4.Close()
                     i3 = 0
                     i2 = i2 + 1
                     TvRs3.MoveNext()
                 End While
+                TvRs3.Close()
                 i2 = 0
                 i1 = i1 + 1
                 TvRs2.MoveNext()
             End While
+            TvRs2.Close()
             ' Same rule at the second level. Each new root's children are indexed from 0.
             i1 = 0
             ' larr follows the position of the next root in MasterTV.Nodes.
             larr = larr + 1
             TvRs.MoveNext()
         End While
+        TvRs.Close()
         MasterTV.EndUpdate()
     End Sub
     Private Sub MasterTV_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles MasterTV.AfterSelect
@@ -322,6 +337,7 @@ Public Class frmMasterHerirchacyReport
             e.Handled = True
             ' Enter toggles the node and also refreshes the member list. Expanding alone is not
             ' enough, because the list is loaded from the node's Tag.
+            If MasterTV.SelectedNode Is Nothing Then Exit Sub
             If MasterTV.SelectedNode.IsExpanded = True Then
                 MasterTV.SelectedNode.Collapse()
             Else

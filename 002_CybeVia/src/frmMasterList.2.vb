@@ -294,6 +294,7 @@ Partial Public Class frmMasterList
         releaseObject(oXL)
         releaseObject(oWb)
         releaseObject(oSheet)
+        TooT.Dispose()
         Me.Cursor = Cursors.Default
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "File Create"
@@ -312,6 +313,14 @@ Partial Public Class frmMasterList
         openExcel()
         Exit Sub
 ErrDesc:        KpBackScreen1.ProgBar.Visible = False
+        On Error GoTo -1
+        On Error Resume Next
+        If TooT IsNot Nothing Then TooT.Dispose()
+        If oWb IsNot Nothing Then oWb.Close(False, ColName, ColName)
+        If oXL IsNot Nothing Then oXL.Quit()
+        releaseObject(oSheet)
+        releaseObject(oWb)
+        releaseObject(oXL)
         Me.Cursor = Cursors.Default
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "Error"

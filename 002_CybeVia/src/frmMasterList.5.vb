@@ -39,6 +39,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             ' prg is the 1-based number of the row being added, so the bar always ends on 100.
@@ -209,7 +210,7 @@ Partial Public Class frmMasterList
         Dim sql As String
         Dim Mob As String
         ' The subquery looks up the name of the master whose code is stored in v1. When no row
-        ' matches, mcname comes back NULL and its assignment fails like any other NULL field.
+        ' matches, mcname comes back NULL and the Under MC cell is left empty.
         sql = " select  code,name,alias,b1,(select m1.name from master1 as m1 where m1.code=master1.v1) as mcname,v2 " & _
         " from master1 where mastertype=" & 130 & " order by name "
         rsentry = C_EQ.RunSqlQueryReturn(sql, 1)
@@ -229,7 +230,7 @@ Partial Public Class frmMasterList
             arr(0) = rsentry.Fields("code").Value
             arr(1) = rsentry.Fields("name").Value
             arr(2) = rsentry.Fields("alias").Value
-            arr(3) = rsentry.Fields("mcname").Value
+            arr(3) = Convert.ToString(rsentry.Fields("mcname").Value)
             ' Max Qty is shown only when b1 is -1. Any other flag shows 0, whatever v2 holds.
             If rsentry.Fields("b1").Value = -1 Then
                 arr(4) = rsentry.Fields("v2").Value

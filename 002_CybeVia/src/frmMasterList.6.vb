@@ -45,6 +45,7 @@ Partial Public Class frmMasterList
         ' The hint only covers the query; once rows are being added, the progress bar shows the
         ' progress instead.
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -118,6 +119,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -186,6 +188,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -246,6 +249,7 @@ Partial Public Class frmMasterList
         Dim tname As String
         RS1 = C_EQ.RunSqlQueryReturn(" select  code,name,alias,printname  from master1 where mastertype=19 order by name ", 1)
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
         tname = ""
         prg = 1
@@ -306,6 +310,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -367,6 +372,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -423,6 +429,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -480,6 +487,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True
@@ -537,6 +545,7 @@ Partial Public Class frmMasterList
         RS1 = C_EQ.RunSqlQueryReturn(" select  code,name,(select m.name from master1 as m where m.code=master1.v1) as MainUnit,(select m1.name from master1 as m1 where m1.code=master1.v2) as SubUnit,v3 as ConvFactor  from master1 where mastertype=16 order by name ", 1)
         prg = 1
         tooltip1.Hide(Me)
+        tooltip1.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While RS1.EOF <> True

@@ -43,6 +43,7 @@ Partial Public Class frmMasterList
         ' The tooltip only covers the query. It is hidden before rows are added, and from then on
         ' the progress bar shows progress.
         tempTooltip.Hide(Me)
+        tempTooltip.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While Not Mrs.EOF
@@ -55,8 +56,8 @@ Partial Public Class frmMasterList
             Fldvalue(1) = ""
             Fldvalue(2) = ""
             Fldvalue(0) = Mrs.Fields("name").Value
-            Fldvalue(1) = Mrs.Fields("alias").Value
-            Fldvalue(2) = Mrs.Fields("printname").Value
+            If Not IsDBNull(Mrs.Fields("alias").Value) Then Fldvalue(1) = Mrs.Fields("alias").Value
+            If Not IsDBNull(Mrs.Fields("printname").Value) Then Fldvalue(2) = Mrs.Fields("printname").Value
             Mritem = New ListViewItem(Fldvalue)
             ' The tag holds the record code followed by ";". Code that reads the selected row
             ' depends on this format.
@@ -217,9 +218,11 @@ Partial Public Class frmMasterList
                                     jrs.MoveNext()
                                 End While
                             End If
+                            jrs.Close()
                             Irs.MoveNext()
                         End While
                     End If
+                    Irs.Close()
                     ' A child is added after its own descendants, so codes are not in tree order.
                     ' Only set membership matters to the IN filter.
                     tempCode = tempCode & Frs.Fields("Code").Value & ", "
@@ -227,6 +230,7 @@ Partial Public Class frmMasterList
                 End While
                 mainGrpCode = nextGrpCode & "-1"
             End If
+            Frs.Close()
         Next
         getAccGrp = tempCode
     End Function
@@ -385,7 +389,7 @@ Partial Public Class frmMasterList
             Fldvalue(6) = ""
             Fldvalue(0) = Mrs.Fields("v1").Value
             Fldvalue(1) = Mrs.Fields("name").Value
-            Fldvalue(2) = Mrs.Fields("alias").Value
+            If Not IsDBNull(Mrs.Fields("alias").Value) Then Fldvalue(2) = Mrs.Fields("alias").Value
 
             If (IsDBNull(Mrs.Fields("parentgrpname").Value) = False) Then
                 Fldvalue(3) = Mrs.Fields("parentgrpname").Value
@@ -403,7 +407,7 @@ Partial Public Class frmMasterList
                 Fldvalue(4) = "Open Area"
             End If
 
-            Fldvalue(5) = Mrs.Fields("MCName").Value
+            If Not IsDBNull(Mrs.Fields("MCName").Value) Then Fldvalue(5) = Mrs.Fields("MCName").Value
             Mritem = New ListViewItem(Fldvalue)
             Mritem.Tag = Mrs.Fields("code").Value & ";"
             MastList.Items.Add(Mritem)
@@ -463,7 +467,7 @@ Partial Public Class frmMasterList
             Fldvalue(5) = ""
             Fldvalue(6) = ""
             Fldvalue(0) = Mrs.Fields("name").Value
-            Fldvalue(1) = Mrs.Fields("alias").Value
+            If Not IsDBNull(Mrs.Fields("alias").Value) Then Fldvalue(1) = Mrs.Fields("alias").Value
 
             If (IsDBNull(Mrs.Fields("parentgrp").Value) = False) Then
                 Fldvalue(2) = Mrs.Fields("parentgrp").Value

@@ -283,8 +283,8 @@ Partial Public Class frmMasterList
             itmarr(0) = "" : itmarr(1) = "" : itmarr(2) = "" : itmarr(3) = "" : itmarr(4) = "" : itmarr(5) = "" : itmarr(6) = ""
             itmarr(0) = RS.Fields("name").Value
             itmarr(1) = RS.Fields("alias").Value
-            itmarr(2) = RS.Fields("parentgrp").Value
-            itmarr(3) = RS.Fields("t22").Value
+            If IsDBNull(RS.Fields("parentgrp").Value) = False Then itmarr(2) = RS.Fields("parentgrp").Value
+            If IsDBNull(RS.Fields("t22").Value) = False Then itmarr(3) = RS.Fields("t22").Value
             ' Trade and department lookups return NULL when the code has no match, and the cell
             ' then keeps the blank set at the top of the loop.
             If IsDBNull(RS.Fields("trade").Value) = False Then

@@ -263,7 +263,9 @@ Partial Public Class frmMasterList
         ' success message.
         CustomReportModule.DataPath = CustomReportModule.DataPath & ".csv"
         ' Collapses doubled backslashes left by joining a folder that already ends in a separator.
-        CustomReportModule.DataPath = Replace(CustomReportModule.DataPath, "\\", "\")
+        ' A leading network-share prefix keeps both of its backslashes.
+        Dim uncPrefix As String = If(CustomReportModule.DataPath.StartsWith("\\"), "\", "")
+        CustomReportModule.DataPath = uncPrefix & Replace(CustomReportModule.DataPath, "\\", "\")
         If System.IO.File.Exists(CustomReportModule.DataPath) Then
             System.IO.File.Delete(CustomReportModule.DataPath)
         End If
@@ -275,8 +277,9 @@ Partial Public Class frmMasterList
         Point.Y = Point.Y + Me.Cursor.Size.Height
         ToolTip_Progress.Show("Processing......... , Please Wait...", Me, Me.PointToClient(Point))
 
-        Dim SW As New System.IO.StreamWriter(CustomReportModule.DataPath)
+        Dim SW As System.IO.StreamWriter = Nothing
         Try
+            SW = New System.IO.StreamWriter(CustomReportModule.DataPath)
             Me.Cursor = Cursors.WaitCursor
             Dim tmprowdata As String = ""
 
@@ -326,7 +329,7 @@ Partial Public Class frmMasterList
                 ' Each row writes all of its subitems, so its field count follows the row, not the
                 ' header.
                 For Each lvsi As ListViewItem.ListViewSubItem In lvi.SubItems
-                    tmprowdata += Chr(34) & lvsi.Text & Chr(34) & Chr(44)
+                    tmprowdata += Chr(34) & Replace(lvsi.Text, Chr(34), Chr(34) & Chr(34)) & Chr(34) & Chr(44)
                 Next
                 tmprowdata = tmprowdata.Remove(tmprowdata.Length - 1, 1)
                 SW.WriteLine(tmprowdata)
@@ -345,10 +348,11 @@ Partial Public Class frmMasterList
             If SW IsNot Nothing Then
                 DirectCast(SW, IDisposable).Dispose()
             End If
+            Me.Cursor = Cursors.Default
+            ToolTip_Progress.Hide(Me)
+            ToolTip_Progress.Dispose()
+            Cursor.Current = Cursors.Arrow
         End Try
-        Me.Cursor = Cursors.Default
-        ToolTip_Progress.Hide(Me)
-        Cursor.Current = Cursors.Arrow
 
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "File Create"

@@ -159,7 +159,7 @@ Partial Public Class frmMatConInJobWork
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(LastVisibleCol)
                     Else
                         ' Wraps to the first cell of the next row.
-                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                        If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     End If
                 Else
                     ' Any key other than those handled above triggers a recalculation.

@@ -21,6 +21,7 @@ Partial Public Class frmMatConInJobWork
         ItemMasterCode = C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ItmName).Value, 6, 0)
 
         CNT = C_EQ.RunTmpSqlQueryReturn("Select * from vchjobdetails where  FormID = '" & Replace(FormID, "'", "''") & "' and  srno = " & GridRowIndex + 1 & " and Mastercode  = " & ItemMasterCode, 1)
+        CNT.Close()
 
         Sn = ""
 
@@ -65,7 +66,8 @@ Partial Public Class frmMatConInJobWork
         ' saved as -40. v3, v8 and v13 follow the same sign rule, and readers of these records
         ' must flip the sign back.
         GL1.Add(New Galaxy("v1", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConsumedQty).Value * (-1), 0)))
-        ' All four unit codes come from the single Unit cell.
+        ' The main unit codes come from the Unit cell, the alternate and sub unit codes from their own cells,
+        ' which hold the unit name, or its code once SetJobIDInfo has filled the row.
         GL1.Add(New Galaxy("v2", C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value, 8, 0)))
         GL1.Add(New Galaxy("v3", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * (-1), 0)))
         GL1.Add(New Galaxy("v4", C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value, 8, 0)))
@@ -95,13 +97,13 @@ Partial Public Class frmMatConInJobWork
         ' v8 and v13 are read after the conversions, so they carry the converted quantities. v1
         ' and v3 hold the raw consumed quantity.
         GL1.Add(New Galaxy("v8", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * (-1), 0)))
-        GL1.Add(New Galaxy("v9", C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value, 8, 0)))
+        GL1.Add(New Galaxy("v9", If(IsNumeric(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value), KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value), C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltUnit).Value, 8, 0))))
         GL1.Add(New Galaxy("v10", 0))
 
         GL1.Add(New Galaxy("v11", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFSU).Value, 0)))
         GL1.Add(New Galaxy("v12", KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ConFTypeSU).Value)))
         GL1.Add(New Galaxy("v13", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value * (-1), 0)))
-        GL1.Add(New Galaxy("v14", C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Unit).Value, 8, 0)))
+        GL1.Add(New Galaxy("v14", If(IsNumeric(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value), KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value), C_MS.MasterName2Code(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubUnit).Value, 8, 0))))
 
         GL1.Add(New Galaxy("v15", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_TotalAmt).Value, 0)))
 
@@ -171,7 +173,7 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(row).Cells(GrdTag_JobID).Value = Rs.Fields("JobID").Value
             ' UpdateRowSetting parses this text back with CDate, so the format must stay one CDate
             ' accepts.
-            KpGridW1.Grid.Rows(row).Cells(GrdTag_Date).Value = Format(Rs.Fields("DueDated").Value, "dd-MM-yyyy")
+            KpGridW1.Grid.Rows(row).Cells(GrdTag_Date).Value = Format(Rs.Fields("DueDated").Value, "dd-MMM-yyyy")
             KpGridW1.Grid.Rows(row).Cells(GrdTag_ProcessID).Value = Rs.Fields("ProcessID").Value
 
             KpGridW1.Grid.Rows(row).Cells(GrdTag_MainUnit).Value = Rs.Fields("v4").Value

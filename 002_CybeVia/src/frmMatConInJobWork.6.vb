@@ -83,6 +83,21 @@ Partial Public Class frmMatConInJobWork
         ' The lookup below goes by the selected list entry, not by what was typed.
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
 
+        ' This runs before the row is filled. An empty name shows the message and exits
+        ' before the list is hidden, so the list stays open.
+        If ListMaster.TextBox1.Text = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Item Found"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+        End If
+
+        If ListMaster.TextBox1.Text = "" Then
+            Exit Sub
+        End If
+
         Dim xItemData As New GALRAZO.NewMasterService.udtMasterItem
 
         xItemData = GlobalConstant.C_NMS.LoadItemMaster(GlobalConstant.C_MS.MasterName2Code(ListMaster.TextBox1.Text, 6, 0), "", False, 0, 9, Nothing, 0)
@@ -145,21 +160,6 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value
         End If
 
-        ' This runs after the row has been filled. An empty name shows the message and exits
-        ' before the list is hidden, so the list stays open.
-        If ListMaster.TextBox1.Text = "" Then
-            YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Item Found"
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-        End If
-
-        If ListMaster.TextBox1.Text = "" Then
-            Exit Sub
-        End If
-
         ' And binds tighter than Or, so this reads (column is not p and not 85) or p > 85. When no
         ' later column is visible, p equals the current column and the cursor drops to the first
         ' cell of the next row.
@@ -194,9 +194,9 @@ Partial Public Class frmMatConInJobWork
 
         If e.KeyCode = Keys.Return Then
 
-            ' The text is converted to a number for this comparison, so empty or non-numeric text
-            ' raises InvalidCastException.
-            If txtGrid1Qty.TextBox1.Text = 0 Then txtGrid1Qty.TextBox1.Text = "0.00"
+            ' The text is read with Val for this comparison, so empty or non-numeric text counts
+            ' as zero.
+            If Val(txtGrid1Qty.TextBox1.Text) = 0 Then txtGrid1Qty.TextBox1.Text = "0.00"
 
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ConsumedQty Then
 
@@ -228,7 +228,7 @@ Partial Public Class frmMatConInJobWork
             If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_TotalAmt Then
 
                 KpGridW1.Grid.CurrentCell.Value = GlobalConstant.KPCurrencyFormat(txtGrid1Qty.TextBox1.Text, 2)
-                If CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TotalAmt).Value) > 0 Then
+                If CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TotalAmt).Value) > 0 AndAlso CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConsumedQty).Value) > 0 Then
                     ' Only the wastage amount follows a new total; the wastage quantity and
                     ' percentage keep their values.
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageAmt).Value = GlobalConstant.KPCurrencyFormat((KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_TotalAmt).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConsumedQty).Value) * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_WastageQty).Value, 2)

@@ -223,6 +223,7 @@ Partial Public Class frmMatConInJobWork
             ClosingRs.MoveNext()
             PendingQty = 0
         Loop
+        If ClosingRs.State = ObjectStateEnum.adStateOpen Then ClosingRs.Close()
     End Sub
 
 End Class

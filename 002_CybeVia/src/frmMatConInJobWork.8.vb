@@ -45,6 +45,7 @@ Partial Public Class frmMatConInJobWork
         Dim RowCnt As Integer = 0
         Dim RsRowCnt As Integer = 0
         rsJobProcess = C_EQ.RunSqlQueryReturn(sqlstring, 1)
+        Try
         ' Records are written to Rows(i) by index, so the grid must already hold at least as many
         ' rows as the query returns.
         While Not rsJobProcess.EOF
@@ -57,8 +58,8 @@ Partial Public Class frmMatConInJobWork
             txtUnit.ListBox1.Items.Clear()
             txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(mi.MainUnit))
             If mi.MainUnit <> mi.AltUnit Then txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(mi.AltUnit))
-            ' The sub unit is compared only with the alternate unit, not with the main unit.
-            If mi.AltUnit <> mi.SubUnit Then txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(mi.SubUnit))
+            ' The sub unit is compared with both the alternate unit and the main unit.
+            If mi.AltUnit <> mi.SubUnit AndAlso mi.MainUnit <> mi.SubUnit Then txtUnit.ListBox1.Items.Add(C_MS.MasterCode2Name(mi.SubUnit))
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value = mi.Name
             KpGridW1.Grid.Rows(i).Cells(GrdTag_PendingQty).Value = KPCurrencyFormat(rsJobProcess.Fields("tmq").Value, 2)
             ' A freshly cleared cell holds Nothing, which compares equal to 0, so cleared rows get
@@ -99,6 +100,9 @@ Partial Public Class frmMatConInJobWork
             i = i + 1
             rsJobProcess.MoveNext()
         End While
+        Finally
+            If rsJobProcess IsNot Nothing AndAlso rsJobProcess.State = ObjectStateEnum.adStateOpen Then rsJobProcess.Close()
+        End Try
     End Sub
 
 #End Region

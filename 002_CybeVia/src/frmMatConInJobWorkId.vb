@@ -111,6 +111,7 @@ Public Class frmMatConInJobWorkId
             MastList.Items.Add(itmX)
             rs.MoveNext()
         Loop
+        rs.Close()
     End Sub
     Private Sub frmMatConInJobWorkId_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         LoadJobID()

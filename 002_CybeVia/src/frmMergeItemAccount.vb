@@ -311,15 +311,15 @@ Public Class frmMergeItemAccount
                 C_EQ.RunSqlQueryExecute("Update BundleUID set MasterCode1=" & Target & " where MasterCode1=" & Source & " ")
                 C_EQ.RunSqlQueryExecute("Update BundleUID set MasterCode2=" & Target & " where MasterCode2=" & Source & " ")
 
-                C_EQ.RunSqlQueryExecute("Update GSTSummary set ItemCode=" & Target & " where PartyCode=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update GSTSummary set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
-                C_EQ.RunSqlQueryExecute("Update ItemMRPWiseDetails set ItemCode=" & Target & " where PartyCode=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update ItemMRPWiseDetails set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
                 'ItemParameter
-                C_EQ.RunSqlQueryExecute("Update ItemParameterDetails set ItemCode=" & Target & " where MasterCode1=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update ItemParameterDetails set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
                 'ItemSerial Number
-                C_EQ.RunSqlQueryExecute("Update ItemSerialNumer set ItemCode=" & Target & " where MCCode=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update ItemSerialNumer set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
                 'ItemLabourCharges
                 C_EQ.RunSqlQueryExecute("Update LabourCharges set MasterCode=" & Target & " where MasterCode=" & Source & " ")
@@ -336,14 +336,14 @@ Public Class frmMergeItemAccount
                 'Project MaderOptional
 
                 'TrackFinsh Item
-                C_EQ.RunSqlQueryExecute("Update TrackFinishGoods set ItemCode=" & Target & " where PartyCode=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update TrackFinishGoods set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
 
                 C_EQ.RunSqlQueryExecute("Update TranCostCenter set MasterCode1=" & Target & " where MasterCode1=" & Source & " ")
                 C_EQ.RunSqlQueryExecute("Update TranCostCenter set MasterCode2=" & Target & " where MasterCode2=" & Source & " ")
 
 
-                C_EQ.RunSqlQueryExecute("Update VchItemRef set ItemCode=" & Target & " where PartyCode=" & Source & " ")
+                C_EQ.RunSqlQueryExecute("Update VchItemRef set ItemCode=" & Target & " where ItemCode=" & Source & " ")
 
 
                 KpBackScreen1.ProgBar.Value = 30
@@ -574,12 +574,12 @@ Public Class frmMergeItemAccount
             C_EQ.RunSqlQueryExecute("Update Master1 set v5=" & Target & " where v5=" & Source & " and  MasterType = 11")
 
             C_EQ.RunSqlQueryExecute("Update Master1 set v3=" & Target & " where v3=" & Source & " and  MasterType = 19")
-            C_EQ.RunSqlQueryExecute("Update Master1 set V7=" & Target & " where v5=" & Source & " and  MasterType = 19")
+            C_EQ.RunSqlQueryExecute("Update Master1 set V7=" & Target & " where v7=" & Source & " and  MasterType = 19")
 
             KpBackScreen1.ProgBar.Value = 90
             Application.DoEvents()
 
-            C_EQ.RunSqlQueryExecute("Update Master1 set V5=" & Target & " where v7=" & Source & " and  MasterType = 19")
+            C_EQ.RunSqlQueryExecute("Update Master1 set V5=" & Target & " where v5=" & Source & " and  MasterType = 19")
             C_EQ.RunSqlQueryExecute("Update Master1 set v11=" & Target & " where v11=" & Source & " and  MasterType = 19")
             C_EQ.RunSqlQueryExecute("Update Master1 set v13=" & Target & " where v13=" & Source & " and  MasterType = 19")
 

@@ -171,6 +171,8 @@ Public Class frmModMaster
         Dim MasCode As Long = 0
         If NewMasterType = 1 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.AccountGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             ' The second argument is the same type number held in NewMasterType. Each branch must
@@ -196,6 +198,8 @@ Public Class frmModMaster
 
         If NewMasterType = 2 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Account_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 2, 0)
@@ -212,6 +216,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 109 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Contact_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 109, 0)
@@ -228,6 +234,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 110 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ContactGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 110, 0)
@@ -249,6 +257,8 @@ Public Class frmModMaster
             CompInfo.EnterKey_GridList = False
             CompInfo.EnterKey_NotValid = False
             If NewGlobalConstant.ConfUserControl.MasterDetails.Item_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 6, 0)
@@ -266,6 +276,8 @@ Public Class frmModMaster
 
         If NewMasterType = 5 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ItemGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 5, 0)
@@ -283,6 +295,8 @@ Public Class frmModMaster
 
         If NewMasterType = 7 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Currency_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 7, 0)
@@ -300,6 +314,8 @@ Public Class frmModMaster
 
         If NewMasterType = 11 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenter_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 11, 0)
@@ -316,6 +332,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 10 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.MaterialCenterGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 10, 0)
@@ -333,6 +351,8 @@ Public Class frmModMaster
 
         If NewMasterType = 19 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 19, 0)
@@ -349,6 +369,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 121 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategory_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 121, 0)
@@ -365,6 +387,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 102 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ItemCategoryGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 102, 0)
@@ -381,6 +405,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 101 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategory_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 101, 0)
@@ -397,6 +423,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 113 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.AccountCategoryGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 113, 0)
@@ -415,6 +443,8 @@ Public Class frmModMaster
 
         If NewMasterType = 8 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Unit_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 8, 0)
@@ -448,6 +478,8 @@ Public Class frmModMaster
 
         If NewMasterType = 9 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.BillSundry_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 9, 0)
@@ -465,6 +497,8 @@ Public Class frmModMaster
 
         If NewMasterType = 13 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.SaleType_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 13, 0)
@@ -483,6 +517,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 14 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.PurchaseType_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 14, 0)
@@ -500,6 +536,8 @@ Public Class frmModMaster
 
         If NewMasterType = 25 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.TaxCategory_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 25, 0)
@@ -548,6 +586,8 @@ Public Class frmModMaster
 
         If NewMasterType = 56 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.State_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 56, 0)
@@ -569,6 +609,8 @@ Public Class frmModMaster
 
         If NewMasterType = 114 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.City_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 114, 0)
@@ -586,6 +628,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 55 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Country_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 55, 0)
@@ -603,6 +647,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 70 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Transport_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 70, 0)
@@ -622,6 +668,8 @@ Public Class frmModMaster
 
         If NewMasterType = 130 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Bin_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 130, 0)
@@ -651,6 +699,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 206 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.ProcessMaster_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 206, 0)
@@ -694,6 +744,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 210 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Worker_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 210, 0)
@@ -710,6 +762,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 209 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.WorkerGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 209, 0)
@@ -726,6 +780,8 @@ Public Class frmModMaster
         End If
         If NewMasterType = 211 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Machine_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 211, 0)
@@ -759,6 +815,8 @@ Public Class frmModMaster
 
         If NewMasterType = 201 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.TDSCategory_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 201, 0)
@@ -776,6 +834,8 @@ Public Class frmModMaster
 
         If NewMasterType = 4 Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.CostCenter_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 4, 0)
@@ -793,6 +853,8 @@ Public Class frmModMaster
         If NewMasterType = 3 Then
 
             If NewGlobalConstant.ConfUserControl.MasterDetails.ContactGroup_View = False Then
+                cmdSelect.Enabled = True
+                cmdQuit.Enabled = True
                 Exit Sub
             End If
             MasCode = GlobalConstant.C_MS.MasterName2Code(txtMasteName.TextBox1.Text, 3, 0)
@@ -831,6 +893,10 @@ Public Class frmModMaster
                     frmMsgOk.lblMsg.Text = "You have not Permission to Modify User. "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
+                    rsUserType_Modify.Close()
+                    rsUserTyp.Close()
+                    cmdSelect.Enabled = True
+                    cmdQuit.Enabled = True
                     Exit Sub
                 ElseIf rsUserType_Modify.Fields.Item("UT").Value = 2 And rsUserTyp.Fields.Item("UT").Value = 2 And rsUserTyp.Fields.Item("SuperUser").Value = 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -838,6 +904,10 @@ Public Class frmModMaster
                     frmMsgOk.lblMsg.Text = "You have not Permission to Modify User. "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
+                    rsUserType_Modify.Close()
+                    rsUserTyp.Close()
+                    cmdSelect.Enabled = True
+                    cmdQuit.Enabled = True
                     Exit Sub
                 ElseIf rsUserType_Modify.Fields.Item("UT").Value = 1 And rsUserTyp.Fields.Item("UT").Value = 1 And rsUserTyp.Fields.Item("SuperUser").Value = 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -845,6 +915,10 @@ Public Class frmModMaster
                     frmMsgOk.lblMsg.Text = "You have not Permission to Modify User. "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
+                    rsUserType_Modify.Close()
+                    rsUserTyp.Close()
+                    cmdSelect.Enabled = True
+                    cmdQuit.Enabled = True
                     Exit Sub
                 ElseIf rsUserType_Modify.Fields.Item("UT").Value = 0 And rsUserTyp.Fields.Item("UT").Value = 0 And rsUserTyp.Fields.Item("SuperUser").Value = 0 Then
                     frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -852,6 +926,10 @@ Public Class frmModMaster
                     frmMsgOk.lblMsg.Text = "You have not Permission to Modify User. "
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
+                    rsUserType_Modify.Close()
+                    rsUserTyp.Close()
+                    cmdSelect.Enabled = True
+                    cmdQuit.Enabled = True
                     Exit Sub
                 ElseIf rsUserType_Modify.Fields.Item("UT").Value = 0 And rsUserTyp.Fields.Item("UT").Value = 2 And (rsUserTyp.Fields.Item("SuperUser").Value = 0 Or rsUserTyp.Fields.Item("SuperUser").Value = -1) Then
                     ' The user editor is given the user's name, not a numeric code as the other
@@ -877,6 +955,8 @@ Public Class frmModMaster
                     frmUsers.Dispose()
                 End If
             End If
+            rsUserType_Modify.Close()
+            rsUserTyp.Close()
         End If
 
         ' Every path that opens an editor, or finds no matching branch, ends here and re-enables

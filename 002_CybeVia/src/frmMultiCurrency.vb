@@ -132,12 +132,20 @@ Public Class frmMultiCurrency
         If e.KeyCode = Keys.F9 Then
             Dim I As Integer
             ' F9 removes the current row's entry by shifting each later entry up one slot. For
-            ' example, deleting index 1 of 0..3 copies 2 into 1 and 3 into 2, and slot 3 keeps its
-            ' old value.
-            For I = KpGridW1.Grid.CurrentCell.RowIndex To UBound(udtRefresh.udtRefreshMasterMultiCurrOp) - 1
-                udtRefresh.udtRefreshMasterMultiCurrOp(I) = udtRefresh.udtRefreshMasterMultiCurrOp(I + 1)
-            Next
-            ReDim Preserve GlobalConstant.tmp_UdtAccMaster.OpnMultiCurr(udtRefresh.udtRefreshMasterMultiCurrOp.Count - 2)
+            ' example, deleting index 1 of 0..3 copies 2 into 1 and 3 into 2, and slot 3 is then
+            ' dropped.
+            If IsArray(udtRefresh.udtRefreshMasterMultiCurrOp) AndAlso KpGridW1.Grid.CurrentCell.RowIndex <= UBound(udtRefresh.udtRefreshMasterMultiCurrOp) Then
+                For I = KpGridW1.Grid.CurrentCell.RowIndex To UBound(udtRefresh.udtRefreshMasterMultiCurrOp) - 1
+                    udtRefresh.udtRefreshMasterMultiCurrOp(I) = udtRefresh.udtRefreshMasterMultiCurrOp(I + 1)
+                Next
+                ReDim Preserve udtRefresh.udtRefreshMasterMultiCurrOp(UBound(udtRefresh.udtRefreshMasterMultiCurrOp) - 1)
+                Dim tmpDelRow As Integer = KpGridW1.Grid.CurrentCell.RowIndex
+                KpGridW1.Grid.Rows.RemoveAt(tmpDelRow)
+                KpGridW1.Grid.Rows.Add()
+                For Each row As DataGridViewRow In KpGridW1.Grid.Rows
+                    row.HeaderCell.Value = String.Format("{0}", row.Index + 1)
+                Next
+            End If
             recalculate()
             KpGridW1.Focus()
         Else
@@ -236,7 +244,7 @@ Public Class frmMultiCurrency
                                 ' udtRefreshMasterOpn before the bill dialog opens. They are
                                 ' copied back into the row only if YesNoClick is 1 afterwards.
                                 udtRefresh.udtRefreshMasterOpn = udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).AccRef
-                                udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).SrNo = KpGridW1.Grid.CurrentCell.ColumnIndex
+                                udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).SrNo = KpGridW1.Grid.CurrentCell.RowIndex
                                 udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).Currency = MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Currency).Value, 7)
                                 ' D/C is stored as DC 0 for "D" and 1 for anything else, matching
                                 ' the mapping used when the grid is loaded.
@@ -245,8 +253,8 @@ Public Class frmMultiCurrency
                                     udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value
                                     udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).DC = 0
                                 Else
-                                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalCurr = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalance).Value
-                                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value
+                                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalCurr = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalance).Value * -1
+                                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value * -1
                                     udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).DC = 1
                                 End If
 
@@ -292,8 +300,10 @@ Public Class frmMultiCurrency
                                 End If
 
                                 ' After a commit, focus moves to the currency cell of the next
-                                ' row.
-                                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                                ' row, when there is one.
+                                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                                End If
                                 KpGridW1.Focus()
                                 Exit Sub
                             End If
@@ -474,7 +484,19 @@ ErrPart:
                 Else
 
                     ' Commits the row when Enter is pressed in the last column. The steps match
-                    ' those in the grid key handler, except that no zero-amount check runs here.
+                    ' those in the grid key handler, including the zero-amount check.
+                    If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OpBalance).Value) = 0 Or Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_OpBalanceRS).Value) = 0 Then
+                        YesNoClick = 0
+                        frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                        Application.DoEvents()
+                        frmMsgOk.lblTitle.Text = "Invalid Data !"
+                        frmMsgOk.lblMsg.Text = "Zero Currency Amount Not Allowed."
+                        frmMsgOk.ShowDialog(Me)
+                        frmMsgOk.Dispose()
+                        KpGridW1.Focus()
+                        recalculate()
+                        Exit Sub
+                    End If
                     If Not IsArray(udtRefresh.udtRefreshMasterMultiCurrOp) Then
                         ReDim Preserve udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex)
                     Else
@@ -483,15 +505,15 @@ ErrPart:
                         End If
                     End If
                     udtRefresh.udtRefreshMasterOpn = udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).AccRef
-                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).SrNo = KpGridW1.Grid.CurrentCell.ColumnIndex
+                    udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).SrNo = KpGridW1.Grid.CurrentCell.RowIndex
                     udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).Currency = MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Currency).Value, 7)
                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_DC).Value = "D" Then
                         udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalCurr = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalance).Value
                         udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value
                         udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).DC = 0
                     Else
-                        udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalCurr = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalance).Value
-                        udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value
+                        udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalCurr = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalance).Value * -1
+                        udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).OpBalRs = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_OpBalanceRS).Value * -1
                         udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).DC = 1
                     End If
 
@@ -519,6 +541,7 @@ ErrPart:
 
                         YesNoClick = 0
                         frmAccOpnRefBillByBill4.MasterAccountSaleman = MasterAccountSaleman
+                        frmAccOpnRefBillByBill4.MasterCode = ModMasterCode
                         frmAccOpnRefBillByBill4.ShowDialog(Me)
                         frmAccOpnRefBillByBill4.Dispose()
                         ' On this path the references are copied back whether or not YesNoClick
@@ -526,7 +549,9 @@ ErrPart:
                         udtRefresh.udtRefreshMasterMultiCurrOp(KpGridW1.Grid.CurrentCell.RowIndex).AccRef = udtRefresh.udtRefreshMasterOpn
                     End If
 
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    End If
                     KpGridW1.Focus()
                     recalculate()
                 End If

@@ -350,6 +350,8 @@ Public Class frmOpenComp
         Try
             sqlreaders0 = cmdsql1.ExecuteReader
         Catch Ex As Exception
+            SqlDBCon0.Close()
+            SqlDBCon2.Close()
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Invalid !"
@@ -365,6 +367,7 @@ Public Class frmOpenComp
         Dim jk As Integer = 0
         Dim sd As Integer = 0
 
+        Try
         While sqlreaders0.Read
             If (SqlDBCon1.State = ConnectionState.Open) Then
                 SqlDBCon1.Close()
@@ -442,7 +445,7 @@ Public Class frmOpenComp
 
                 ' size is counted in 8 KB pages, so pages * 8 / 1024 gives MB; 12800 pages is 100
                 ' MB. Every file whose logical name starts with the database name is summed.
-                SQLdata1 = "SELECT ROUND(SUM(size) * 8 / 1024, 1) Size_MBs FROM sys.master_files where name like @dbName + '%'"
+                SQLdata1 = "SELECT CAST(ROUND(SUM(size) * 8 / 1024.0, 1) AS DECIMAL(18,1)) Size_MBs FROM sys.master_files where name like @dbName + '%'"
                 Dim cmdsql4 As SqlCommand = New SqlCommand(SQLdata1, SqlDBCon3)
                 cmdsql4.Parameters.AddWithValue("@dbName", sqlreaders0(0).ToString)
                 Dim sqlreaders7 As SqlDataReader
@@ -468,6 +471,7 @@ Public Class frmOpenComp
             End While
             SqlDBCon1.Close()
         End While
+        Finally
         SqlDBCon0.Close()
 
         If (SqlDBCon0.State = ConnectionState.Open) Then
@@ -482,6 +486,7 @@ Public Class frmOpenComp
         If (SqlDBCon3.State = ConnectionState.Open) Then
             SqlDBCon3.Close()
         End If
+        End Try
 
         ' An empty list means no readable company database was found, and the form closes after
         ' the message.
@@ -581,6 +586,8 @@ Public Class frmOpenComp
         e.Graphics.FillRectangle(Brushes.SteelBlue, e.Bounds)
         Dim font As New Font("Arial", 10, FontStyle.Bold)
         e.Graphics.DrawString(e.Header.Text, font, Brushes.White, e.Bounds, sf)
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
 
@@ -786,6 +793,7 @@ lbl_err:
         Dim regKey As RegistryKey
         regKey = Registry.CurrentUser.CreateSubKey("CybeVia")
         regKey.SetValue("EnableFinancialYear", EnableFinacialYear.Checked)
+        regKey.Close()
 
         '==================SQL Process=========================
         If CompInfo.KP_Model = vbNullString Or CompInfo.KP_Model = "Acc_Model" Then
@@ -803,6 +811,7 @@ lbl_err:
         Dim regKey As RegistryKey
         regKey = Registry.CurrentUser.CreateSubKey("CybeVia")
         regKey.SetValue("EnableDataSize", EnableDataSize.Checked)
+        regKey.Close()
 
         If CompInfo.KP_Model = vbNullString Or CompInfo.KP_Model = "Acc_Model" Then
             LoadAccessCompany()

@@ -39,7 +39,7 @@ Public Class frmOpenInforSOPOSQPQ
         End If
 
         ' Save Record
-        If (e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2) Then
+        If ((e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2)) And cmdSaveTab4.Enabled = True Then
             Call cmdSave_Click(sender, e)
         End If
 
@@ -689,7 +689,7 @@ Public Class frmOpenInforSOPOSQPQ
             txtRefNo.Focus()
 
 
-        ElseIf Val(txtQty.TextBox1.Text) = 0 Then
+        ElseIf Val(txtQty.TextBox1.Text) <= 0 Then
 
             ' msg
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo

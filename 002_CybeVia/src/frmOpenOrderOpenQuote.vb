@@ -79,6 +79,8 @@ Public Class frmOpenOrderOpenQuote
         txtPriceUnitApplied.ListBox1.Text = "Main Qty"
         txtPriceUnitApplied.TextBox1.Text = "Main Qty"
 
+        txtQtyValue.TextBox1.Text = "0.00"
+
 
         ' The quantity row appears only when the setting for this voucher type is enabled.
         ' Otherwise the type stays hidden at "Fixed".
@@ -107,8 +109,10 @@ Public Class frmOpenOrderOpenQuote
         If txtQtyType.TextBox1.Text = "Variable" Then
 
             txtQtyAppliedOn.Visible = True
-            txtQtyValue.Visible = True
-            txtQtyUnitApplied.Visible = True
+            If txtQtyAppliedOn.TextBox1.Text <> "No limit till due date" Then
+                txtQtyValue.Visible = True
+                txtQtyUnitApplied.Visible = True
+            End If
 
         End If
 
@@ -294,7 +298,7 @@ ERR1:
         If txtQtyAppliedOn.TextBox1.Text = "No limit till due date" And txtQtyAppliedOn.Visible = True Then
             txtQtyValue.Visible = False
             txtQtyUnitApplied.Visible = False
-        Else
+        ElseIf txtQtyAppliedOn.Visible = True Then
             txtQtyValue.Visible = True
             txtQtyUnitApplied.Visible = True
         End If

@@ -23,11 +23,19 @@ Public Class frmPackingGrossWeight
 
         ' The stored value is a list position, not a unit name, so the items must be added first
         ' and in this order. With Alt off and Sub on, "Sub" sits at index 1.
-        txtPackMaterialUnit.ListBox1.SelectedIndex = ConfVoucherSeries.udtPackGrossWeightDet.PackMaterialUnit
+        If ConfVoucherSeries.udtPackGrossWeightDet.PackMaterialUnit < txtPackMaterialUnit.ListBox1.Items.Count Then
+            txtPackMaterialUnit.ListBox1.SelectedIndex = ConfVoucherSeries.udtPackGrossWeightDet.PackMaterialUnit
+        Else
+            txtPackMaterialUnit.ListBox1.SelectedIndex = 0
+        End If
         ' Show the selected entry in the text box.
         txtPackMaterialUnit.TextBox1.Text = txtPackMaterialUnit.ListBox1.Text
 
-        txtPackQtyUnit.ListBox1.SelectedIndex = ConfVoucherSeries.udtPackGrossWeightDet.PackQtyUnit
+        If ConfVoucherSeries.udtPackGrossWeightDet.PackQtyUnit < txtPackQtyUnit.ListBox1.Items.Count Then
+            txtPackQtyUnit.ListBox1.SelectedIndex = ConfVoucherSeries.udtPackGrossWeightDet.PackQtyUnit
+        Else
+            txtPackQtyUnit.ListBox1.SelectedIndex = 0
+        End If
         txtPackQtyUnit.TextBox1.Text = txtPackQtyUnit.ListBox1.Text
 
         txtGrossOperator.ListBox1.SelectedIndex = ConfVoucherSeries.udtPackGrossWeightDet.GrossOperator

@@ -68,7 +68,9 @@ Partial Public Class frmPackingItems
         If ColNumber = GrdTag_Amount Then
             ' This is the reverse step: the price is derived from the amount. For example, Amount
             ' 150 with MainQty 4 gives MainPrice 37.50.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) <> 0 Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            End If
         End If
         If ColNumber = GrdTag_MainQty Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
@@ -87,11 +89,12 @@ Partial Public Class frmPackingItems
         ' example, list price 200 with 10% discount gives 180. A 5% markup then gives 189, and
         ' with MainQty 3 GrdAmount is 567.
         If ColNumber = GrdTag_Discount Then
-            ' Val returns 0 for blank or non-numeric text, so an empty discount skips this step.
-            ' In that case GrdPrice is not reset from ListPriceMU, and the markup applies to
-            ' whatever GrdPrice already holds.
+            ' Val returns 0 for blank or non-numeric text, so an empty discount skips the discount.
+            ' In that case GrdPrice is reset to ListPriceMU, and the markup applies to that.
             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount).Value) > 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value - CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount).Value / 100)), 2)
+            Else
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value
             End If
             ' The markup applies to the price after discount, not to the list price.
             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup).Value) > 0 Then
@@ -103,6 +106,8 @@ Partial Public Class frmPackingItems
         If ColNumber = GrdTag_Markup Then
             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount).Value) > 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value - CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Discount).Value / 100)), 2)
+            Else
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value
             End If
             If Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup).Value) > 0 Then
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value + CDbl(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value * (KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Markup).Value / 100)), 2)
@@ -171,10 +176,10 @@ Partial Public Class frmPackingItems
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
 
-            ' VB evaluates And before Or, so this reads as (next visible cell found And current
-            ' column is not 75) Or next column is past 75. From column 75 itself, Enter goes to
+            ' This reads as next visible cell found And (current column is not 75 Or next
+            ' column is past 75). From column 75 itself, Enter goes to
             ' the next row.
-            If (Not KpGridW1.Grid.CurrentCell.ColumnIndex = l_GRCol_Current) And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or l_GRCol_Current > 75 Then
+            If (Not KpGridW1.Grid.CurrentCell.ColumnIndex = l_GRCol_Current) And (Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or l_GRCol_Current > 75) Then
                 ' After Exit For, l_GRCol holds the same column as l_GRCol_Current.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(l_GRCol)
                 KpGridW1.Focus()

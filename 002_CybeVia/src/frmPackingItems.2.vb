@@ -1,6 +1,8 @@
 Partial Public Class frmPackingItems
     Inherits System.Windows.Forms.Form
 
+    Private bundleSaveFailed As Boolean
+
 
 
 
@@ -35,6 +37,7 @@ Partial Public Class frmPackingItems
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         ' The routine uses MCSrno, not its argument, for both the delete and the insert.
         Call InsertGridBinChanges(MCSrno) 'Saving data present on Grid for Modify Case
+        If bundleSaveFailed Then Exit Sub
 
         ' The bundle quantity and amount come from the footer labels' text, so they are whatever
         ' RecalculateGrid last put there.
@@ -54,8 +57,9 @@ Partial Public Class frmPackingItems
     ''' values, so saving twice replaces rather than doubles the rows.
     ''' </summary>
     Private Sub InsertGridBinChanges(ByVal GridRowIndex As Int32)
-        ' Any error ends the routine without a message. Statements already run stay in effect, and
-        ' the caller still passes the totals back.
+        ' Any error ends the routine with a message and sets bundleSaveFailed. Statements already
+        ' run stay in effect, and the caller keeps the form open so the save can be repeated.
+        bundleSaveFailed = False
         On Error GoTo ErrFillGridRow
         Dim tmpRs As ADODB.Recordset
 
@@ -89,7 +93,8 @@ Partial Public Class frmPackingItems
         Next
         Exit Sub
 ErrFillGridRow:
-
+        bundleSaveFailed = True
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation)
         Exit Sub
 
     End Sub

@@ -575,7 +575,7 @@ NextFor2:
                         ' With a positive sub price, the amount and main price come from the sub
                         ' quantity. For example, tmpSubQty 24 at tmpSubPrice 2.50 over MainQty 2
                         ' gives 60.00 and a MainPrice of 30.00.
-                        If tmpSubPrice > 0 Then
+                        If tmpSubPrice > 0 And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) <> 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(tmpSubQty * tmpSubPrice, 2)
 
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainPrice).Value = KPCurrencyFormat((tmpSubQty * tmpSubPrice) / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
@@ -591,7 +591,7 @@ NextFor2:
 
                         ' ListPriceMU gets the same per-main-unit figure, 30.00 in the example
                         ' above. With a sub price of 0 or less it is left unchanged.
-                        If tmpSubPrice > 0 Then
+                        If tmpSubPrice > 0 And Val(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value) <> 0 Then
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat((tmpSubQty * tmpSubPrice) / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
 
                             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat((tmpSubQty * tmpSubPrice) / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)

@@ -83,9 +83,9 @@ Partial Public Class frmPackingParameter
             End If
             RecalculateGrid()
             ConfigSettingParameterPriceList(KpGridW1.Grid.CurrentRow.Index, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param1).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param2).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param3).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param4).Value, KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Param5).Value, PartyCode, ItemCode, Dated, KpGridW1.Grid.CurrentCell.ColumnIndex)
-            ' And binds tighter than Or, so this reads (column changed And column <> 85) Or next
-            ' column > 85; when it is false the cursor leaves this row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
+            ' This reads column changed And (column <> 85 Or next column > 85); when it is false
+            ' the cursor leaves this row.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85) Then
                 ' v is read here, so the loop above must leave it on the found column through Exit
                 ' For, not run past the end.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(v) : KpGridW1.Focus()
@@ -174,7 +174,7 @@ Partial Public Class frmPackingParameter
             Next
             KpGridW1.Grid.CurrentCell.Value = txtLotNarration.TextBox1.Text
             SetBCNInfo(KpGridW1.Grid.CurrentRow.Index, txtLotNarration.TextBox1.Text)
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> tmpColIndex And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or tmpColIndex > 85) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(v) : KpGridW1.Focus()
             Else
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then

@@ -32,9 +32,9 @@ Partial Public Class frmPackingParameter
         If FlagPriceFinded = False Then
             JmbSp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             Jmbk = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & SqlEscapePriceParameter(Par1) & "'  and Parameter2 = '" & SqlEscapePriceParameter(Par2) & "'  and Parameter3 = '" & SqlEscapePriceParameter(Par3) & "'  and Parameter4 = '" & SqlEscapePriceParameter(Par4) & "'  and Parameter5 = '" & SqlEscapePriceParameter(Par5) & "' "
-            ' Only the first returned row is read, and the query sets no order among several rows
-            ' dated on or before the voucher date.
-            Rs_nker = C_EQ.RunSqlQueryReturn(Jmbk, 0)
+            ' Only the first returned row is read, so rows dated on or before the voucher date
+            ' are ordered latest first.
+            Rs_nker = C_EQ.RunSqlQueryReturn(Jmbk & " order by Dated desc", 0)
             If Rs_nker.RecordCount > 0 Then
                 FlagPriceFinded = True
                 ' One stored SalePrice feeds all three sale price columns and the list price,
@@ -75,7 +75,7 @@ Partial Public Class frmPackingParameter
             If ParaColIndex = GrdTag_Param5 Then
                 Rs_nker = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter5 = '" & SqlEscapePriceParameter(Par5) & "' ", 0)
             End If
-            If Rs_nker.RecordCount > 0 Then
+            If Rs_nker.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Rs_nker.RecordCount > 0 Then
                 FlagPriceFinded = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(Rs_nker.Fields("SalePrice").Value)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(Rs_nker.Fields("SalePrice").Value)
@@ -86,7 +86,8 @@ Partial Public Class frmPackingParameter
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(Rs_nker.Fields("CompMarkup").Value, ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
             ' Closed whether or not a price was found, before the group lookups run.
-            Rs_nker.Close() : Rs_nker = Nothing
+            If Rs_nker.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs_nker.Close()
+            Rs_nker = Nothing
         End If
         '
         If FlagPriceFinded = False Then
@@ -94,7 +95,7 @@ Partial Public Class frmPackingParameter
             ' Keyed by the party's group from MasterCode2ParGrpCode instead of the party code, so
             ' a group-wide price list applies when the party has none of its own.
             JmbSp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
-            Fthiry = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & SqlEscapePriceParameter(Par1) & "'  and Parameter2 = '" & SqlEscapePriceParameter(Par2) & "'  and Parameter3 = '" & SqlEscapePriceParameter(Par3) & "'  and Parameter4 = '" & SqlEscapePriceParameter(Par4) & "'  and Parameter5 = '" & SqlEscapePriceParameter(Par5) & "' "
+            Fthiry = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & SqlEscapePriceParameter(Par1) & "'  and Parameter2 = '" & SqlEscapePriceParameter(Par2) & "'  and Parameter3 = '" & SqlEscapePriceParameter(Par3) & "'  and Parameter4 = '" & SqlEscapePriceParameter(Par4) & "'  and Parameter5 = '" & SqlEscapePriceParameter(Par5) & "' "
             Rs_nker = C_EQ.RunSqlQueryReturn(Fthiry, 0)
             If Rs_nker.RecordCount > 0 Then
                 FlagPriceFinded = True
@@ -130,7 +131,7 @@ Partial Public Class frmPackingParameter
             If ParaColIndex = GrdTag_Param5 Then
                 Rs_nker = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter5 = '" & SqlEscapePriceParameter(Par5) & "' ", 0)
             End If
-            If Rs_nker.RecordCount > 0 Then
+            If Rs_nker.State <> ADODB.ObjectStateEnum.adStateClosed AndAlso Rs_nker.RecordCount > 0 Then
                 FlagPriceFinded = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(Rs_nker.Fields("SalePrice").Value)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(Rs_nker.Fields("SalePrice").Value)
@@ -140,7 +141,8 @@ Partial Public Class frmPackingParameter
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Discount).Value = KPQuantityFormat(Rs_nker.Fields("CompDiscount").Value, ConfInventoryVij.ItemDiscountPriceDecimal)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Markup).Value = KPQuantityFormat(Rs_nker.Fields("CompMarkup").Value, ConfInventoryVij.ItemDiscountPriceDecimal)
             End If
-            Rs_nker.Close() : Rs_nker = Nothing
+            If Rs_nker.State <> ADODB.ObjectStateEnum.adStateClosed Then Rs_nker.Close()
+            Rs_nker = Nothing
         End If
         '
         'First Check for all Parameter Price List are Matching End

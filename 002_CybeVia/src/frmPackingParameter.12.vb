@@ -41,9 +41,9 @@ Partial Public Class frmPackingParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ' Image.FromFile keeps the file open for as long as the image is held by
-                        ' ItemImage.
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ' ShowImageFile shows a copy of the picture, so the file is not kept open
+                        ' while ItemImage holds it.
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -53,7 +53,7 @@ Partial Public Class frmPackingParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -61,13 +61,22 @@ Partial Public Class frmPackingParameter
             End If
         End If
     End Sub
+    ' Shows a copy of the picture in the file, so the file is not kept open, and disposes the
+    ' picture it replaces.
+    Private Sub ShowImageFile(ByVal path As String)
+        Dim oldImage As Image = ItemImage.Image
+        Using img As Image = Image.FromFile(path)
+            ItemImage.Image = New Bitmap(img)
+        End Using
+        If oldImage IsNot Nothing Then oldImage.Dispose()
+    End Sub
     Private Sub ItemImage_MouseClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles ItemImage.MouseClick
         ' Only a right-click opens the file picker. Focus goes back to the grid after any click.
         If e.Button = Windows.Forms.MouseButtons.Right Then
             ItemImage.Focus()
             Dim fDialog As New OpenFileDialog()
             fDialog.Title = "Choose a Profile Photo"
-            fDialog.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            fDialog.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             fDialog.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             fDialog.FilterIndex = 2
             fDialog.RestoreDirectory = True
@@ -87,17 +96,17 @@ Partial Public Class frmPackingParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
                 End If
             Else
-                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "" Then
+                If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value = "" Then
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -164,7 +173,7 @@ Partial Public Class frmPackingParameter
         sqlStr &= " and para3='" & Replace(Param(2), "'", "''") & "' "
         sqlStr &= " and para4='" & Replace(Param(3), "'", "''") & "' "
         sqlStr &= " and para5='" & Replace(Param(4), "'", "''") & "' "
-        sqlStr &= " order by dated,vchcode  desc,srno  desc"
+        sqlStr &= " order by dated desc,vchcode  desc,srno  desc"
         RsParameterLastMRP = C_EQ.RunSqlQueryReturn(sqlStr, 1)
         If RsParameterLastMRP.RecordCount > 0 Then
             If ConfInventoryVij.udtInvParameterDet.MaintainSalesPrice = True Then
@@ -198,7 +207,7 @@ Partial Public Class frmPackingParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try
@@ -208,7 +217,7 @@ Partial Public Class frmPackingParameter
                     ItemImage.Image = My.Resources.Itm_Image
                 Else
                     Try
-                        ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
+                        ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN_Manual).Value & ".jpg")
                     Catch ex As Exception
                         ItemImage.Image = My.Resources.Itm_Image
                     End Try

@@ -19,8 +19,8 @@ Partial Public Class frmPackingParameter
 
         ConfigMisc3 = LoadConfigMiscInfo3(7)
 
-        txtDate.TextDateBefore = New Date(CInt(Now.ToString("2021")), CInt("04"), CInt("01"))
-        txtDate.TextDateEnd = New Date(CInt(Now.ToString("2021")), CInt("04"), CInt("01"))
+        txtDate.TextDateBefore = New Date(CInt(Now.ToString("yyyy")), CInt("04"), CInt("01"))
+        txtDate.TextDateEnd = New Date(CInt(Now.ToString("yyyy")), CInt("04"), CInt("01"))
 
         lblAmount.Visible = False
         lblGrdAmt.Visible = False

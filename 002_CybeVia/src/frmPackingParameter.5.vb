@@ -83,7 +83,9 @@ Partial Public Class frmPackingParameter
                 KpGridW1.Focus()
             Else
                 ' On a new row, start at the manual column when it is shown, otherwise at Param1.
-                If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
+                If KpGridW1.Grid.CurrentRow.Index + 1 >= KpGridW1.Grid.RowCount Then
+                    ' The last row has no row below it, so the cursor stays where it is.
+                ElseIf KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_BCN_Manual)
                 Else
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)

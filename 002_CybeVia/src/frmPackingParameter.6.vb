@@ -219,10 +219,19 @@ Partial Public Class frmPackingParameter
         ' A typed amount drives the price, the reverse of every other block, which drives the
         ' amount from the price.
         If ColNumber = GrdTag_GrdAmount Then
-            ' Derives the price back from the typed amount by dividing by MainQty, whatever
-            ' ListPriceAppliedOn says. For example, 250 over MainQty 4 gives 62.50. Amount is not
+            ' Derives the price back from the typed amount by dividing by the quantity that
+            ' ListPriceAppliedOn charges on, MainQty by default. For example, 250 over MainQty 4
+            ' gives 62.50. A zero quantity leaves the price as it is. Amount is not
             ' recalculated in this block.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            Dim chargedQty As Object = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
+            If ListPriceAppliedOn = 1 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
+            ElseIf ListPriceAppliedOn = 2 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value
+            End If
+            If Val(chargedQty) <> 0 Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / chargedQty, 2)
+            End If
         End If
 
 

@@ -297,6 +297,8 @@ Partial Public Class frmPackingParameter
                 ' where it is.
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = Ccolindex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Then
                     Exit Sub
+                ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
                 Else
                     ' The next row starts at column 0 while the manual barcode column is shown,
                     ' otherwise at column 1.

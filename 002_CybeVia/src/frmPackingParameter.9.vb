@@ -185,11 +185,11 @@ Partial Public Class frmPackingParameter
                 End If
                 RecalculateGrid()
 
-                ' VB evaluates And before Or, so this reads (current column is not SpaceCheck and
-                ' not 85) or SpaceCheck > 85; when true, the cursor moves to the next visible
-                ' column found above.
-                If KpGridW1.Grid.CurrentCell.ColumnIndex <> SpaceCheck And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or SpaceCheck > 85 Then
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColIdx)
+                ' This reads current column is not SpaceCheck and (current column is not 85 or
+                ' SpaceCheck > 85); when true, the cursor moves to the next visible column found
+                ' above.
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> SpaceCheck And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 85 Or SpaceCheck > 85) Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(SpaceCheck)
                     KpGridW1.Focus()
                 Else
                     ' On the last row, Enter moves focus to Save; otherwise the next row opens at

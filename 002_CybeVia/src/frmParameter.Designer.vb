@@ -36,6 +36,7 @@ Partial Class frmParameter
         Me.RBImage3 = New System.Windows.Forms.RadioButton()
         Me.RBImage2 = New System.Windows.Forms.RadioButton()
         Me.RBImage1 = New System.Windows.Forms.RadioButton()
+        Dim pnlImage As New System.Windows.Forms.Panel()
         Me.Label23 = New System.Windows.Forms.Label()
         Me.Button2 = New System.Windows.Forms.Button()
         Me.txtImagePath = New CybeVia.KPTextBox()
@@ -330,7 +331,7 @@ Partial Class frmParameter
         'RBImage5
         '
         Me.RBImage5.AutoSize = True
-        Me.RBImage5.Location = New System.Drawing.Point(564, 250)
+        Me.RBImage5.Location = New System.Drawing.Point(0, 107)
         Me.RBImage5.Name = "RBImage5"
         Me.RBImage5.Size = New System.Drawing.Size(54, 17)
         Me.RBImage5.TabIndex = 31
@@ -341,7 +342,7 @@ Partial Class frmParameter
         'RBImage4
         '
         Me.RBImage4.AutoSize = True
-        Me.RBImage4.Location = New System.Drawing.Point(564, 224)
+        Me.RBImage4.Location = New System.Drawing.Point(0, 81)
         Me.RBImage4.Name = "RBImage4"
         Me.RBImage4.Size = New System.Drawing.Size(54, 17)
         Me.RBImage4.TabIndex = 25
@@ -352,7 +353,7 @@ Partial Class frmParameter
         'RBImage3
         '
         Me.RBImage3.AutoSize = True
-        Me.RBImage3.Location = New System.Drawing.Point(564, 196)
+        Me.RBImage3.Location = New System.Drawing.Point(0, 53)
         Me.RBImage3.Name = "RBImage3"
         Me.RBImage3.Size = New System.Drawing.Size(54, 17)
         Me.RBImage3.TabIndex = 19
@@ -363,7 +364,7 @@ Partial Class frmParameter
         'RBImage2
         '
         Me.RBImage2.AutoSize = True
-        Me.RBImage2.Location = New System.Drawing.Point(564, 170)
+        Me.RBImage2.Location = New System.Drawing.Point(0, 27)
         Me.RBImage2.Name = "RBImage2"
         Me.RBImage2.Size = New System.Drawing.Size(54, 17)
         Me.RBImage2.TabIndex = 13
@@ -374,7 +375,7 @@ Partial Class frmParameter
         'RBImage1
         '
         Me.RBImage1.AutoSize = True
-        Me.RBImage1.Location = New System.Drawing.Point(564, 143)
+        Me.RBImage1.Location = New System.Drawing.Point(0, 0)
         Me.RBImage1.Name = "RBImage1"
         Me.RBImage1.Size = New System.Drawing.Size(54, 17)
         Me.RBImage1.TabIndex = 7
@@ -847,11 +848,15 @@ Partial Class frmParameter
         Me.Controls.Add(Me.txtEnableImage)
         Me.Controls.Add(Me.Label23)
         Me.Controls.Add(Me.Button2)
-        Me.Controls.Add(Me.RBImage5)
-        Me.Controls.Add(Me.RBImage4)
-        Me.Controls.Add(Me.RBImage3)
-        Me.Controls.Add(Me.RBImage2)
-        Me.Controls.Add(Me.RBImage1)
+        pnlImage.Location = New System.Drawing.Point(564, 143)
+        pnlImage.Size = New System.Drawing.Size(54, 124)
+        pnlImage.TabIndex = 7
+        pnlImage.Controls.Add(Me.RBImage5)
+        pnlImage.Controls.Add(Me.RBImage4)
+        pnlImage.Controls.Add(Me.RBImage3)
+        pnlImage.Controls.Add(Me.RBImage2)
+        pnlImage.Controls.Add(Me.RBImage1)
+        Me.Controls.Add(pnlImage)
         Me.Controls.Add(Me.Label14)
         Me.Controls.Add(Me.Label13)
         Me.Controls.Add(Me.RBP5)

@@ -30,6 +30,9 @@ Partial Class frmParameterColumnConfig
             Call cmdSave_Click(sender, e)
 
         ElseIf (e.KeyCode = Keys.S And e.Control) Or (e.KeyCode = Keys.S And e.Alt) Then
+            If cmdSave.Enabled = False Then
+                Exit Sub
+            End If
             Call cmdSave_Click(sender, e)
         End If
     End Sub
@@ -87,7 +90,7 @@ Partial Class frmParameterColumnConfig
 
         End If
 
-        If txtPara5Predine1.ListBox1.Items.Count > 0 Then
+        If KpListDefault1.ListBox1.Items.Count > 0 Then
             KpListDefault1.ListBox1.SelectedIndex = 0
             KpListDefault1.TextBox1.Text = KpListDefault1.ListBox1.Text
         End If

@@ -220,6 +220,7 @@ Partial Public Class frmParameterColumnConfig
 
         ' With no saved rows the loop is skipped. Every column stays at 150, and the grid width,
         ' header height and their two text boxes keep whatever they held before this call.
+        Try
         If RecX.RecordCount > 0 Then
             While RecX.EOF = False
 
@@ -260,6 +261,9 @@ Partial Public Class frmParameterColumnConfig
                 RecX.MoveNext()
             End While
         End If
+        Finally
+            If RecX.State = ADODB.ObjectStateEnum.adStateOpen Then RecX.Close()
+        End Try
 
 
         ' Every optional column is hidden first and then turned on only by its own option, so a

@@ -19,7 +19,7 @@ Public Class frmParameterPreDefine
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
 
-        If txtParameter.TextBox1.Text = "" Then
+        If txtParameter.TextBox1.Text.Trim() = "" Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid "
@@ -29,6 +29,17 @@ Public Class frmParameterPreDefine
 
             txtParameter.Focus()
             txtParameter.TextBox1.Text = " "
+            Exit Sub
+        End If
+
+        If C_MS.MasterParaName2Code(txtParameter.TextBox1.Text.Replace("'", "''"), ParameterSrno, 0, ParaMasterGrpCode) > 0 And ParaMasterCode <> C_MS.MasterParaName2Code(txtParameter.TextBox1.Text.Replace("'", "''"), ParameterSrno, 0, ParaMasterGrpCode) Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "Master Name Already Exists."
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            txtParameter.Focus()
             Exit Sub
         End If
 
@@ -52,11 +63,11 @@ Public Class frmParameterPreDefine
         If ParaMasterGrpCode = -1 Then
             ' These inserts list no columns, so value order must match the table. The temporary
             ' table carries FormID as its first column and the main table does not.
-            rs = C_EQ.RunTmpSqlQueryExecute("Insert into  PreDefineParameter VALUES ('" & FormID.Replace("'", "''") & "' ," & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1)
-            rs = C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1, 0, "")
+            rs = C_EQ.RunTmpSqlQueryExecute("Insert into  PreDefineParameter VALUES ('" & FormID.Replace("'", "''") & "' ," & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & NumericLiteral(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1)
+            rs = C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & NumericLiteral(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1, 0, "")
         Else
-            rs = C_EQ.RunTmpSqlQueryExecute("Insert into  PreDefineParameter VALUES ('" & FormID.Replace("'", "''") & "' ," & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1)
-            rs = C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1, 0, "")
+            rs = C_EQ.RunTmpSqlQueryExecute("Insert into  PreDefineParameter VALUES ('" & FormID.Replace("'", "''") & "' ," & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & NumericLiteral(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1)
+            rs = C_EQ.RunSqlQueryExecute("Insert into  PreDefineParameter VALUES (" & ParaMasterCode & "," & ParameterSrno & "," & ParaMasterGrpCode & ",'" & Me.txtParameter.TextBox1.Text.Replace("'", "''") & "','" & Me.txtAlias.TextBox1.Text.Replace("'", "''") & "'," & MasterYesNo2TrueFalse(Me.txtSpcAltUnit.TextBox1.Text) & " ," & NumericLiteral(Me.txtConFactor.TextBox1.Text) & "," & MasterYesNo2TrueFalse(Me.txtSpcSubUnit.TextBox1.Text) & "," & NumericLiteral(Me.txtSubConFac.TextBox1.Text) & ",'" & Me.txtHSNNo.TextBox1.Text.Replace("'", "''") & "')", 1, 0, "")
         End If
         ' The saved name is left in both globals for the caller to read once the dialog has
         ' closed.

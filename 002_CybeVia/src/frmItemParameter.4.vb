@@ -179,7 +179,7 @@ GenNextNO:
             If KpGridW1.Grid.Columns(GrdTag_Batch).Visible = True Then KpGridW1.Grid.Rows(RowIndex).Cells(GrdTag_BCNBatch_AutoNo).Value = AutoNumber
 
         End If
-' Scans filled rows from the top. A value repeated in a later row, or one already stored in
+' Scans filled rows from the top. A value of RowIndex repeated in another row, or one already stored in
 ' ItemParameterDetails, sends control back to generate a new number for RowIndex, and the whole
 ' scan runs again.
 DupliCheck:
@@ -194,7 +194,7 @@ DupliCheck:
                 For I2 = I1 + 1 To KpGridW1.Grid.Rows.Count - 1
                     If KpGridW1.Grid.Rows(I2).Cells(GrdTag_BCN).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(I2).Cells(GrdTag_BCN).Value = KpGridW1.Grid.Rows(I1).Cells(GrdTag_BCN).Value Then
-                        GoTo GenNextNO
+                        If I1 = RowIndex OrElse I2 = RowIndex Then GoTo GenNextNO
 
                     End If
                 Next I2
@@ -213,7 +213,7 @@ DupliCheck:
                 For I2 = I1 + 1 To KpGridW1.Grid.Rows.Count - 1
                     If KpGridW1.Grid.Rows(I2).Cells(GrdTag_Batch).Value = Nothing Then Exit For
                     If KpGridW1.Grid.Rows(I2).Cells(GrdTag_Batch).Value = KpGridW1.Grid.Rows(I1).Cells(GrdTag_Batch).Value Then
-                        GoTo GenNextNO
+                        If I1 = RowIndex OrElse I2 = RowIndex Then GoTo GenNextNO
                     End If
                 Next I2
 

@@ -107,6 +107,7 @@ Partial Public Class frmItemPurchaseParameter2
             End If
             RSColumnConfig.MoveNext()
         End While
+        RSColumnConfig.Close()
         ' The font is built only after the loop, so the size and style rows may come in either
         ' order.
         If Font_Type = "BOLD" Then

@@ -41,7 +41,7 @@ Partial Public Class frmItemPurchaseParameter2
                     & " and Parameter4 = '" & SqlPar4 & "' " _
                     & " and Parameter5 = '" & SqlPar5 & "' "
             ' Only settings dated on or before the voucher date qualify. The price fields are read
-            ' from whichever row the recordset is positioned on first.
+            ' from the first row, the latest-dated setting.
             rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
                     & " where Dated <= " & C_MS.getLongDate(VchDated) _
                     & " and ItemCode = " & Master_Code _
@@ -51,7 +51,7 @@ Partial Public Class frmItemPurchaseParameter2
                     & " and Parameter2 = '" & SqlPar2 & "' " _
                     & " and Parameter3 = '" & SqlPar3 & "' " _
                     & " and Parameter4 = '" & SqlPar4 & "' " _
-                    & " and Parameter5 = '" & SqlPar5 & "' ")
+                    & " and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             If rsTemp11.RecordCount > 0 Then
                 Row_Selected = True
                 ' All three sale prices and the list price get the same SalePrice value. They are
@@ -92,7 +92,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyCode = " & LastParty _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 5 and Parameter1 = '" & SqlPar1 & "'  ")
+                        & " and Type = 5 and Parameter1 = '" & SqlPar1 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param2 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -100,7 +100,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyCode = " & LastParty _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 5 and Parameter2 = '" & SqlPar2 & "'  ")
+                        & " and Type = 5 and Parameter2 = '" & SqlPar2 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param3 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -108,7 +108,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyCode = " & LastParty _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 5 and Parameter3 = '" & SqlPar3 & "'  ")
+                        & " and Type = 5 and Parameter3 = '" & SqlPar3 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param4 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -116,7 +116,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyCode = " & LastParty _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 5 and Parameter4 = '" & SqlPar4 & "'  ")
+                        & " and Type = 5 and Parameter4 = '" & SqlPar4 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param5 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -124,7 +124,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyCode = " & LastParty _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 5 and Parameter5 = '" & SqlPar5 & "' ")
+                        & " and Type = 5 and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             End If
             If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
                 Row_Selected = True
@@ -162,7 +162,7 @@ Partial Public Class frmItemPurchaseParameter2
                      & " and Parameter2 = '" & SqlPar2 & "' " _
                      & " and Parameter3 = '" & SqlPar3 & "' " _
                      & " and Parameter4 = '" & SqlPar4 & "' " _
-                     & " and Parameter5 = '" & SqlPar5 & "' ")
+                     & " and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             If rsTemp11.RecordCount > 0 Then
                 Row_Selected = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -196,7 +196,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 6 and Parameter1 = '" & SqlPar1 & "'  ")
+                        & " and Type = 6 and Parameter1 = '" & SqlPar1 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param2 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -204,7 +204,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 6 and Parameter2 = '" & SqlPar2 & "'  ")
+                        & " and Type = 6 and Parameter2 = '" & SqlPar2 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param3 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -212,7 +212,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 6 and Parameter3 = '" & SqlPar3 & "'  ")
+                        & " and Type = 6 and Parameter3 = '" & SqlPar3 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param4 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -220,7 +220,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 6 and Parameter4 = '" & SqlPar4 & "'  ")
+                        & " and Type = 6 and Parameter4 = '" & SqlPar4 & "' ORDER BY Dated DESC ")
             End If
             If ParaColIndex = GrdTag_Param5 Then
                 rsTemp11 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture" _
@@ -228,7 +228,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and ItemCode = " & Master_Code _
                         & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) _
                         & " and VchType = " & Vchtype _
-                        & " and Type = 6 and Parameter5 = '" & SqlPar5 & "' ")
+                        & " and Type = 6 and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             End If
             If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
                 Row_Selected = True

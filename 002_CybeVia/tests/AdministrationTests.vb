@@ -157,4 +157,22 @@ Public Class AdministrationTests
             CybeVia.CompInfo.KP_Model = WasModel
         End Try
     End Sub
+
+    ' Merge Items: a voucher line's batch reference to the source item (on party 1083) moves to the target item.
+    <Fact>
+    Public Sub MergeItems_MovesTheSourceItemsVoucherReferenceToTheTarget()
+        TestCompany.Open()
+        For Each Name As String In {"Merge Source Item", "Merge Target Item"}
+            Dim It As NewMasterService.udtMasterItem = Nothing
+            It.Name = Name : It.MCName = 201
+            MasterConfig.SetItemMaster(It, Nothing, Nothing)
+        Next
+        Dim Source As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Merge Source Item'").Fields("Code").Value)
+        Dim Target As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Merge Target Item'").Fields("Code").Value)
+        TestCompany.Exec("Insert Into VchItemRef (FormID, ItemCode, PartyCode, method, MainQty) Values ('MRG1', " & Source & ", 1083, 1, 5)")
+        Using F As New CybeVia.frmMergeItemAccount With {.MergeType = 2}
+            Assert.True(CBool(GetType(CybeVia.frmMergeItemAccount).GetMethod("MergeItem", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, New Object() {Source, Target})))
+        End Using
+        Assert.Equal(CDbl(Target), CDbl(TestCompany.Rows("Select ItemCode from VchItemRef where FormID = 'MRG1'").Fields("ItemCode").Value))
+    End Sub
 End Class

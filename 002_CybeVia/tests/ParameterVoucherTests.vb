@@ -117,4 +117,36 @@ Public Class ParameterVoucherTests
             GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
         End Try
     End Sub
+
+    ' Purchase parameter grid (running-number BCN): a BCN made for the row being filled while two other rows already share
+    ' one ends, with the row given the next number, P00001.
+    <Fact>
+    Public Sub PurchaseParameterBCN_OtherRowsSharingABCN_StillGivesTheRowItsNumber()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim Form As Type = GetType(CybeVia.frmItemPurchaseParameter)
+        Dim F As New CybeVia.frmItemPurchaseParameter
+        Dim BCN As Integer = CInt(Form.GetField("GrdTag_BCN", Flags).GetValue(F))
+        Dim Param1 As Integer = CInt(Form.GetField("GrdTag_Param1", Flags).GetValue(F))
+        Form.GetField("tmpAlphanumeric_Type", Flags).SetValue(F, 2)
+        With F.KpGridW1.Grid
+            .ColumnCount = CInt(Form.GetField("colomIndex", Flags).GetValue(F)) : .RowCount = 4
+            For R As Integer = 0 To 2 : .Rows(R).Cells(Param1).Value = "M" : Next
+            .Rows(1).Cells(BCN).Value = "PVT-DUP" : .Rows(2).Cells(BCN).Value = "PVT-DUP"
+            .CurrentCell = .Rows(0).Cells(Param1)
+        End With
+        Dim Failed As Exception = Nothing
+        Dim Run As New Threading.Thread(Sub()
+                                            Try
+                                                Form.GetMethod("AutugenrateBCN", Flags).Invoke(F, New Object() {"P", 6})
+                                            Catch ex As Exception
+                                                Failed = ex
+                                            End Try
+                                        End Sub) With {.IsBackground = True}
+        Run.Start()
+        Assert.True(Run.Join(30000), "BCN generation did not end")
+        Assert.Null(Failed)
+        Assert.Equal("P00001", CStr(F.KpGridW1.Grid.Rows(0).Cells(BCN).Value))
+        F.Dispose()
+    End Sub
 End Class

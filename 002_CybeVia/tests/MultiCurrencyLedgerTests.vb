@@ -54,4 +54,32 @@ Public Class MultiCurrencyLedgerTests
         Dim Saved As AccountingVoucherUDT.TranHeaderDetails = New AccountingVoucherUDT().LoadCopDupVch(Code)
         Assert.Equal({100.0, 83.5}, {Saved.GridInfo(0).DebitAmt, Saved.CurrencyRate})
     End Sub
+
+    ' An account's multi-currency opening: of two committed rows (USD 100 Dr, EUR 50 Dr), F9 on the first leaves the save with
+    ' the EUR row alone.
+    <Fact>
+    Public Sub MultiCurrencyOpening_F9OnACommittedRow_SavesTheOtherRowAlone()
+        GALRAZO.Tests.TestCompany.Open()
+        For Each Name As String In {"MCO USD", "MCO EUR"}
+            MasterConfig.SetCurrencyMaster(New MasterConfig.udtMasterCurrency With {.Name = Name, .CurrencyString = "Unit", .CurrencySubString = "Cent"})
+        Next
+        Dim Eur As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 7 and Name = 'MCO EUR'").Fields("Code").Value)
+        CybeVia.GlobalVariables.udtRefresh.udtRefreshMasterMultiCurrOp = Nothing
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Using F As New CybeVia.frmMultiCurrency
+            F.Show()
+            Dim Key As MethodInfo = GetType(CybeVia.frmMultiCurrency).GetMethod("KpGridW1_RowColEnter", Flags)
+            For Each R As Object() In {New Object() {0, "MCO USD", "100.00", "8350.00"}, New Object() {1, "MCO EUR", "50.00", "4500.00"}}
+                With F.KpGridW1.Grid.Rows(CInt(R(0)))
+                    .Cells(0).Value = R(1) : .Cells(1).Value = R(2) : .Cells(2).Value = "D" : .Cells(3).Value = R(3)
+                    F.KpGridW1.Grid.CurrentCell = .Cells(3)
+                End With
+                Key.Invoke(F, {F.KpGridW1, New KeyEventArgs(Keys.Enter)})
+            Next
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            Key.Invoke(F, {F.KpGridW1, New KeyEventArgs(Keys.F9)})
+            GetType(CybeVia.frmMultiCurrency).GetMethod("cmdSave_Click", Flags).Invoke(F, {F, EventArgs.Empty})
+        End Using
+        Assert.Equal({CStr(Eur) & " 50"}, GlobalConstant.udtMasterMultiCurrOpning.Select(Function(x) x.Currency & " " & CStr(x.OpBalCurr)).ToArray())
+    End Sub
 End Class

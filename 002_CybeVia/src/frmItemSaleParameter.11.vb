@@ -97,12 +97,12 @@ Partial Public Class frmItemSaleParameter
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(ListPrice, 2)
                 Else
-                    ' BCN_Manual already holds the record's BCN here. LotNumber still holds the
-                    ' row's earlier value, because the record's LotNo is written only further
-                    ' down. Para1–Para5 are passed in their coded form.
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value), 2)
+                    ' BCN_Manual already holds the record's BCN here, and the record's LotNo is
+                    ' passed, as the LotNumber cell is written only further down. Para1–Para5
+                    ' are passed in their coded form.
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, rs.Fields("LotNo").Value), 2)
                     KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(0, 2)
-                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value), 2)
+                    KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_ListPrice).Value = KPCurrencyFormat(C_MS.ItemParamCosting(ItemCode, MCCode, Dated, 1, Para1, Para2, Para3, Para4, Para5, Vchcode, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_Batch).Value, KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN_Manual).Value, rs.Fields("LotNo").Value), 2)
                 End If
             End If
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SupplierName).Value = C_MS.MasterCode2Name(CLng(rs.Fields("Supplier").Value))

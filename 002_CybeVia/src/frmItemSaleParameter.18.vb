@@ -228,7 +228,9 @@ Partial Public Class frmItemSaleParameter
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(J)
                 KpGridW1.Focus()
             Else
-                If KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
+                If (KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1) Then
+                    cmdSave.Focus()
+                ElseIf KpGridW1.Grid.Columns(GrdTag_BCN_Manual).Visible = True Then
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_BCN_Manual)
                     KpGridW1.Focus()
                     ' Focus goes to Save when the next row's first cell is empty and the label

@@ -116,6 +116,7 @@ Partial Public Class frmItemSaleParameter
             End If
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_HSNNo).Value = (rs.Fields("HSNNo").Value)
         End If
+        rs.Close()
     End Sub
 
 End Class

@@ -110,6 +110,7 @@ Partial Public Class frmItemSaleParameter
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_BCN).Value = rs.Fields("BCN").Value
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_LotNumber).Value = rs.Fields("LotNo").Value
         End If
+        rs.Close()
     End Sub
 
     ''' <summary>
@@ -198,5 +199,6 @@ Partial Public Class frmItemSaleParameter
             If KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_TrackingNo).Value = Nothing Then KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_TrackingNo).Value = rs.Fields("TrackingID").Value
             KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_HSNNo).Value = rs.Fields("HSNNo").Value
         End If
+        rs.Close()
     End Sub
 End Class

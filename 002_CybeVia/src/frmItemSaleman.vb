@@ -310,6 +310,7 @@ Public Class frmItemSaleman
         If Me.txtCommMode1.TextBox1.Text = "Percentage" Then
             lblComm1.Text = "Commission Percent"
             lblPerQty1.Text = "%"
+            txtTaxAppliedOn1_Text_Change(sender, e)
         ElseIf Me.txtCommMode1.TextBox1.Text = "Lumpsum Amt" Then
             lblComm1.Text = "Commission"
             lblPerQty1.Text = "Lumpsum"
@@ -398,14 +399,19 @@ Public Class frmItemSaleman
         ' DrawItemState is a flag set, so Selected is tested with a mask rather than an equality
         ' check.
         If CBool(e.State And DrawItemState.Selected) Then
-            g.FillRectangle(New SolidBrush(Color.FromArgb(153, 180, 209)), r)
+            Using fillBrush As New SolidBrush(Color.FromArgb(153, 180, 209))
+                g.FillRectangle(fillBrush, r)
+            End Using
             Dim f As New Font(Me.TabControl1.Font.Name, Me.TabControl1.Font.Size, FontStyle.Bold)
             g.DrawString(t.Text, f, sfcolor, r, sf)
+            f.Dispose()
         Else
             g.DrawString(t.Text, e.Font, sfcolor1, r, sf)
         End If
         sfcolor1.Dispose()
         sfcolor2.Dispose()
+        sfcolor.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub txtSpcSalesman2_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSpcSalesman2.Text_Change

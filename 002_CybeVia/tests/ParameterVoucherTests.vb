@@ -149,4 +149,31 @@ Public Class ParameterVoucherTests
         Assert.Equal("P00001", CStr(F.KpGridW1.Grid.Rows(0).Cells(BCN).Value))
         F.Dispose()
     End Sub
+
+    ' The sale's parameter split (frmItemSaleParameter) of a job-work line has a single row: Enter in its narration
+    ' editor, the row's last visible cell, keeps the text and goes to Save instead of the row past the end.
+    <Fact>
+    Public Sub SaleParameterSingleRow_EnterInTheNarration_GoesToSave()
+        GALRAZO.Tests.TestCompany.Open()
+        GlobalConstant.KP_Query("Insert into ParameterConfig (ItemGrpCode, numberofparameter, P1, v1, v6) values (-1, 1, ?, 10, 0)", 1, "Size")
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainNarration = True : GlobalConstant.ConfInventoryVij.udtInvParameterDet.MaintainTrackingNo = False
+        Try
+            Using F As New CybeVia.frmItemSaleParameter With {.FormID = "ISPN", .Vchtype = 9, .JobWorkParameter = True, .ItemGridSrno = 1, .MainQty = 1, .Dated = New Date(2024, 4, 2),
+                                                            .MainUnit = "Pcs", .AltUnit = "Pcs", .SubUnit = "Pcs"}
+                FormKeys.Show(F)
+                Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Dim Narration As Integer = CInt(F.GetType().GetField("GrdTag_Narration", Flags).GetValue(F))
+                Dim G As DataGridView = F.KpGridW1.Grid
+                G.CurrentCell = G.Rows(0).Cells(Narration)
+                F.txtLotNarration.TextBox1.Text = "Fold"
+                F.GetType().GetMethod("txtLotNarration_Text_KeyDown", Flags).Invoke(F, {F.txtLotNarration, New KeyEventArgs(Keys.Enter)})
+                Assert.Equal("Fold", G.Rows(0).Cells(Narration).Value)
+                F.Hide()
+            End Using
+        Finally
+            GlobalConstant.ConfInventoryVij = Conf
+            GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
+        End Try
+    End Sub
 End Class

@@ -176,4 +176,32 @@ Public Class ParameterVoucherTests
             GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
         End Try
     End Sub
+
+    ' The sale's parameter split keeps a row's expiry date as typed (day first, as the grid shows it): 05-04-2025 is
+    ' the 5th of April in the line's working rows.
+    <Fact>
+    Public Sub SaleParameterRow_KeepsItsExpiryDate()
+        GALRAZO.Tests.TestCompany.Open()
+        GlobalConstant.KP_Query("Insert into ParameterConfig (ItemGrpCode, numberofparameter, P1, v1, v6) values (-1, 1, ?, 10, 0)", 1, "Size")
+        GlobalConstant.KP_Query("Delete from VchItemParameterDetails where FormID = 'ISPD'", 2)
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            Using F As New CybeVia.frmItemSaleParameter With {.FormID = "ISPD", .Vchtype = 9, .ItemGridSrno = 1, .MainQty = 2, .MCCode = 201, .Dated = New Date(2024, 4, 2),
+                                                            .MainUnit = "Pcs", .AltUnit = "Pcs", .SubUnit = "Pcs"}
+                FormKeys.Show(F)
+                Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                Row.Cells(Tag("GrdTag_Param1")).Value = "S" : Row.Cells(Tag("GrdTag_MainQty")).Value = "2.00" : Row.Cells(Tag("GrdTag_ExpDate")).Value = "05-04-2025"
+                F.GetType().GetMethod("InsertGridChanges", Flags).Invoke(F, Nothing)
+                F.Hide()
+            End Using
+            Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("Select ExpDated from VchItemParameterDetails where FormID = 'ISPD'")
+            Assert.Equal(New Date(2025, 4, 5), CDate(Rs.Fields("ExpDated").Value))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+            GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
+        End Try
+    End Sub
 End Class

@@ -46,7 +46,7 @@ Partial Public Class frmItemSaleParameter
         If GatePassChecked = False Then
             ' Dated <= voucher date keeps out price entries that take effect after the voucher.
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
-            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
 
             If ClsRs.RecordCount > 0 Then
                 GatePassChecked = True
@@ -68,7 +68,7 @@ Partial Public Class frmItemSaleParameter
         If GatePassChecked = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
 
-            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
 
             If ParaColIndex = GrdTag_Param1 OrElse ParaColIndex = GrdTag_Param2 OrElse ParaColIndex = GrdTag_Param3 OrElse ParaColIndex = GrdTag_Param4 OrElse ParaColIndex = GrdTag_Param5 Then ClsRs.Close()
 
@@ -76,32 +76,32 @@ Partial Public Class frmItemSaleParameter
             ' a different column.
             If ParaColIndex = GrdTag_Param1 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param2 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter2 = '" & Par2 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param3 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter3 = '" & Par3 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param4 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter4 = '" & Par4 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param5 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter5 = '" & Par5 & "' "
 
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
-            ' Only the current record's fields are read. The query sets no order, so if several
-            ' rows qualify, it is the first one returned that is used.
+            ' Only the current record's fields are read. If several rows qualify, the latest-dated
+            ' one comes first and is used.
             If ClsRs.RecordCount > 0 Then
                 GatePassChecked = True
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
@@ -125,7 +125,7 @@ Partial Public Class frmItemSaleParameter
             SqlStr_ParGrp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             ' The query run here is SqlStr_ParGrp. SqlStr built just above is not passed to
             ' RunSqlQueryReturn.
-            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr_ParGrp, 0)
+            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr_ParGrp & " ORDER BY Dated DESC ", 0)
 
             If ClsRs.RecordCount > 0 Then
                 GatePassChecked = True
@@ -144,7 +144,7 @@ Partial Public Class frmItemSaleParameter
         ' the full-match query just below matches on the party code.
         If GatePassChecked = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
-            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+            ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
 
             If ParaColIndex = GrdTag_Param1 OrElse ParaColIndex = GrdTag_Param2 OrElse ParaColIndex = GrdTag_Param3 OrElse ParaColIndex = GrdTag_Param4 OrElse ParaColIndex = GrdTag_Param5 Then ClsRs.Close()
 
@@ -152,27 +152,27 @@ Partial Public Class frmItemSaleParameter
             ' result, so only that parameter has to match.
             If ParaColIndex = GrdTag_Param1 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param2 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter2 = '" & Par2 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param3 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter3 = '" & Par3 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param4 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter4 = '" & Par4 & "'  "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ParaColIndex = GrdTag_Param5 Then
                 SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter5 = '" & Par5 & "' "
-                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr, 0)
+                ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
             End If
 
             If ClsRs.RecordCount > 0 Then

@@ -67,6 +67,7 @@ Partial Public Class frmItemPurchaseParameter
     ''' it.
     ''' </summary>
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' The key is taken in this order: BCN if visible, then the manual batch if visible,
             ' otherwise the manual BCN.
@@ -135,7 +136,7 @@ Partial Public Class frmItemPurchaseParameter
             ItemImage.Focus()
             Dim p As New OpenFileDialog
             p.Title = "Choose a Profile Photo"
-            p.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            p.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             p.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             p.FilterIndex = 2
             p.RestoreDirectory = True

@@ -114,6 +114,7 @@ Partial Public Class frmItemParameter
         frmImageView.Dispose()
     End Sub
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         If GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeMaintainImage = True Then
             ' LoadCompleted is raised once the file picked by right-click has loaded. The picture
             ' is then saved under the current row's key. The priority here is BCN, then
@@ -152,7 +153,7 @@ Partial Public Class frmItemParameter
             ItemImage.Focus()
             Dim opf As New OpenFileDialog
             opf.Title = "Choose a Profile Photo"
-            opf.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            opf.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             opf.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             opf.FilterIndex = 2
             opf.RestoreDirectory = True

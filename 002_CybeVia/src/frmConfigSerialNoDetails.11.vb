@@ -15,6 +15,7 @@ Partial Public Class frmConfigSerialNoDetails
     End Sub
 
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         ' Runs when a picture set through ImageLocation finishes loading. The copy is named after
         ' the current row's first cell plus ".jpg", so choosing again for the same row overwrites
         ' that file.

@@ -232,6 +232,7 @@ Partial Public Class frmVchSerialNoDetails
 
     End Sub
     Private Sub ItemImage_LoadCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         ' The picture loads asynchronously, so the file name comes from column 0 of whichever row
         ' is current when loading finishes. An existing file with that name is overwritten.
         ItemImage.Image.Save(GlobalConstant.ConfInventoryVij.udtInvSerialNoDet.MaintainImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value & ".jpg")

@@ -20,8 +20,8 @@ Partial Public Class frmItemSalesBatch
     End Function
 
     Private Sub InsertGridChanges()
-        ' On any error the method stops without a message. The delete stays done, and only the
-        ' rows inserted before the failing one are kept.
+        ' On any error the method stops and raises the error to the caller. The delete stays done,
+        ' and only the rows inserted before the failing one are kept.
         On Error GoTo ERR1
         Dim RecTmp As New Recordset
         Dim I As Integer
@@ -124,6 +124,7 @@ Partial Public Class frmItemSalesBatch
         Next
         Exit Sub
 ERR1:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 
     Private Sub KpGridW1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpGridW1.Load

@@ -39,8 +39,8 @@ Partial Public Class frmItemPurchBatch
                 End If
             ElseIf rs("tagname").Value = "Grid_Font_Size" Then
                 ' A non-numeric value gives 0 here, and the Font constructor rejects a size of 0
-                ' or less.
-                fsize = Val(rs("Width").Value)
+                ' or less, so such a value keeps the current size.
+                If Val(rs("Width").Value) > 0 Then fsize = Val(rs("Width").Value)
             ElseIf rs("tagname").Value = "Grid_Header_Height_In" Then
                 Me.KpGridW1.Grid.ColumnHeadersHeight = Val(rs("Width").Value)
 

@@ -36,9 +36,9 @@ Partial Public Class FrmConfigBatch
                 End If
             ElseIf GridRecordset.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' Val reads the leading number and gives 0 for text that does not start with one;
-                ' for example, "10.5pt" gives 10.5. A size of 0 makes the Font constructor below
-                ' throw.
-                FontSize1 = Val(GridRecordset.Fields("Width").Value)
+                ' for example, "10.5pt" gives 10.5. The Font constructor below does not take a size
+                ' of 0, so such a value keeps the current size.
+                If Val(GridRecordset.Fields("Width").Value) > 0 Then FontSize1 = Val(GridRecordset.Fields("Width").Value)
             ElseIf GridRecordset.Fields("tagname").Value = "GrdTag_B_Opn_Name" Then
                 KpGridW1.Grid.Columns(GrdTag_Name).Width = Val(GridRecordset.Fields("width").Value)
             ElseIf GridRecordset.Fields("tagname").Value = "GrdTag_B_Opn_ManufDate" Then

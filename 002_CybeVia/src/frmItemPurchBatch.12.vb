@@ -26,8 +26,8 @@ Partial Public Class frmItemPurchBatch
                     Exit For
                 End If
             Next
-            ' The typed text is written before the empty-row check, so it stays in this cell
-            ' whether or not defaults follow.
+            ' The typed text is written before the empty-row check and again after the defaults,
+            ' so it stays in this cell whether or not defaults follow.
             KpGridW1.Grid.CurrentCell.Value = txtName.TextBox1.Text
 
             ' A new row is detected by an empty main quantity, and in this VB comparison an empty
@@ -128,6 +128,8 @@ Partial Public Class frmItemPurchBatch
                 End If
 
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_GrdAmount).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_Amount).Value
+
+                KpGridW1.Grid.CurrentCell.Value = txtName.TextBox1.Text
 
                 ' This runs after all defaults are set, so anything it writes takes precedence
                 ' over them.

@@ -1234,6 +1234,7 @@ ErrorHandler:
     ''' </summary>
     Private Sub SrNoList_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles SrNoList.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If SrNoList.SelectedItems.Count = 0 Then Exit Sub
             If SrNoList.SelectedItems(0).Tag = Nothing Then Exit Sub
             Dim tmpArray As Object
             tmpArray = Split(SrNoList.SelectedItems(0).Tag, ";")

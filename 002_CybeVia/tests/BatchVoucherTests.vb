@@ -115,4 +115,24 @@ Public Class BatchVoucherTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' An amount typed on a sale batch row whose price runs on the alternate quantity (the item's Sale Price Applied On
+    ' 1) stays the amount typed: the price is backed out of the alternate quantity, not the main one.
+    <Fact>
+    Public Sub SaleBatchScreen_AmountOnAltPricedRow_StaysAsTyped()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim F As New CybeVia.frmItemSalesBatch With {.FormID = "SBALT", .ItemGridSrno = 1, .MCCode = 201, .Dated = New Date(2024, 4, 2), .ManufDated = New Date(2024, 4, 2), .ListPriceAppliedOn = 1}
+        Try
+            F.Show()
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+            R.Cells(Tag("GrdTag_MainQty")).Value = "2.00" : R.Cells(Tag("GrdTag_AltQty")).Value = "24.00"
+            R.Cells(Tag("GrdTag_GrdPrice")).Value = "5.00" : R.Cells(Tag("GrdTag_GrdAmount")).Value = "240.00"
+            F.GetType().GetMethod("GridCellEditCalculate", Flags).Invoke(F, {Tag("GrdTag_GrdAmount")})
+            Assert.Equal({"10.00", "240.00"}, {CStr(R.Cells(Tag("GrdTag_GrdPrice")).Value), CStr(R.Cells(Tag("GrdTag_GrdAmount")).Value)})
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

@@ -135,4 +135,21 @@ Public Class BatchVoucherTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' A grid font size saved as 0 (Column Configuration saved with its size box empty) leaves the sale batch screen
+    ' its 9-point font, and the screen opens.
+    <Fact>
+    Public Sub SaleBatchScreen_SavedFontSizeZero_KeepsNinePoint()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.Tests.TestCompany.Exec("Update ColumnConfig Set Width = 0 Where Type = 'Batch_Out' And TagName = 'Grid_Font_Size'")
+        Dim F As New CybeVia.frmItemSalesBatch With {.FormID = "SBFONT", .ItemGridSrno = 1, .MCCode = 201, .Dated = New Date(2024, 4, 2), .ManufDated = New Date(2024, 4, 2)}
+        Try
+            F.Show()
+            Assert.Equal(9.0F, F.KpGridW1.Grid.Font.Size)
+            Assert.True(F.lblAmount.Visible)
+        Finally
+            F.Close() : F.Dispose()
+            GALRAZO.Tests.TestCompany.Exec("Update ColumnConfig Set Width = 9 Where Type = 'Batch_Out' And TagName = 'Grid_Font_Size'")
+        End Try
+    End Sub
 End Class

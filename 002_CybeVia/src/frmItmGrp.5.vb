@@ -111,14 +111,13 @@ Partial Public Class frmItmGrp
             txtUBCBatch.ListBox1.Text = "BCN"
         End If
 
-        ' Editing an existing group needs Modify rights, and a new group needs Add rights. An
-        ' existing group with Modify but no Add still loses Save, because the Else branch checks
-        ' Add.
+        ' Editing an existing group needs Modify rights, and a new group needs Add rights. The
+        ' Else branch checks Add only for a new group.
         If ConfUserControl.MasterDetails.ItemGroup_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         Else
-            If ConfUserControl.MasterDetails.ItemGroup_Add = False Then
+            If ConfUserControl.MasterDetails.ItemGroup_Add = False And ModMasterCode = 0 Then
                 cmdSave.Enabled = False
                 KpBackScreen1.lbl_Short3.Visible = False
             End If
@@ -422,6 +421,10 @@ Partial Public Class frmItmGrp
             KpBackScreen1.lblTitleSeries.Visible = True
             KpBackScreen1.lblTitleSeries.Text = "Copy of '" + txtName.TextBox1.Text + "'"
             ModMasterCode = 0
+            KpBackScreen1.lbl_Short4.Visible = False
+            KpBackScreen1.lbl_Short5.Visible = False
+            cmdSave.Enabled = ConfUserControl.MasterDetails.ItemGroup_Add
+            KpBackScreen1.lbl_Short3.Visible = ConfUserControl.MasterDetails.ItemGroup_Add
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Master duplicate !"

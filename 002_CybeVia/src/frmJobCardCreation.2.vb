@@ -72,7 +72,7 @@ Partial Public Class frmJobCardCreation
                 frmMsgYesNo.ShowDialog(Me)
                 ' Disposing the default instance makes the next use build a fresh dialog.
                 frmMsgYesNo.Dispose()
-                If YesNoClick = 0 Then Exit Sub
+                If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
 
                 ' These controls are re-enabled to undo the read-only state of a cancelled
                 ' voucher.
@@ -97,7 +97,7 @@ Partial Public Class frmJobCardCreation
                 frmMsgYesNo.lblMsg.Text = "Do you want to Cancel this Voucher ?"
                 frmMsgYesNo.ShowDialog(Me)
                 frmMsgYesNo.Dispose()
-                If YesNoClick = 0 Then Exit Sub
+                If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
                 CancelInvTransaction(ModVchCode)
                 Me.Close()
             End If

@@ -71,8 +71,6 @@ Partial Public Class frmPhysicalStkTaking
         RecPur = C_EQ.RunTmpSqlQueryExecute("delete from  AddFldInfo  where  FormID = '" & FormID & "' and GridRowIndex = " & KpGridW1.Grid.CurrentRow.Index, 1)
         RecPur = C_EQ.RunTmpSqlQueryReturn("UPDATE AddFldInfo SET  GridRowIndex = GridRowIndex -1 where GridRowIndex > " & KpGridW1.Grid.CurrentRow.Index & "  and GridRowIndex < 1000  and FormID = '" & FormID & "'", 1)
 
-        RecPur = C_EQ.RunTmpSqlQueryExecute("delete from  VchBatchDetails  where  FormID = '" & FormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1, 1)
-        RecPur = C_EQ.RunTmpSqlQueryReturn("UPDATE VchBatchDetails SET  ItemSrno = ItemSrno -1 where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "     and FormID = '" & FormID & "'", 1)
         RecPur = C_EQ.RunTmpSqlQueryExecute("delete from  VchItemParameterDetails  where  FormID = '" & FormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1, 1)
         RecPur = C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemParameterDetails SET  ItemSrno = ItemSrno -1 where ItemSrno > " & KpGridW1.Grid.CurrentRow.Index + 1 & "     and FormID = '" & FormID & "'", 1)
         RecPur = C_EQ.RunTmpSqlQueryExecute("delete from  VchJobDetails  where  FormID = '" & FormID & "' and ItemSrno = " & KpGridW1.Grid.CurrentRow.Index + 1, 1)

@@ -42,13 +42,13 @@ Partial Public Class frmTaxCategory
             KpBackScreen1.lbl_Short4.Visible = True
             KpBackScreen1.lbl_Short5.Visible = True
         End If
-        ' Save needs the Add right in every case except an existing record without the Modify
-        ' right, which is blocked whatever the Add right says.
+        ' Saving an existing record needs the Modify right; a new or duplicated record needs the
+        ' Add right.
         If ConfUserControl.MasterDetails.TaxCategory_Modify = False And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         Else
-            If ConfUserControl.MasterDetails.TaxCategory_Add = False Then
+            If ConfUserControl.MasterDetails.TaxCategory_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
                 cmdSave.Enabled = False
                 KpBackScreen1.lbl_Short3.Visible = False
             End If

@@ -413,10 +413,9 @@ Public Class frmSaleMan
             ' the Commission Details page is not shown. On the first page, F2 falls through to the
             ' next branch and only moves to the next tab.
             If cmdSave.Enabled = False Then Exit Sub
-            ' Saving an existing record needs Modify rights. Saving by key also needs Add rights,
-            ' whether the record is new or not.
+            ' Saving an existing record needs Modify rights, and a new one needs Add rights.
             If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Modify = False And ModMasterCode > 0 Then Exit Sub
-            If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Add = False Then Exit Sub
+            If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Add = False And ModMasterCode = 0 Then Exit Sub
             cmdSave_Click(sender, e)
         ElseIf (e.KeyCode = Keys.S And e.Alt = True) Or e.KeyCode = Keys.F2 Then
             TabControl1.SelectTab(TabControl1.SelectedIndex + 1)

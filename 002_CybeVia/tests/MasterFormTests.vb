@@ -380,4 +380,26 @@ Public Class MasterFormTests
         End Using
         Assert.Equal(1, CInt(GALRAZO.Tests.TestCompany.Rows("Select Count(*) as N From Master1 Where MasterType = 172 And Name = 'Twice Named Structure'").Fields("N").Value))
     End Sub
+
+    ' Item Group Add with sale credit days 30 and purchase credit days 60 typed into their boxes saves 30 as the
+    ' group's sale days and 60 as its purchase days, which Modify shows in the same boxes.
+    <Fact>
+    Public Sub ItemGroupAdd_CreditDays_SavedAsSaleAndPurchaseDays_ModifyShowsThem()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.ItemGroup_Add = True : ConfUserControl.MasterDetails.ItemGroup_Modify = True
+        Using F As New frmItmGrp, T As Timer = AnswerYes(New List(Of String))
+            F.Show()
+            F.txtName.TextBox1.Text = "Credit Days Group"
+            F.txtCrSaleDays.TextBox1.Text = "30"
+            F.txtCrDaysPur.TextBox1.Text = "60"
+            GetType(frmItmGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Dim Code As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Credit Days Group", 5, 0)
+        Dim G As GALRAZO.MasterConfig.udtMasterItemGrp = GALRAZO.MasterConfig.LoadItemGrpMaster(Code)
+        Assert.Equal({30.0, 60.0}, {G.CreditSale, G.CreditPur})
+        Using F As New frmItmGrp With {.ModMasterCode = Code}, T As Timer = AnswerYes(New List(Of String))
+            F.Show()
+            Assert.Equal({30.0, 60.0}, {Val(F.txtCrSaleDays.TextBox1.Text), Val(F.txtCrDaysPur.TextBox1.Text)})
+        End Using
+    End Sub
 End Class

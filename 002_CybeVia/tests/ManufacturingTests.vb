@@ -77,6 +77,29 @@ Public Class ManufacturingTests
         End Using
     End Sub
 
+    ' Transactions > Job Card > Modify, Alt+X Cancel answered with Escape: the job card is left uncancelled.
+    <Fact>
+    Public Sub JobCardModify_CancelAnsweredWithEscape_LeavesItUncancelled()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "JC Trouser", .MCName = 201, .MainUnit = 1149}, Nothing, Nothing)
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.SeriesCode = 1454, .VchDate = New Date(2024, 4, 12), .Vchno = "JC-T2", .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(1) {}
+        Vch.GridInfo(0).ItemCode = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'JC Trouser'").Fields("Code").Value)
+        Vch.GridInfo(0).SrNo = 1 : Vch.GridInfo(0).MainQty = 5 : Vch.GridInfo(0).MainUnit = 1149 : Vch.GridInfo(0).MatCentCode = 201
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 42, Nothing, 0, "JCT", Date.MinValue, False, False)
+        Using F As New CybeVia.frmJobCardCreation With {.InventryVchtype = 42, .tmpSeriescode = 1454, .ModVchCode = Code}, T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub()
+                                   For Each Open As CybeVia.frmMsgYesNo In Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList()
+                                       CybeVia.CompInfo.YesNoClick = 27 : Open.Close()   ' what Escape does
+                                   Next
+                               End Sub
+            T.Start()
+            Open(F)
+            F.GetType().GetMethod("KpBackScreen1_ShortCutId", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {New Label With {.Text = "Alt. X - Cancel"}, EventArgs.Empty})
+        End Using
+        Assert.Equal(0, CInt(TestCompany.Rows("Select Count(*) as N from Tran1 where vchcode = " & Code & " and Cancelled <> 0").Fields("N").Value))
+    End Sub
+
     ' Transactions > Purchase > QC List: a purchase's row opens its quality check (frmVchQC), whose save keeps the QC
     ' (VchQCItems), which the list reads as Done.
     <Fact>

@@ -105,9 +105,9 @@ Partial Public Class frmMatConInJobWork
         txtUnit.ListBox1.Items.Clear()
         txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(xItemData.MainUnit))
         ' The alternate unit is listed only when it differs from the main unit. The sub unit is
-        ' compared with the alternate unit, not the main unit.
+        ' compared with both the alternate unit and the main unit.
         If xItemData.MainUnit <> xItemData.AltUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(xItemData.AltUnit))
-        If xItemData.AltUnit <> xItemData.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(xItemData.SubUnit))
+        If xItemData.AltUnit <> xItemData.SubUnit AndAlso xItemData.MainUnit <> xItemData.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(xItemData.SubUnit))
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName).Value = xItemData.Name
 

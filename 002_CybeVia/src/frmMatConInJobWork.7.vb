@@ -32,7 +32,7 @@ Partial Public Class frmMatConInJobWork
             txtUnit.ListBox1.Items.Clear()
             txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.MainUnit))
             If udtItemMaster.MainUnit <> udtItemMaster.AltUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.AltUnit))
-            If udtItemMaster.AltUnit <> udtItemMaster.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.SubUnit))
+            If udtItemMaster.AltUnit <> udtItemMaster.SubUnit AndAlso udtItemMaster.MainUnit <> udtItemMaster.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.SubUnit))
 
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName).Value = udtItemMaster.Name
             KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_PendingQty).Value = GlobalConstant.KPCurrencyFormat(0, 2)
@@ -174,7 +174,7 @@ Partial Public Class frmMatConInJobWork
             txtUnit.ListBox1.Items.Clear()
             txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.MainUnit))
             If udtItemMaster.MainUnit <> udtItemMaster.AltUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.AltUnit))
-            If udtItemMaster.AltUnit <> udtItemMaster.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.SubUnit))
+            If udtItemMaster.AltUnit <> udtItemMaster.SubUnit AndAlso udtItemMaster.MainUnit <> udtItemMaster.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(udtItemMaster.SubUnit))
 
 
             KpGridW1.Grid.Rows(RowNo).Cells(GrdTag_ItmName).Value = udtItemMaster.Name

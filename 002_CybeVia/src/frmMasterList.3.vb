@@ -113,6 +113,7 @@ Partial Public Class frmMasterList
         ' The wait tooltip covers only the query. Row loading is shown by the progress bar
         ' instead.
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
         prg = 1
@@ -200,6 +201,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
 
@@ -263,6 +265,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
 
@@ -356,6 +359,7 @@ Partial Public Class frmMasterList
 
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
         prg = 1
@@ -450,6 +454,7 @@ Partial Public Class frmMasterList
 
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While Not (Rs.EOF)
@@ -532,6 +537,7 @@ Partial Public Class frmMasterList
 
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While Not (Rs.EOF)
@@ -610,6 +616,7 @@ Partial Public Class frmMasterList
         prg = 1
 
         Pleasewait.Hide(Me)
+        Pleasewait.Dispose()
         Cursor.Current = Cursors.Arrow
 
         While Not (Rs.EOF)

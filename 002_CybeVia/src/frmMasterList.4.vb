@@ -42,6 +42,7 @@ Partial Public Class frmMasterList
         oldcode = "mmmmm"
         prg = 1
         tp.Hide(Me)
+        tp.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rs.EOF <> True
 
@@ -124,6 +125,7 @@ Partial Public Class frmMasterList
         oldcode = ""
         prg = 1
         tp.Hide(Me)
+        tp.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rs.EOF <> True
 
@@ -200,6 +202,7 @@ Partial Public Class frmMasterList
         oldcode = ""
         prg = 1
         tp.Hide(Me)
+        tp.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rs.EOF <> True
 
@@ -319,6 +322,7 @@ Partial Public Class frmMasterList
         oldcode = ""
         prg = 1
         tp.Hide(Me)
+        tp.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rs.EOF <> True
 
@@ -428,6 +432,7 @@ Partial Public Class frmMasterList
         Dim oldcode As String = ""
         prg = 1
         tp.Hide(Me)
+        tp.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rs.EOF <> True
 

@@ -103,6 +103,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -157,6 +158,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -217,6 +219,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -279,6 +282,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -331,6 +335,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -387,6 +392,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -440,6 +446,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -497,6 +504,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100
@@ -557,6 +565,7 @@ Partial Public Class frmMasterList
         Mob = ""
         prg = 1
         MyTollTip.Hide(Me)
+        MyTollTip.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While rsentry.EOF = False
             KpBackScreen1.ProgBar.Value = prg / rsentry.RecordCount * 100

@@ -110,6 +110,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tempTooltip.Hide(Me)
+        tempTooltip.Dispose()
         Cursor.Current = Cursors.Arrow
 
         i = 0
@@ -281,6 +282,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tempTooltip.Hide(Me)
+        tempTooltip.Dispose()
         Cursor.Current = Cursors.Arrow
         i = 0
         While Not Mrs.EOF
@@ -374,6 +376,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tempTooltip.Hide(Me)
+        tempTooltip.Dispose()
         Cursor.Current = Cursors.Arrow
         While Not Mrs.EOF
 
@@ -453,6 +456,7 @@ Partial Public Class frmMasterList
 
         prg = 1
         tempTooltip.Hide(Me)
+        tempTooltip.Dispose()
         Cursor.Current = Cursors.Arrow
         While Not Mrs.EOF
 

@@ -51,6 +51,7 @@ Partial Public Class frmMasterList
         ' The tooltip and wait cursor cover only the query, and the progress bar takes over while
         ' the rows are added.
         PrgDlg.Hide(Me)
+        PrgDlg.Dispose()
         Cursor.Current = Cursors.Arrow
         ' An empty result leaves EOF true at once, so the loop body and its division by
         ' RecordCount never run, and the list stays empty with just the headers.
@@ -114,6 +115,7 @@ Partial Public Class frmMasterList
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)
+        PrgDlg.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While Not RS.EOF
             KpBackScreen1.ProgBar.Value = (prg / RS.RecordCount) * 100 : KpBackScreen1.ProgBar.Visible = True : prg = prg + 1
@@ -167,6 +169,7 @@ Partial Public Class frmMasterList
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)
+        PrgDlg.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While Not RS.EOF
             KpBackScreen1.ProgBar.Value = (prg / RS.RecordCount) * 100 : KpBackScreen1.ProgBar.Visible = True : prg = prg + 1
@@ -220,6 +223,7 @@ Partial Public Class frmMasterList
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)
+        PrgDlg.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While Not RS.EOF
             KpBackScreen1.ProgBar.Value = (prg / RS.RecordCount) * 100 : KpBackScreen1.ProgBar.Visible = True : prg = prg + 1
@@ -277,6 +281,7 @@ Partial Public Class frmMasterList
         RS = C_EQ.RunSqlQueryReturn(SQLStr, 1)
         prg = 1
         PrgDlg.Hide(Me)
+        PrgDlg.Dispose()
         Cursor.Current = Cursors.Arrow
         Do While Not RS.EOF
             KpBackScreen1.ProgBar.Value = (prg / RS.RecordCount) * 100 : KpBackScreen1.ProgBar.Visible = True : prg = prg + 1

@@ -283,8 +283,8 @@ Partial Public Class frmMasterList
         ' ".xls" is appended to whatever DataPath holds when this runs.
         DataPath = DataPath & ".xls"
         ' Collapses a doubled separator, such as a folder ending in "\" joined to a name that
-        ' starts with "\".
-        DataPath = Replace(DataPath, "\\", "\")
+        ' starts with "\". A leading network-share prefix keeps both of its backslashes.
+        DataPath = If(DataPath.StartsWith("\\"), "\", "") & Replace(DataPath, "\\", "\")
         ' xlWorkbookNormal writes the binary format that matches the ".xls" extension added above.
         oWb.SaveAs(DataPath, XlFileFormat.xlWorkbookNormal, ColName, ColName, ColName, ColName, _
                 XlSaveAsAccessMode.xlExclusive, ColName, ColName, ColName, ColName, ColName)

@@ -171,7 +171,7 @@ Partial Public Class frmAccItemList
         ' The extension is appended to DataPath itself, so the messages and openExcel use the full
         ' file name.
         DataPath = DataPath + ".xls"
-        DataPath = Replace(DataPath, "\\", "\")
+        DataPath = If(DataPath.StartsWith("\\"), "\", "") & Replace(DataPath, "\\", "\")
         ' xlWorkbookNormal is the binary format that matches the .xls extension added above.
         Wb1.SaveAs(DataPath, Excel.XlFileFormat.xlWorkbookNormal, oMissing, oMissing, oMissing, oMissing, Excel.XlSaveAsAccessMode.xlExclusive, oMissing, oMissing, oMissing, oMissing, oMissing)
         Wb1.Close(True, oMissing, oMissing)
@@ -224,7 +224,7 @@ ExportXls_Error:
     ''' </summary>
     Private Sub ExportCSVFile()
         DataPath = DataPath + ".csv"
-        DataPath = Replace(DataPath, "\\", "\")
+        DataPath = If(DataPath.StartsWith("\\"), "\", "") & Replace(DataPath, "\\", "\")
 
         If System.IO.File.Exists(DataPath) = True Then
             System.IO.File.Delete(DataPath)

@@ -18,8 +18,8 @@ Partial Public Class frmReportLst
         DataPath += ".csv"
         ' Collapses doubled separators from joined path parts, e.g. "C:\\Reports\\Stock.csv"
         ' becomes "C:\Reports\Stock.csv". Every doubled pair in the path is replaced, wherever it
-        ' appears.
-        DataPath = Replace(DataPath, "\\", "\")
+        ' appears, but a leading network-share prefix keeps both of its backslashes.
+        DataPath = If(DataPath.StartsWith("\\"), "\", "") & Replace(DataPath, "\\", "\")
 
         ' True when the target file already exists. That file is removed so the export starts from
         ' an empty file.
@@ -106,7 +106,7 @@ Partial Public Class frmReportLst
                 ' Reset per item so rows do not accumulate into each other.
                 CSVLine = ""
                 For Each subt_It As ListViewItem.ListViewSubItem In itmIt.SubItems
-                    CSVLine += """" + subt_It.Text + ""","
+                    CSVLine += """" + subt_It.Text.Replace("""", """""") + ""","
                 Next
                 CSVLine = CSVLine.Remove(CSVLine.Length - 1, 1)
                 CsvWriter.WriteLine(CSVLine)
@@ -182,7 +182,7 @@ Partial Public Class frmReportLst
                 oSheet.Cells(R + 1, C + 1) = Lines(R)(C)
             Next
         Next
-        DataPath = Replace(DataPath & ".xls", "\\", "\")
+        DataPath = If(DataPath.StartsWith("\\"), "\", "") & Replace(DataPath & ".xls", "\\", "\")
         oWb.SaveAs(DataPath)
         oWb.Close()
         oXL.Quit()

@@ -402,4 +402,21 @@ Public Class MasterFormTests
             Assert.Equal({30.0, 60.0}, {Val(F.txtCrSaleDays.TextBox1.Text), Val(F.txtCrDaysPur.TextBox1.Text)})
         End Using
     End Sub
+
+    ' The list of units, with a unit stored without an alias: that unit is listed with the others.
+    <Fact>
+    Public Sub UnitList_UnitWithoutAlias_IsListed()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code = 98831")
+        GALRAZO.Tests.TestCompany.Exec("Insert Into Master1 ([Code],[MasterType],[Name],[PrintName]) Values (98831, 8, 'UL Sheet', 'UL Sheet')")
+        Try
+            Using F As New frmMasterList
+                F.Show()
+                GetType(frmMasterList).GetMethod("LoadUnitMaster", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, Nothing)
+                Assert.Contains("UL Sheet", F.MastList.Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
+            End Using
+        Finally
+            GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code = 98831")
+        End Try
+    End Sub
 End Class

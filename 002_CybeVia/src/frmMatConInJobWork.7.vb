@@ -118,8 +118,8 @@ Partial Public Class frmMatConInJobWork
                 KpGridW1.Focus()
             Else
                 ' With no visible column to the right, the cursor wraps to the first cell of the
-                ' next row.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                ' next row, if there is one.
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
             End If
             txtRemarks.Visible = False

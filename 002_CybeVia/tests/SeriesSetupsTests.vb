@@ -91,6 +91,28 @@ Public Class SeriesSetupsTests
         Assert.Equal("Stock Transfer", Shown)
     End Sub
 
+    ' A packing series whose gross weight units were kept as Sub (2) while sub units were on opens its gross weight dialog
+    ' on Main once alternate and sub units are off and that position is no longer listed.
+    <Fact>
+    Public Sub GrossWeightDialog_SavedUnitNotListed_OpensOnMain()
+        TestCompany.Open()
+        Dim Inv As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        Dim Was As ConfigurationInfo.udtVoucherSeriesConfig = CybeVia.NewGlobalConstant.ConfVoucherSeries
+        Try
+            GlobalConstant.ConfInventoryVij.AltUnit = False : GlobalConstant.ConfInventoryVij.SubUnit = False
+            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtPackGrossWeightDet.PackMaterialUnit = 2
+            CybeVia.NewGlobalConstant.ConfVoucherSeries.udtPackGrossWeightDet.PackQtyUnit = 2
+            Using F As New CybeVia.frmPackingGrossWeight
+                GetType(CybeVia.frmPackingGrossWeight).GetMethod("frmPackingGrossWeight_Load", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                Assert.Equal("Main", F.txtPackMaterialUnit.TextBox1.Text)
+                Assert.Equal("Main", F.txtPackQtyUnit.TextBox1.Text)
+            End Using
+        Finally
+            GlobalConstant.ConfInventoryVij = Inv
+            CybeVia.NewGlobalConstant.ConfVoucherSeries = Was
+        End Try
+    End Sub
+
     ' Series Configuration's Add with the name of a series the voucher type already has, or with no name, and Ok: no
     ' second series of that name and no nameless series is kept.
     <Fact>

@@ -24,4 +24,20 @@ Public Class OrderRefTests
             GlobalConstant.KP_Query("Delete from Tran2 where FormID = 'ORTSO'", 2)
         End Try
     End Sub
+
+    ' An order's open reference settings (frmOpenOrderOpenQuote) opened for the first time and Ok'd as they come are kept.
+    <Fact>
+    Public Sub OpenRefSettings_FirstOkAsShown_KeepsTheRow()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("Delete from VchOpenRefSetting where FormID = 'OORSO'", 2)
+        Try
+            Using F As New CybeVia.frmOpenOrderOpenQuote With {.FormID = "OORSO", .tmpVchtype = 12}
+                F.Show()
+                GetType(CybeVia.frmOpenOrderOpenQuote).GetMethod("cmdSave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            Assert.Equal(1, CInt(GlobalConstant.KP_Query("Select count(*) from VchOpenRefSetting where FormID = 'OORSO'", 2).Fields(0).Value))
+        Finally
+            GlobalConstant.KP_Query("Delete from VchOpenRefSetting where FormID = 'OORSO'", 2)
+        End Try
+    End Sub
 End Class

@@ -479,7 +479,7 @@ ErrGoTo:
 
                 con4.ConnectionString = "Data Source=" & GlobalConstant.SetServer_CC & ";Initial Catalog=master;Persist Security Info=True;User ID=sa;Password= " & GlobalConstant.SetPassword_CC & ""
                 con4.Open()
-                cmd3 = New SqlCommand("SELECT ROUND(SUM(size) * 8 / 1024, 1) Size_MBs FROM sys.master_files where name like '" & Table(0) & "%'", con4)
+                cmd3 = New SqlCommand("SELECT CAST(ROUND(SUM(size) * 8 / 1024.0, 1) AS DECIMAL(18,1)) Size_MBs FROM sys.master_files where name like '" & Table(0) & "%'", con4)
                 Dim table4 As SqlDataReader
                 table4 = cmd3.ExecuteReader()
                 Do While table4.Read()

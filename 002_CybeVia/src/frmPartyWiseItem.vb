@@ -203,7 +203,7 @@ Public Class frmPartyWiseItem
                 KpGridW1.Focus()
                 Exit Sub
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()
                 Exit Sub
             End If
@@ -244,7 +244,7 @@ Public Class frmPartyWiseItem
             e.SuppressKeyPress = True
             KpTextBox1.Visible = False
             ' The value is written to column 1 of the current row before the move. Column 1 is
-            ' then current, so the branch below always goes to column 0 of the next row.
+            ' then current, so the branch below goes to column 0 of the next row, if there is one.
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1)
             KpGridW1.Grid.CurrentCell.Value = KpTextBox1.TextBox1.Text
             KpTextBox1.Visible = False
@@ -254,7 +254,7 @@ Public Class frmPartyWiseItem
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                     KpGridW1.Focus()
                 Else
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.RowCount Then KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                     KpGridW1.Focus()
                 End If
             End If

@@ -443,9 +443,9 @@ Partial Public Class frmPackingParameter
         Try
             ' The image file is named after the current row's barcode inside the configured
             ' folder. For example, folder "Images" and barcode 1001 give "Images\1001.jpg".
-            ' Image.FromFile keeps the file locked while the image is in use. Any failure, such as
+            ' ShowImageFile shows a copy, so the file is not kept locked. Any failure, such as
             ' a missing file, an empty barcode or a bad path, shows the built-in image instead.
-            ItemImage.Image = Image.FromFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
+            ShowImageFile(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
         Catch Ex As Exception
             ItemImage.Image = My.Resources.Itm_Image
         End Try

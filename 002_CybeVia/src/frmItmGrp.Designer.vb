@@ -155,6 +155,7 @@ Partial Class frmItmGrp
         Me.RBImage3 = New System.Windows.Forms.RadioButton
         Me.RBImage2 = New System.Windows.Forms.RadioButton
         Me.RBImage1 = New System.Windows.Forms.RadioButton
+        Dim pnlImage As New System.Windows.Forms.Panel()
         Me.TabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.TabPage2.SuspendLayout()
@@ -730,11 +731,15 @@ Partial Class frmItmGrp
         'TabPage3
         '
         Me.TabPage3.BackColor = System.Drawing.SystemColors.Control
-        Me.TabPage3.Controls.Add(Me.RBImage5)
-        Me.TabPage3.Controls.Add(Me.RBImage4)
-        Me.TabPage3.Controls.Add(Me.RBImage3)
-        Me.TabPage3.Controls.Add(Me.RBImage2)
-        Me.TabPage3.Controls.Add(Me.RBImage1)
+        pnlImage.Location = New System.Drawing.Point(487, 133)
+        pnlImage.Size = New System.Drawing.Size(54, 124)
+        pnlImage.TabIndex = 15489
+        pnlImage.Controls.Add(Me.RBImage5)
+        pnlImage.Controls.Add(Me.RBImage4)
+        pnlImage.Controls.Add(Me.RBImage3)
+        pnlImage.Controls.Add(Me.RBImage2)
+        pnlImage.Controls.Add(Me.RBImage1)
+        Me.TabPage3.Controls.Add(pnlImage)
         Me.TabPage3.Controls.Add(Me.RBP5)
         Me.TabPage3.Controls.Add(Me.RBP4)
         Me.TabPage3.Controls.Add(Me.RBP3)
@@ -2383,7 +2388,7 @@ Partial Class frmItmGrp
         'RBImage5
         '
         Me.RBImage5.AutoSize = True
-        Me.RBImage5.Location = New System.Drawing.Point(487, 240)
+        Me.RBImage5.Location = New System.Drawing.Point(0, 107)
         Me.RBImage5.Name = "RBImage5"
         Me.RBImage5.Size = New System.Drawing.Size(54, 17)
         Me.RBImage5.TabIndex = 15493
@@ -2394,7 +2399,7 @@ Partial Class frmItmGrp
         'RBImage4
         '
         Me.RBImage4.AutoSize = True
-        Me.RBImage4.Location = New System.Drawing.Point(487, 214)
+        Me.RBImage4.Location = New System.Drawing.Point(0, 81)
         Me.RBImage4.Name = "RBImage4"
         Me.RBImage4.Size = New System.Drawing.Size(54, 17)
         Me.RBImage4.TabIndex = 15492
@@ -2405,7 +2410,7 @@ Partial Class frmItmGrp
         'RBImage3
         '
         Me.RBImage3.AutoSize = True
-        Me.RBImage3.Location = New System.Drawing.Point(487, 186)
+        Me.RBImage3.Location = New System.Drawing.Point(0, 53)
         Me.RBImage3.Name = "RBImage3"
         Me.RBImage3.Size = New System.Drawing.Size(54, 17)
         Me.RBImage3.TabIndex = 15491
@@ -2416,7 +2421,7 @@ Partial Class frmItmGrp
         'RBImage2
         '
         Me.RBImage2.AutoSize = True
-        Me.RBImage2.Location = New System.Drawing.Point(487, 160)
+        Me.RBImage2.Location = New System.Drawing.Point(0, 27)
         Me.RBImage2.Name = "RBImage2"
         Me.RBImage2.Size = New System.Drawing.Size(54, 17)
         Me.RBImage2.TabIndex = 15490
@@ -2427,7 +2432,7 @@ Partial Class frmItmGrp
         'RBImage1
         '
         Me.RBImage1.AutoSize = True
-        Me.RBImage1.Location = New System.Drawing.Point(487, 133)
+        Me.RBImage1.Location = New System.Drawing.Point(0, 0)
         Me.RBImage1.Name = "RBImage1"
         Me.RBImage1.Size = New System.Drawing.Size(54, 17)
         Me.RBImage1.TabIndex = 15489

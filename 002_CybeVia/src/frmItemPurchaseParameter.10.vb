@@ -199,10 +199,18 @@ Partial Public Class frmItemPurchaseParameter
         End If
 
         If ColNumber = GrdTag_GrdAmount Then
-            ' The price is derived back from amount divided by main quantity, whatever
-            ' ListPriceAppliedOn says. The other amount column is not touched. Example: 250 / 4
-            ' gives 62.50.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            ' The price is derived back from amount divided by the quantity that
+            ' ListPriceAppliedOn charges on, main quantity by default. A zero quantity leaves the
+            ' price as it is. The other amount column is not touched. Example: 250 / 4 gives 62.50.
+            Dim chargedQty As Object = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
+            If ListPriceAppliedOn = 1 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
+            ElseIf ListPriceAppliedOn = 2 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value
+            End If
+            If Val(chargedQty) <> 0 Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / chargedQty, 2)
+            End If
         End If
 
 

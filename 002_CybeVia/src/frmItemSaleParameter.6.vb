@@ -140,11 +140,19 @@ Partial Public Class frmItemSaleParameter
 
 
         ' Editing the line amount works the net price out backwards. For example, an amount of 50
-        ' over a main quantity of 4 gives a price of 12.50. The price is always divided by the
-        ' main quantity here, whatever unit ListPriceAppliedOn selects. The amount cells
-        ' themselves are not rewritten in this step.
+        ' over a main quantity of 4 gives a price of 12.50. The price is divided by the quantity
+        ' of the unit ListPriceAppliedOn selects, main by default; a zero quantity leaves the
+        ' price as it is. The amount cells themselves are not rewritten in this step.
         If ColNumber = GrdTag_GrdAmount Then
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value, 2)
+            Dim chargedQty As Object = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value
+            If ListPriceAppliedOn = 1 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value
+            ElseIf ListPriceAppliedOn = 2 Then
+                chargedQty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value
+            End If
+            If Val(chargedQty) <> 0 Then
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value / chargedQty, 2)
+            End If
         End If
 
 

@@ -111,7 +111,7 @@ Partial Public Class frmItemPurchaseParameter2
             ItemImage.Focus()
             Dim ibrowse As New OpenFileDialog
             ibrowse.Title = "Choose a Profile Photo"
-            ibrowse.InitialDirectory = "%USERPROFILE%\My Documents\Downloads"
+            ibrowse.InitialDirectory = Environment.ExpandEnvironmentVariables("%USERPROFILE%\My Documents\Downloads")
             ibrowse.Filter = "Picture Files(*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
             ibrowse.FilterIndex = 2
             ibrowse.RestoreDirectory = True

@@ -419,4 +419,18 @@ Public Class MasterFormTests
             GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code = 98831")
         End Try
     End Sub
+
+    ' Enter on the description of Party Wise Item Code's last row leaves the cursor there (it moved to a row past the
+    ' grid and threw).
+    <Fact>
+    Public Sub PartyWiseItem_EnterOnTheLastRowsDescription_StaysOnTheLastRow()
+        GALRAZO.Tests.TestCompany.Open()
+        Using F As New frmPartyWiseItem
+            F.Show()
+            Dim Last As Integer = F.KpGridW1.Grid.RowCount - 1
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(Last).Cells(1)
+            GetType(frmPartyWiseItem).GetMethod("KpGridW1_RowColEnter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Return)})
+            Assert.Equal(Last, F.KpGridW1.Grid.CurrentCell.RowIndex)
+        End Using
+    End Sub
 End Class

@@ -47,4 +47,17 @@ Public Class ParameterConfigTests
             GlobalConstant.ConfInventoryVij = Was
         End Try
     End Sub
+
+    ' In Parameter Settings an image parameter can be chosen beside the HSN parameter, so both are saved (choosing the
+    ' image parameter cleared the HSN one, as all ten buttons were one group).
+    <Fact>
+    Public Sub ParameterSettings_ChoosingAnImageParameter_KeepsTheHsnParameter()
+        TestCompany.Open()
+        Using F As New CybeVia.frmParameter
+            F.Show()
+            F.RBP1.Checked = True
+            F.RBImage2.Checked = True
+            Assert.Equal({True, True}, {F.RBP1.Checked, F.RBImage2.Checked})
+        End Using
+    End Sub
 End Class

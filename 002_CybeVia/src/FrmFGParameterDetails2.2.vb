@@ -28,7 +28,7 @@ Partial Public Class FrmFGParameterDetails2
                     ColumnName = "REGULAR"
                 End If
             ElseIf Rs_Column.Fields("tagname").Value = "Grid_Font_Size" Then
-                ColumnSize = Val(Rs_Column.Fields("Width").Value)
+                If Val(Rs_Column.Fields("Width").Value) > 0 Then ColumnSize = Val(Rs_Column.Fields("Width").Value)
             ElseIf Rs_Column.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(Rs_Column.Fields("Width").Value)
 

@@ -51,7 +51,7 @@ Partial Public Class frmFGParameterDetails
             ElseIf Rs.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' The font-size row keeps its size in the width field. It defaults to 9 when the
                 ' row is absent.
-                FontSize = Val(Rs.Fields("Width").Value)
+                If Val(Rs.Fields("Width").Value) > 0 Then FontSize = Val(Rs.Fields("Width").Value)
             ElseIf Rs.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(Rs.Fields("Width").Value)
             ElseIf Rs.Fields("tagname").Value = "GrdTag_P_In_Param1" Then

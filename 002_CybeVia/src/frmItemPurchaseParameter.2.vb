@@ -32,7 +32,7 @@ Partial Public Class frmItemPurchaseParameter
                 End If
             ElseIf Rs.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' The size is also taken from the width field and replaces the default of 9.
-                FONTSIZE = Val(Rs.Fields("Width").Value)
+                If Val(Rs.Fields("Width").Value) > 0 Then FONTSIZE = Val(Rs.Fields("Width").Value)
             ElseIf Rs.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(Rs.Fields("Width").Value)
             ElseIf Rs.Fields("tagname").Value = "GrdTag_P_In_Batch" Then

@@ -22,8 +22,8 @@ Partial Public Class frmItemPurchaseParameter2
                 End If
             ElseIf RSColumnConfig.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' Val gives 0 for text that is not numeric, and the Font constructor rejects a
-                ' size of 0 or less, so this row must hold a positive number.
-                Font_Size = Val(RSColumnConfig.Fields("Width").Value)
+                ' size of 0 or less, so such a value keeps the current size.
+                If Val(RSColumnConfig.Fields("Width").Value) > 0 Then Font_Size = Val(RSColumnConfig.Fields("Width").Value)
             ElseIf RSColumnConfig.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(RSColumnConfig.Fields("Width").Value)
 

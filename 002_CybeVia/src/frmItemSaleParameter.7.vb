@@ -42,7 +42,7 @@ Partial Public Class frmItemSaleParameter
                 End If
             ElseIf RsP.Fields("tagname").Value = "Grid_Font_Size" Then
                 ' FontSize stays 9 if no Grid_Font_Size row exists.
-                FontSize = Val(RsP.Fields("Width").Value)
+                If Val(RsP.Fields("Width").Value) > 0 Then FontSize = Val(RsP.Fields("Width").Value)
             ElseIf RsP.Fields("tagname").Value = "Grid_Font_Size" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(RsP.Fields("Width").Value)
             ElseIf RsP.Fields("tagname").Value = "Grid_Header_Height_Out" Then

@@ -27,7 +27,7 @@ Partial Public Class frmPackingParameter
                     KpFontStyle = "REGULAR"
                 End If
             ElseIf rsColumnConfig.Fields("tagname").Value = "Grid_Font_Size" Then
-                KpFonts = Val(rsColumnConfig.Fields("Width").Value)
+                If Val(rsColumnConfig.Fields("Width").Value) > 0 Then KpFonts = Val(rsColumnConfig.Fields("Width").Value)
             ElseIf rsColumnConfig.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(rsColumnConfig.Fields("Width").Value)
             ElseIf rsColumnConfig.Fields("tagname").Value = "GrdTag_P_In_Batch" Then

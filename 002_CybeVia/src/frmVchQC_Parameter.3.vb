@@ -307,9 +307,9 @@ Partial Public Class frmVchQC_Parameter
                     fonttype = "REGULAR"
                 End If
             ElseIf r_Col.Fields("tagname").Value = "Grid_Font_Size" Then
-                ' A stored size of 0, or text that Val reads as 0, makes the Font constructor
-                ' throw ArgumentException.
-                fontsize = Val(r_Col.Fields("Width").Value)
+                ' A stored size of 0, or text that Val reads as 0, keeps the current size: the
+                ' Font constructor rejects it.
+                If Val(r_Col.Fields("Width").Value) > 0 Then fontsize = Val(r_Col.Fields("Width").Value)
             ElseIf r_Col.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(r_Col.Fields("Width").Value)
             ElseIf r_Col.Fields("tagname").Value = "GrdTag_P_In_Param1" Then

@@ -539,7 +539,7 @@ InsertGridErr:
                     FontType = "REGULAR"
                 End If
             ElseIf rs.Fields("tagname").Value = "Grid_Font_Size" Then
-                GridFontSize = Val(rs.Fields("Width").Value)
+                If Val(rs.Fields("Width").Value) > 0 Then GridFontSize = Val(rs.Fields("Width").Value)
             ElseIf rs.Fields("tagname").Value = "Grid_Header_Height_In" Then
                 KpGridW1.Grid.ColumnHeadersHeight = Val(rs.Fields("Width").Value)
             ElseIf rs.Fields("tagname").Value = "GrdTag_P_In_Param1" Then

@@ -91,7 +91,7 @@ namespace GALRAZO
 			"1 PartyItemCode(MasterCode LONG,srno LONG,itemcode LONG,description MEMO)",
 			"2 PartyPriceStracture(VchType LONG,Type LONG,PartyCode LONG,PartyGrp LONG,ItemCode LONG,ItemGrp LONG,Dated DATETIME,MRP DOUBLE,SalePrice DOUBLE,AltPrice DOUBLE,SubPrice DOUBLE,CompDiscount,CompMarkup,Notional DOUBLE,ApplyOn DOUBLE,Parameter1..5)",
 			"1 PhysicalStkTrack(SrNo LONG,AltQty DOUBLE,AltUnit,ConFAU,ConFSU,ConFTypeAU,ConFTypeSU,FormID,ItemCode LONG,ItemName,MainQty DOUBLE,MainUnit,MCCode LONG,MRP DOUBLE,ParaBCN,SerialNo LONG,SeriesCode LONG,SubQty DOUBLE,SubUnit,TranType LONG,AddFld1..3,Desc1..20,Para1..5)",
-			"2 PreDefineParameter(MasterCode LONG,Alias,AltConFac,FormID,HSNCode LONG,ItemGrpCode LONG,Name,ParameterSrno LONG,SpcAltConFac,SpcSubConFac,SubConFac)",
+			"2 PreDefineParameter(MasterCode LONG,ParameterSrno LONG,ItemGrpCode LONG,Name,Alias,SpcAltConFac,AltConFac,SpcSubConFac,SubConFac,HSNCode LONG)",
 			"1 PrintCategory(BillSundry YESNO,BroughtDown YESNO,CarryOver YESNO,FieldName,Footer YESNO,GrandTotal YESNO,Header YESNO,ItemDetails YESNO,SubHeader YESNO,SubTotal YESNO,Title)",
 			"1 ProcessBomMaster(MasterCode LONG,Srno LONG,AltQty DOUBLE,bin,ItemCode LONG,MC,ModeType,processCode LONG,Qty DOUBLE,remark MEMO,SubQty DOUBLE,remark1,Unit DOUBLE,WorkArea,Price DOUBLE,Amount DOUBLE,MainQty DOUBLE,ParamYesNo YESNO,Worker DOUBLE,Machine DOUBLE,LabourCharges DOUBLE,Wastage DOUBLE,ProcessMC DOUBLE,ItemType DOUBLE,WastageType DOUBLE,BaseItem DOUBLE,CostCal DOUBLE)",
 			"1 ProcessBomParameter(FormID,Mastercode LONG,GridSrNo LONG,ProcessCode LONG,ItemCode LONG,MCCode LONG,BinCode LONG,Srno LONG,P1..5,V1..2 DOUBLE)",

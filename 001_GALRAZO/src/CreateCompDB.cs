@@ -157,6 +157,12 @@ namespace GALRAZO
 			KP_CreateAccess(TmpPath);
 			GlobalConntion.KP_OpenConn(GlobalConntion.KP_Tmp_Conn, KP_JetProvider + TmpPath);
 			KP_CreateTables(GlobalConntion.KP_Tmp_Conn, "1", false);
+			// frmParameterPreDefine's inserts name no columns; the temporary PreDefineParameter has FormID before the others.
+			List<string[]> PreDefine = KP_Columns()["PreDefineParameter"];
+			string Cols = "[FormID] TEXT(255)";
+			for (int i = 1; i < PreDefine.Count; i++) Cols += ", [" + PreDefine[i][0] + "] " + PreDefine[i][1];
+			GlobalConntion.KP_Tmp_Conn.Execute("DROP TABLE [PreDefineParameter]");
+			GlobalConntion.KP_Tmp_Conn.Execute("CREATE TABLE [PreDefineParameter] (" + Cols + ")");
 		}
 
 		// Acc_Model: the folder COMPnnnn (next free number) in the data directory, with db.dds and the

@@ -60,4 +60,17 @@ Public Class ParameterConfigTests
             Assert.Equal({True, True}, {F.RBP1.Checked, F.RBImage2.Checked})
         End Using
     End Sub
+
+    ' A predefined parameter value saved from its Add screen (frmParameterPreDefine) is stored in the year's file.
+    <Fact>
+    Public Sub PredefinedParameterValue_IsSaved()
+        TestCompany.Open()
+        Using F As New CybeVia.frmParameterPreDefine With {.FormID = "PPD", .ParameterSrno = 1, .ParaMasterGrpCode = -1}
+            F.Show()
+            F.txtParameter.TextBox1.Text = "Teal"
+            F.txtSubConFac.TextBox1.Text = "2.5"
+            F.GetType().GetMethod("cmdSave_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.Equal(2.5, CDbl(TestCompany.Rows("Select SubConFac from PreDefineParameter where Name = 'Teal' and ParameterSrno = 1").Fields("SubConFac").Value))
+    End Sub
 End Class

@@ -379,6 +379,7 @@ Public Class frmMachine
             If rs.RecordCount > 0 Then
                 Me.txtName.TextBox1.Text = rs.Fields("Name").Value
             End If
+            rs.Close()
         End If
     End Sub
 End Class

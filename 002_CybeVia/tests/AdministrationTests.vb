@@ -175,4 +175,17 @@ Public Class AdministrationTests
         End Using
         Assert.Equal(CDbl(Target), CDbl(TestCompany.Rows("Select ItemCode from VchItemRef where FormID = 'MRG1'").Fields("ItemCode").Value))
     End Sub
+
+    ' House Keeping > Deactivate Master for Bill Sundry, Enter on the status "All": the grid lists every bill sundry.
+    <Fact>
+    Public Sub DeactivateMaster_BillSundryAll_ListsTheBillSundries()
+        TestCompany.Open()
+        MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "Deactivate Freight", .PrintName = "Deactivate Freight", .AliasName = ""}, 9)
+        Using F As New CybeVia.frmMasterBlockDeactive
+            F.Show()
+            F.KpListDefault1.TextBox1.Text = "Bill Sundry"
+            GetType(CybeVia.frmMasterBlockDeactive).GetMethod("KpListDefault2_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal(CInt(TestCompany.Rows("Select Count(*) as N from Master1 where MasterType = 9").Fields("N").Value), F.KpGridW1.Grid.RowCount)
+        End Using
+    End Sub
 End Class

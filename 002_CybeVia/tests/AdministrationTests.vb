@@ -188,4 +188,30 @@ Public Class AdministrationTests
             Assert.Equal(CInt(TestCompany.Rows("Select Count(*) as N from Master1 where MasterType = 9").Fields("N").Value), F.KpGridW1.Grid.RowCount)
         End Using
     End Sub
+
+    ' House Keeping > Block Master: a group blocked in the grid loaded for Account Group is saved as blocked, even when
+    ' the master type was changed to Item Group before the save.
+    <Fact>
+    Public Sub BlockMaster_TypeChangedBeforeSave_BlocksTheGroupTheGridShowed()
+        TestCompany.Open()
+        Using F As New CybeVia.frmMasterBlock
+            F.Show()
+            F.txtMasterType.TextBox1.Text = "Account Group"
+            GetType(CybeVia.frmMasterBlock).GetMethod("KpListDefault2_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.Enter)})
+            Dim Name As String = F.KpGridW1.Grid.Rows(0).Cells(0).Value
+            F.KpGridW1.Grid.Rows(0).Cells(1).Value = "Y"
+            F.txtMasterType.TextBox1.Text = "Item Group"
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                           CybeVia.CompInfo.YesNoClick = 1 : Open.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                GetType(CybeVia.frmMasterBlock).GetMethod("Button1_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            End Using
+            Dim Code As Long = GlobalConstant.C_MS.MasterName2Code(Name, 1, 0)
+            Assert.NotEqual(0, CInt(TestCompany.Rows("Select BlockMaster from MasterHelp where Mastercode = " & Code).Fields("BlockMaster").Value))
+        End Using
+    End Sub
 End Class

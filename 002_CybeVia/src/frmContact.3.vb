@@ -294,7 +294,7 @@ Partial Public Class frmContact
             ElseIf (e.KeyCode = Keys.S And e.Control = True) Or (e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2 And Button15.Visible = True And cmdSave.Enabled = True) Then
                 If cmdSave.Enabled = False Then Exit Sub
                 cmdSave_Click(sender, e)
-            ElseIf (e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2) Then
+            ElseIf ((e.KeyCode = Keys.S And e.Alt = True) Or (e.KeyCode = Keys.F2)) And TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then
                 TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
             ElseIf e.KeyCode = Keys.F1 And TabControl1.SelectedIndex > 0 Then
                 TabControl1.SelectTab(TabControl1.SelectedIndex - 1)

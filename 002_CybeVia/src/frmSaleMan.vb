@@ -417,7 +417,7 @@ Public Class frmSaleMan
             If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Modify = False And ModMasterCode > 0 Then Exit Sub
             If NewGlobalConstant.ConfUserControl.MasterDetails.Salesman_Add = False And ModMasterCode = 0 Then Exit Sub
             cmdSave_Click(sender, e)
-        ElseIf (e.KeyCode = Keys.S And e.Alt = True) Or e.KeyCode = Keys.F2 Then
+        ElseIf ((e.KeyCode = Keys.S And e.Alt = True) Or e.KeyCode = Keys.F2) And TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then
             TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
         ElseIf e.KeyCode = Keys.F1 And TabControl1.SelectedIndex > 0 Then
             ' F1 steps back one page but never before the first. Alt+F1 has already been handled

@@ -433,4 +433,19 @@ Public Class MasterFormTests
             Assert.Equal(Last, F.KpGridW1.Grid.CurrentCell.RowIndex)
         End Using
     End Sub
+
+    ' Material Center Add with its purchase credit-days box cleared saves the location.
+    <Fact>
+    Public Sub LocationAdd_CreditDaysCleared_Saves()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.MaterialCenter_Add = True : ConfUserControl.MasterDetails.MaterialCenter_Modify = True
+        Using F As New frmMC, T As Timer = AnswerYes(New List(Of String))
+            F.Show()
+            F.txtName.TextBox1.Text = "Blank Days Location"
+            F.txtGrpName.TextBox1.Text = CStr(GALRAZO.Tests.TestCompany.Rows("Select Name from Master1 where MasterType = 10").Fields("Name").Value)
+            F.txtCrDaysPur.TextBox1.Text = ""
+            GetType(frmMC).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Assert.True(GALRAZO.GlobalConstant.C_MS.MasterName2Code("Blank Days Location", 11, 0) > 0)
+    End Sub
 End Class

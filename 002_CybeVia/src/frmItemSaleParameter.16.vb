@@ -117,12 +117,12 @@ Partial Public Class frmItemSaleParameter
             ClsRs = Nothing
         End If
 
-        ' Stage 3 falls back from the party to the party's group, using Type 5 rows that match all
+        ' Stage 3 falls back from the party to the party's group, using Type 6 rows that match all
         ' five parameters.
         If GatePassChecked = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
 
-            SqlStr_ParGrp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
+            SqlStr_ParGrp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             ' The query run here is SqlStr_ParGrp. SqlStr built just above is not passed to
             ' RunSqlQueryReturn.
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr_ParGrp & " ORDER BY Dated DESC ", 0)

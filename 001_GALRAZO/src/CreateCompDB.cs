@@ -84,16 +84,17 @@ namespace GALRAZO
 			}
 		}
 
-		// Makes on Conn every table of database Db ("0" company, "1" financial year).
-		private static void KP_CreateTables(ADODB.Connection Conn, string Db, bool SqlServer)
+		// Makes on Conn every table of database Db ("0" company, "1" financial year). In the temporary
+		// database (Tmp) PreDefineParameter has FormID before its columns: frmParameterPreDefine's inserts name none.
+		private static void KP_CreateTables(ADODB.Connection Conn, string Db, bool SqlServer, bool Tmp = false)
 		{
 			foreach (KeyValuePair<string, List<string[]>> Table in KP_Columns())
 			{
 				if (Table.Value[0][0] != Db && Table.Value[0][0] != "2") continue;
-				string Sql = "";
+				string Sql = Tmp && Table.Key == "PreDefineParameter" ? "[FormID] TEXT(255)" : "";
 				for (int i = 1; i < Table.Value.Count; i++)
 				{
-					Sql += (i > 1 ? ", [" : "[") + Table.Value[i][0] + "] " + (SqlServer ? KP_SqlType(Table.Value[i][1]) : Table.Value[i][1]);
+					Sql += (Sql != "" ? ", [" : "[") + Table.Value[i][0] + "] " + (SqlServer ? KP_SqlType(Table.Value[i][1]) : Table.Value[i][1]);
 				}
 				Conn.Execute("CREATE TABLE [" + Table.Key + "] (" + Sql + ")");
 			}
@@ -156,13 +157,7 @@ namespace GALRAZO
 			if (File.Exists(TmpPath.Replace('\\', Path.DirectorySeparatorChar))) File.Delete(TmpPath.Replace('\\', Path.DirectorySeparatorChar));
 			KP_CreateAccess(TmpPath);
 			GlobalConntion.KP_OpenConn(GlobalConntion.KP_Tmp_Conn, KP_JetProvider + TmpPath);
-			KP_CreateTables(GlobalConntion.KP_Tmp_Conn, "1", false);
-			// frmParameterPreDefine's inserts name no columns; the temporary PreDefineParameter has FormID before the others.
-			List<string[]> PreDefine = KP_Columns()["PreDefineParameter"];
-			string Cols = "[FormID] TEXT(255)";
-			for (int i = 1; i < PreDefine.Count; i++) Cols += ", [" + PreDefine[i][0] + "] " + PreDefine[i][1];
-			GlobalConntion.KP_Tmp_Conn.Execute("DROP TABLE [PreDefineParameter]");
-			GlobalConntion.KP_Tmp_Conn.Execute("CREATE TABLE [PreDefineParameter] (" + Cols + ")");
+			KP_CreateTables(GlobalConntion.KP_Tmp_Conn, "1", false, true);
 		}
 
 		// Acc_Model: the folder COMPnnnn (next free number) in the data directory, with db.dds and the

@@ -66,7 +66,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' Fetches the stored Type 4 settings for this date, party group, item group and
         ' tmpVchtype. MasterName2Code is given kind 1 for the party group and 5 for the item
         ' group, and the modify path below must pass the same kind 5.
-        st = "SELECT *  FROM PartyPriceStracture where Dated = " & GlobalConstant.C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and PartyGrp = " & GlobalConstant.C_MS.MasterName2Code(txtTab4PartyGrp.TextBox1.Text, 1, 0) & "  and ItemGrp = " & GlobalConstant.C_MS.MasterName2Code(txtTab4ItemGrp.TextBox1.Text, 5, 0) & " and VchType = " & tmpVchtype & " and Type = 4 "
+        st = "SELECT *  FROM PartyPriceStracture where Dated = " & GlobalConstant.C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtTab4Date.TextBox1.Text, False)) & " and PartyGrp = " & GlobalConstant.C_MS.MasterName2Code(txtTab4PartyGrp.TextBox1.Text, 1, 0) & "  and ItemGrp = " & GlobalConstant.C_MS.MasterName2Code(txtTab4ItemGrp.TextBox1.Text, 5, 0) & " and VchType = " & tmpVchtype & " and Type = 4 "
         tmpRec = C_EQ.RunSqlQueryReturn(st, 0)
         ii = 0
         ' Reset first so a pair with no stored row shows zeros rather than the figures of the
@@ -93,6 +93,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             ii = ii + 1
             tmpRec.MoveNext()
         Loop
+        tmpRec.Close()
 
     End Sub
 

@@ -27,8 +27,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
                 .ShowDialog(Me)
                 .Dispose()
             End With
-            txtTab5Item.Focus()
-            txtTab5Item.StopValidListAfterEnter = True
+            txtItemParGrpParameter.Focus()
+            txtItemParGrpParameter.StopValidListAfterEnter = True
             Exit Sub
         End If
 
@@ -65,6 +65,22 @@ Partial Public Class frmPartyWiseSaleDiscMark
         txtApplyOn2.ListBox1.SelectedIndex = 0
         txtApplyOn2.ListBox1.Text = "All Parameters"
         txtApplyOn2.TextBox1.Text = "All Parameters"
+
+        txtPara6Predine1.Visible = False
+        txtPara6Predine2.Visible = False
+        txtPara6Predine3.Visible = False
+        txtPara6Predine4.Visible = False
+        txtPara6Predine5.Visible = False
+        txtPara6Open1.Visible = False
+        txtPara6Open2.Visible = False
+        txtPara6Open3.Visible = False
+        txtPara6Open4.Visible = False
+        txtPara6Open5.Visible = False
+        lblPar6App1.Visible = False
+        lblPar6App2.Visible = False
+        lblPar6App3.Visible = False
+        lblPar6App4.Visible = False
+        lblPar6App5.Visible = False
 
         ' Only positions 0 to 4 have captions and fields, so a count above 5 adds nothing more
         ' here. A count of 0 skips the loop.
@@ -196,6 +212,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             tmpd = tmpd + 1
             Cn2.MoveNext()
         Loop
+        Cn2.Close()
     End Sub
 
     Private Sub KpGridW6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KpGridW6.Load

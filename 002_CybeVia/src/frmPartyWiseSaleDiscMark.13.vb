@@ -251,7 +251,9 @@ Partial Public Class frmPartyWiseSaleDiscMark
                 KpGridW6.Grid.CurrentCell = KpGridW6.Grid.Rows(KpGridW6.Grid.CurrentRow.Index).Cells(i)
                 KpGridW6.Focus()
             Else
-                KpGridW6.Grid.CurrentCell = KpGridW6.Grid.Rows(KpGridW6.Grid.CurrentRow.Index + 1).Cells(1)
+                If KpGridW6.Grid.CurrentRow.Index < KpGridW6.Grid.RowCount - 1 Then
+                    KpGridW6.Grid.CurrentCell = KpGridW6.Grid.Rows(KpGridW6.Grid.CurrentRow.Index + 1).Cells(1)
+                End If
                 KpGridW6.Focus()
             End If
             ' Hidden only after the grid has taken focus and the next cell is set.

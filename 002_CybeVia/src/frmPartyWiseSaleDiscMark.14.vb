@@ -237,6 +237,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             tmpI = tmpI + 1
             tmpRecSet2.MoveNext()
         End While
+        tmpRecSet2.Close()
 
     End Sub
 
@@ -286,7 +287,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara6Open4.Visible = False
             txtPara6Open5.Visible = False
 
-            If ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1 Then txtPara6Predine1.Visible = True
+            txtPara6Predine1.Visible = (ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine1 = 1)
             txtPara6Predine2.Visible = False
             txtPara6Predine3.Visible = False
             txtPara6Predine4.Visible = False
@@ -307,7 +308,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara6Open5.Visible = False
 
             txtPara6Predine1.Visible = False
-            If ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1 Then txtPara6Predine2.Visible = True
+            txtPara6Predine2.Visible = (ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine2 = 1)
             txtPara6Predine3.Visible = False
             txtPara6Predine4.Visible = False
             txtPara6Predine5.Visible = False
@@ -328,7 +329,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
             txtPara6Predine1.Visible = False
             txtPara6Predine2.Visible = False
-            If ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1 Then txtPara6Predine3.Visible = True
+            txtPara6Predine3.Visible = (ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine3 = 1)
             txtPara6Predine4.Visible = False
             txtPara6Predine5.Visible = False
 
@@ -349,7 +350,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara6Predine1.Visible = False
             txtPara6Predine2.Visible = False
             txtPara6Predine3.Visible = False
-            If ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1 Then txtPara6Predine4.Visible = True
+            txtPara6Predine4.Visible = (ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine4 = 1)
             txtPara6Predine5.Visible = False
 
         ElseIf txtApplyOn2.ListBox1.SelectedIndex = 5 Then
@@ -370,7 +371,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             txtPara6Predine2.Visible = False
             txtPara6Predine3.Visible = False
             txtPara6Predine4.Visible = False
-            If ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1 Then txtPara6Predine5.Visible = True
+            txtPara6Predine5.Visible = (ConfInventoryVij.udtInvParameterDet.udtInvParameterSettingDet.Predefine5 = 1)
 
         Else
 

@@ -7,6 +7,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' Without an item nothing is written to the grid or the table, and the entry fields are
         ' not reset.
         If txtItemParGrpParameter.TextBox1.Text = "" Then GoTo ExitSave
+        If Not IsNumeric(txtTab6MRP.TextBox1.Text) Or Not IsNumeric(txtTab6SalePrice.TextBox1.Text) Then GoTo ExitSave
         Dim tmpPara1 As String
         Dim tmpPara2 As String
         Dim tmpPara3 As String
@@ -54,7 +55,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         I = 0
         Dim tmpfound As Boolean
         For I = 0 To KpGridW6.Grid.RowCount - 1
-            If KpGridW6.Grid.Rows(I).Cells(0).Value = txtItemParGrpParameter.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(1).Value = txtPara6Open1.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(2).Value = txtPara6Open2.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(3).Value = txtPara6Open3.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(4).Value = txtPara6Open4.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(5).Value = txtPara6Open5.TextBox1.Text Then
+            If KpGridW6.Grid.Rows(I).Cells(0).Value = txtItemParGrpParameter.TextBox1.Text And KpGridW6.Grid.Rows(I).Cells(1).Value = tmpPara1 And KpGridW6.Grid.Rows(I).Cells(2).Value = tmpPara2 And KpGridW6.Grid.Rows(I).Cells(3).Value = tmpPara3 And KpGridW6.Grid.Rows(I).Cells(4).Value = tmpPara4 And KpGridW6.Grid.Rows(I).Cells(5).Value = tmpPara5 Then
                 tmpfound = True
                 Exit For
             End If
@@ -88,8 +89,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
         If oRs.RecordCount > 0 Then
 
 
-            ' CDbl throws on empty or non-numeric price text. By then the grid row has already
-            ' been written.
+            ' CDbl throws on empty or non-numeric price text. Both prices were checked as numeric
+            ' before anything was written.
             tmpstr = "Update  PartyPriceStracture set  [VchType] = " & tmpVchtype & "  ,[Type] = 6 ,[PartyCode] = 0 ,[PartyGrp] = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & " ,[ItemCode] = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & " ,[ItemGrp] = 0  ,[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & " ,[MRP]=" & CDbl(txtTab6MRP.TextBox1.Text) & " ,[SalePrice] = " & CDbl(txtTab6SalePrice.TextBox1.Text) & ",[AltPrice] = 0,[SubPrice] = 0 ,[CompDiscount] = '" & SqlText(txtTab6Discount.TextBox1.Text) & "' ,[CompMarkup] = '" & SqlText(txtTab6Markup.TextBox1.Text) & "' ,[Notional]  = 0   ,"
 
             If txtPara6Open1.Visible = True Then tmpstr = tmpstr & " [Parameter1] = '" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param1).Value) & "',"
@@ -98,11 +99,11 @@ Partial Public Class frmPartyWiseSaleDiscMark
             If txtPara6Open4.Visible = True Then tmpstr = tmpstr & " [Parameter4] = '" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param4).Value) & "',"
             If txtPara6Open5.Visible = True Then tmpstr = tmpstr & " [Parameter5] = '" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param5).Value) & "' ,"
 
-            If txtPara6Open1.Visible = False Then tmpstr = tmpstr & " [Parameter1] = '@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param1).Value, 1, 0, -1) & "',"
-            If txtPara6Open2.Visible = False Then tmpstr = tmpstr & " [Parameter2] = '@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param2).Value, 2, 0, -1) & "',"
-            If txtPara6Open3.Visible = False Then tmpstr = tmpstr & " [Parameter3] = '@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param3).Value, 3, 0, -1) & "',"
-            If txtPara6Open4.Visible = False Then tmpstr = tmpstr & " [Parameter4] = '@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param4).Value, 4, 0, -1) & "',"
-            If txtPara6Open5.Visible = False Then tmpstr = tmpstr & " [Parameter5] = '@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param5).Value, 5, 0, -1) & "' ,"
+            If txtPara6Open1.Visible = False Then tmpstr = tmpstr & " [Parameter1] = '" & SqlText(txtPara6Open1.TextBox1.Text) & "',"
+            If txtPara6Open2.Visible = False Then tmpstr = tmpstr & " [Parameter2] = '" & SqlText(txtPara6Open2.TextBox1.Text) & "',"
+            If txtPara6Open3.Visible = False Then tmpstr = tmpstr & " [Parameter3] = '" & SqlText(txtPara6Open3.TextBox1.Text) & "',"
+            If txtPara6Open4.Visible = False Then tmpstr = tmpstr & " [Parameter4] = '" & SqlText(txtPara6Open4.TextBox1.Text) & "',"
+            If txtPara6Open5.Visible = False Then tmpstr = tmpstr & " [Parameter5] = '" & SqlText(txtPara6Open5.TextBox1.Text) & "' ,"
 
             ' The WHERE repeats the SELECT's key, including the same date conversion, so the
             ' update hits the rows just found.
@@ -119,19 +120,19 @@ Partial Public Class frmPartyWiseSaleDiscMark
             ' Each parameter gets exactly one value, raw or encoded, so the column count matches
             ' the list above.
             If txtPara6Open1.Visible = True Then tmpstr = tmpstr & "'" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param1).Value) & "' ,"
-            If txtPara6Open1.Visible = False Then tmpstr = tmpstr & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param1).Value, 1, 0, -1) & "' ,"
+            If txtPara6Open1.Visible = False Then tmpstr = tmpstr & "'" & SqlText(txtPara6Open1.TextBox1.Text) & "' ,"
 
             If txtPara6Open2.Visible = True Then tmpstr = tmpstr & "'" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param2).Value) & "',"
-            If txtPara6Open2.Visible = False Then tmpstr = tmpstr & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param2).Value, 2, 0, -1) & "',"
+            If txtPara6Open2.Visible = False Then tmpstr = tmpstr & "'" & SqlText(txtPara6Open2.TextBox1.Text) & "',"
 
             If txtPara6Open3.Visible = True Then tmpstr = tmpstr & "'" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param3).Value) & "',"
-            If txtPara6Open3.Visible = False Then tmpstr = tmpstr & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param3).Value, 3, 0, -1) & "',"
+            If txtPara6Open3.Visible = False Then tmpstr = tmpstr & "'" & SqlText(txtPara6Open3.TextBox1.Text) & "',"
 
             If txtPara6Open4.Visible = True Then tmpstr = tmpstr & "'" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param4).Value) & "', "
-            If txtPara6Open4.Visible = False Then tmpstr = tmpstr & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param4).Value, 4, 0, -1) & "', "
+            If txtPara6Open4.Visible = False Then tmpstr = tmpstr & "'" & SqlText(txtPara6Open4.TextBox1.Text) & "', "
 
             If txtPara6Open5.Visible = True Then tmpstr = tmpstr & "'" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param5).Value) & "' , "
-            If txtPara6Open5.Visible = False Then tmpstr = tmpstr & "'@#@#@#" & C_MS.MasterParaName2Code(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param5).Value, 5, 0, -1) & "' , "
+            If txtPara6Open5.Visible = False Then tmpstr = tmpstr & "'" & SqlText(txtPara6Open5.TextBox1.Text) & "' , "
 
             ' SelectedIndex is -1 when nothing is selected in the list.
             tmpstr = tmpstr & " " & txtApplyOn2.ListBox1.SelectedIndex & " "

@@ -69,6 +69,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             TmpSrno = TmpSrno + 1
             rsData.MoveNext()
         Loop
+        If rsData.State = ADODB.ObjectStateEnum.adStateOpen Then rsData.Close()
 
     End Sub
 
@@ -129,6 +130,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             TmpSrno = TmpSrno + 1
             rsData.MoveNext()
         Loop
+        If rsData.State = ADODB.ObjectStateEnum.adStateOpen Then rsData.Close()
     End Sub
 
     Private Sub txtPara5Predine1_Load(sender As Object, e As EventArgs) Handles txtPara5Predine1.Load
@@ -163,7 +165,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             frmParameterPreDefine.lblTitle.Text = "Parameter Master - Modify"
             frmParameterPreDefine.ParaMasterGrpCode = txtPara5Predine1.ListParameterGrpCode_CodeAllocate
             frmParameterPreDefine.ParameterSrno = 1
-            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine1.TextBox1.Text, 1, 0, txtPara6Predine1.ListParameterGrpCode_CodeAllocate)
+            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine1.TextBox1.Text, 1, 0, txtPara5Predine1.ListParameterGrpCode_CodeAllocate)
             frmParameterPreDefine.ShowDialog(Me)
             frmParameterPreDefine.Dispose()
             ' An empty Master_AltM means nothing was returned from the editor, and the field is
@@ -208,7 +210,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             frmParameterPreDefine.lblTitle.Text = "Parameter Master - Modify"
             frmParameterPreDefine.ParaMasterGrpCode = txtPara5Predine2.ListParameterGrpCode_CodeAllocate
             frmParameterPreDefine.ParameterSrno = 2
-            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine2.TextBox1.Text, 2, 0, txtPara6Predine2.ListParameterGrpCode_CodeAllocate)
+            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine2.TextBox1.Text, 2, 0, txtPara5Predine2.ListParameterGrpCode_CodeAllocate)
             frmParameterPreDefine.ShowDialog(Me)
             frmParameterPreDefine.Dispose()
             If Master_AltM = "" Then
@@ -247,7 +249,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             frmParameterPreDefine.lblTitle.Text = "Parameter Master - Modify"
             frmParameterPreDefine.ParaMasterGrpCode = txtPara5Predine3.ListParameterGrpCode_CodeAllocate
             frmParameterPreDefine.ParameterSrno = 3
-            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine3.TextBox1.Text, 3, 0, txtPara6Predine3.ListParameterGrpCode_CodeAllocate)
+            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine3.TextBox1.Text, 3, 0, txtPara5Predine3.ListParameterGrpCode_CodeAllocate)
             frmParameterPreDefine.ShowDialog(Me)
             frmParameterPreDefine.Dispose()
             If Master_AltM = "" Then
@@ -285,7 +287,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             frmParameterPreDefine.lblTitle.Text = "Parameter Master - Modify"
             frmParameterPreDefine.ParaMasterGrpCode = txtPara5Predine4.ListParameterGrpCode_CodeAllocate
             frmParameterPreDefine.ParameterSrno = 4
-            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine4.TextBox1.Text, 4, 0, txtPara6Predine4.ListParameterGrpCode_CodeAllocate)
+            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine4.TextBox1.Text, 4, 0, txtPara5Predine4.ListParameterGrpCode_CodeAllocate)
             frmParameterPreDefine.ShowDialog(Me)
             frmParameterPreDefine.Dispose()
             If Master_AltM = "" Then
@@ -323,7 +325,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             frmParameterPreDefine.lblTitle.Text = "Parameter Master - Modify"
             frmParameterPreDefine.ParaMasterGrpCode = txtPara5Predine5.ListParameterGrpCode_CodeAllocate
             frmParameterPreDefine.ParameterSrno = 5
-            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine5.TextBox1.Text, 5, 0, txtPara6Predine5.ListParameterGrpCode_CodeAllocate)
+            frmParameterPreDefine.ParaMasterCode = C_MS.MasterParaName2Code(txtPara5Predine5.TextBox1.Text, 5, 0, txtPara5Predine5.ListParameterGrpCode_CodeAllocate)
             frmParameterPreDefine.ShowDialog(Me)
             frmParameterPreDefine.Dispose()
             If Master_AltM = "" Then

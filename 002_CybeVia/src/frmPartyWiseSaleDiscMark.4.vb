@@ -23,13 +23,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Dim mNotionalDisc As Double
 
 
-        ' Built before the item box is cleared below, which would otherwise leave the label
-        ' without the item name.
-        lblLastSave1.Text = "Last Save (Party : " & txtTab1Party.TextBox1.Text & "  Item : " & txtTab1Item.TextBox1.Text & ")"
-        lblLastSave1.Visible = True
-
-        ' CDate parses the text using the current culture's date format.
-        mDate = CDate(txtTab1Date.TextBox1.Text)
+        ' Parsed day-first, the same way the reload handlers read this box.
+        mDate = SetDateString_2_DateDDMM(txtTab1Date.TextBox1.Text, False)
         mItemCode = C_MS.MasterName2Code(txtTab1Item.TextBox1.Text, 6, 0)
         mPartyCode = C_MS.MasterName2Code(txtTab1Party.TextBox1.Text, 2, 0)
         mItemGrpCode = C_MS.MasterCode2ParGrpCode(mItemCode)
@@ -45,6 +40,10 @@ Partial Public Class frmPartyWiseSaleDiscMark
         mNotionalDisc = txtTab1Notional.TextBox1.Text
         mDiscount = txtTab1Discount.TextBox1.Text
         mMarkup = txtTab1Markup.TextBox1.Text
+        ' Built before the item box is cleared below, which would otherwise leave the label
+        ' without the item name.
+        lblLastSave1.Text = "Last Save (Party : " & txtTab1Party.TextBox1.Text & "  Item : " & txtTab1Item.TextBox1.Text & ")"
+        lblLastSave1.Visible = True
         ' Type 1 marks discount and markup entries. Every query on this form uses it.
         Dim mType As Integer = 1 ''discount & markup
         Dim tmpQry As String = ""
@@ -65,11 +64,11 @@ Partial Public Class frmPartyWiseSaleDiscMark
             tmpQry = tmpQry & " ,[PartyCode] = " & mPartyCode & ",[PartyGrp] = " & mPartyGrpCode & " "
             tmpQry = tmpQry & " ,[ItemCode] = " & mItemCode & ",[ItemGrp] = " & mItemGrpCode & " "
             tmpQry = tmpQry & " ,[Dated] = " & KP_DateQry(mDate, 0) & " "
-            tmpQry = tmpQry & " ,[MRP]=" & mMRP & ",[SalePrice] = " & mSalePrice & ",[AltPrice] = " & mAltPrice & ""
+            tmpQry = tmpQry & " ,[MRP]=" & SqlNum(mMRP) & ",[SalePrice] = " & SqlNum(mSalePrice) & ",[AltPrice] = " & SqlNum(mAltPrice) & ""
             ' Discount and markup are kept as text, with single quotes doubled so the SQL literal
             ' stays closed.
-            tmpQry = tmpQry & " ,[SubPrice] = " & mSubPrice & ",[CompDiscount] = '" & Replace(mDiscount, "'", "''") & "',[CompMarkup] = '" & Replace(mMarkup, "'", "''") & "' "
-            tmpQry = tmpQry & " ,[Notional]  = " & mNotionalDisc & ""
+            tmpQry = tmpQry & " ,[SubPrice] = " & SqlNum(mSubPrice) & ",[CompDiscount] = '" & Replace(mDiscount, "'", "''") & "',[CompMarkup] = '" & Replace(mMarkup, "'", "''") & "' "
+            tmpQry = tmpQry & " ,[Notional]  = " & SqlNum(mNotionalDisc) & ""
             ' Uses the same filter as the lookup, so every row it found gets the new values. The
             ' key columns are rewritten with unchanged values.
             tmpQry = tmpQry & " where Dated = " & KP_DateQry(mDate, 0) & " and ItemCode = " & mItemCode & "  and PartyCode = " & mPartyCode & " and VchType = " & tmpVchtype & " and Type =" & mType & "  "
@@ -81,7 +80,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
             tmpQry = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice] ,[AltPrice] , [SubPrice],[CompDiscount] ,[CompMarkup] ,[Notional] ) "
             tmpQry = tmpQry & " values ("
-            tmpQry = tmpQry & tmpVchtype & ", " & mType & "," & mPartyCode & "," & mPartyGrpCode & "," & mItemCode & "," & mItemGrpCode & "," & KP_DateQry(mDate, 0) & "," & mMRP & "," & mSalePrice & "," & mAltPrice & "," & mSubPrice & ",'" & Replace(mDiscount, "'", "''") & "','" & Replace(mMarkup, "'", "''") & "'," & mNotionalDisc & ""
+            tmpQry = tmpQry & tmpVchtype & ", " & mType & "," & mPartyCode & "," & mPartyGrpCode & "," & mItemCode & "," & mItemGrpCode & "," & KP_DateQry(mDate, 0) & "," & SqlNum(mMRP) & "," & SqlNum(mSalePrice) & "," & SqlNum(mAltPrice) & "," & SqlNum(mSubPrice) & ",'" & Replace(mDiscount, "'", "''") & "','" & Replace(mMarkup, "'", "''") & "'," & SqlNum(mNotionalDisc) & ""
             tmpQry = tmpQry & ")"
             RS1 = C_EQ.RunSqlQueryExecute(tmpQry, 0, 0, "")
         End If
@@ -137,6 +136,9 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Loop
 
     End Sub
+    Private Function SqlNum(ByVal v As Double) As String
+        Return v.ToString(System.Globalization.CultureInfo.InvariantCulture)
+    End Function
     Private Sub txtTab1Date_Load(sender As Object, e As EventArgs) Handles txtTab1Date.Load
 
     End Sub
@@ -235,9 +237,9 @@ Partial Public Class frmPartyWiseSaleDiscMark
             KpGridW1.Grid.Rows(i).Cells(KpGrid_ItemGrpCode).Value = RS.Fields("ItemGrp").Value
             KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
             i = i + 1
-            ' Lets the form repaint during long loads. Other queued events can also run in the
-            ' middle of the fill.
-            Application.DoEvents()
+            ' Lets the form repaint during long loads without running other queued events in
+            ' the middle of the fill.
+            Me.Refresh()
 
             RS.MoveNext()
         Loop
@@ -288,7 +290,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             KpGridW1.Grid.Rows(i).Cells(KpGrid_ItemGrpCode).Value = RS.Fields("ItemGrp").Value
             KpGridW1.Grid.DefaultCellStyle.SelectionBackColor = Color.White
             i = i + 1
-            Application.DoEvents()
+            Me.Refresh()
 
             RS.MoveNext()
         Loop

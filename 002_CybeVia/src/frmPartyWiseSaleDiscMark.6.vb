@@ -359,8 +359,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
     End Sub
 
     Private Sub txtTab3ItemGrp_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTab3ItemGrp.Text_Change
-        GlobalConstant.SelectVchItemGrp = GlobalConstant.C_MS.MasterName2Code(txtTab5ItemGrp.TextBox1.Text, 5, 0)
-        txtTab5Item.TextBox1.Text = ""
+        GlobalConstant.SelectVchItemGrp = GlobalConstant.C_MS.MasterName2Code(txtTab3ItemGrp.TextBox1.Text, 5, 0)
+        txtTab3Items.TextBox1.Text = ""
     End Sub
 
     Private Sub txtTab5ListPer_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTab5ListPer.Text_GotFocus

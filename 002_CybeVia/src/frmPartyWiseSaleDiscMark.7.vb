@@ -20,7 +20,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         lblLastSave1.Text = "Last Save (Party Group : " & txtTab3Party.TextBox1.Text & "  Item : " & txtTab3Items.TextBox1.Text & ")"
         lblLastSave1.Visible = True
         Dim idate As Date
-        idate = txtTab3Date.TextBox1.Text
+        idate = SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)
 
         Code_Item = C_MS.MasterName2Code(txtTab3Items.TextBox1.Text, 6, 0)
         Code_Party1 = 0
@@ -169,7 +169,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Dim InsertString As String
         Dim Code_Party As Long
         Dim Code_Item As Long
-        InsertString = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(txtTab3Party.TextBox1.Text, 1, 0) & "   and ItemCode = " & C_MS.MasterName2Code(txtTab1Item.TextBox1.Text, 6, 0) & " and VchType = " & tmpVchtype & " and Type =3 "
+        InsertString = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(txtTab3Party.TextBox1.Text, 1, 0) & "   and ItemCode = " & C_MS.MasterName2Code(txtTab3Items.TextBox1.Text, 6, 0) & " and VchType = " & tmpVchtype & " and Type =3 "
         rs = C_EQ.RunSqlQueryReturn(InsertString, 0)
         Dim rscount As Integer
         rscount = 0

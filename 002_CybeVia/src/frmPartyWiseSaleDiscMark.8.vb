@@ -12,9 +12,9 @@ Partial Public Class frmPartyWiseSaleDiscMark
         rsTnm1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         rsThn1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
 
-        ' Rows are filtered by date, party group, the item in txtTab1Item, voucher type and Type
+        ' Rows are filtered by date, party group, the item in txtTab3Items, voucher type and Type
         ' 3. The entered date is turned into the stored long form first so it compares with Dated.
-        rsTnm1 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(txtTab3Party.TextBox1.Text, 1, 0) & "   and ItemCode = " & C_MS.MasterName2Code(txtTab1Item.TextBox1.Text, 6, 0) & " and VchType = " & tmpVchtype & " and Type =3 ", 0)
+        rsTnm1 = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(txtTab3Party.TextBox1.Text, 1, 0) & "   and ItemCode = " & C_MS.MasterName2Code(txtTab3Items.TextBox1.Text, 6, 0) & " and VchType = " & tmpVchtype & " and Type =3 ", 0)
         Dim tmpI As Integer
         tmpI = 0
         ' The grid is sized from RecordCount so each row can be addressed by tmpI. A count that is

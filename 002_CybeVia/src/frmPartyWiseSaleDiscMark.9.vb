@@ -7,12 +7,11 @@ Partial Public Class frmPartyWiseSaleDiscMark
     ''' exists, then relists that party group's prices for the date.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        lblLastSave1.Text = "Last Save (Party : " & txtTab1Party.TextBox1.Text & "  Item : " & txtTab1Item.TextBox1.Text & ")"
-        lblLastSave1.Visible = True
+        lblLastSave4.Text = "Last Save (Party Group : " & txtTab4PartyGrp.TextBox1.Text & "  Item Group : " & txtTab4ItemGrp.TextBox1.Text & ")"
+        lblLastSave4.Visible = True
 
-        ' The implicit String to Date conversion throws if the date field does not hold a readable
-        ' date.
-        Dim tmpDate As Date = txtTab4Date.TextBox1.Text
+        ' The date field is read day first, the same way the reload handlers read it.
+        Dim tmpDate As Date = SetDateString_2_DateDDMM(txtTab4Date.TextBox1.Text, False)
 
         Dim Rs1 As ADODB.Recordset, Rs2 As ADODB.Recordset
 

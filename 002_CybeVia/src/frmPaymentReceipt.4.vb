@@ -146,7 +146,7 @@ Partial Public Class frmPaymentReceipt
             txtTranType.Focus()
             txtTranType.TextBox1.Text = e.KeyChar
             txtTranType.TextBox1.SelectionStart = 1
-            If ListInstType.ListBox1.Items.Count > 0 Then
+            If txtTranType.ListBox1.Items.Count > 0 Then
                 Call SendKeys.Send(" ")
                 Call SendKeys.Send("{backspace}")
             End If

@@ -293,13 +293,13 @@ Public Class frmPendingVch
             ' Only this branch casts v1 to decimal before summing. Jobs are kept while the summed
             ' v1 is above zero, one row per JobId and Dated. The voucher code and date come from
             ' the job's method = 1 row for this party.
-            mstock = "select jobid,vchcode,Dated from (select sum(CAST((v1) AS decimal)) as MQ,JobId, " & _
+            mstock = "select jobid,vchcode,Dated,(select top 1 vchno from tran1 as t where t.vchcode = b.vchcode) as vchno from (select sum(CAST((v1) AS decimal)) as MQ,JobId, " & _
                                          "(select top 1 vchcode from TrackFinishGoods where method = 1 and  Jobid = v.Jobid and PartyCode = v.PartyCode ) as vchcode , " & _
                                          "(select top 1 Dated from TrackFinishGoods where method = 1 and  Jobid = v.Jobid and PartyCode = v.PartyCode ) as Dated " & _
                                          "from TrackFinishGoods as v " & _
                                          "where PartyCode = " & PartyCode & " " & _
                                          "and RecType = 29 " & _
-                                         "  group by Jobid,Dated having sum(CAST((v1) AS decimal)) <> 0 and sum(CAST((v1) AS decimal)) > 0) as b group by vchcode,jobid,PartyCode,Dated"
+                                         "  group by Jobid,Dated,PartyCode having sum(CAST((v1) AS decimal)) <> 0 and sum(CAST((v1) AS decimal)) > 0) as b group by vchcode,jobid,Dated"
         ElseIf RectypeID = 28 Then
             ' The balance is summed per JobId and refcode over RecType 28, 24 and 23. The voucher
             ' code and date come only from a RecType 28 method = 1 row, and vchno is then looked
@@ -457,19 +457,19 @@ Public Class frmPendingVch
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
-                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
+                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  27) as Dated " & _
                                              "from VchItemRef as v where   RecType = " & RectypeID & " " & dateFilter & "   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
                 ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 1 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
-                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
+                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  27) as Dated " & _
                                              "from VchItemRef as v where   RecType = " & RectypeID & " " & dateFilter & " and PartyCode in(select code from master1 as m where m.mastertype=2 and m.parentgrp=" & tmpPartyGrp & ")   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
                 ElseIf GlobalConstant.ConfInventoryVij.udtInvPurchaseQuotationDet.PurchQuotationPartyList = 2 Then
                     mstock = "select vchno,vchcode,Dated from (select Sum(MainQty) as MQ,refcode, " & _
                                              "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 27) as vchcode , " & _
                                              "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType = 27) as vchno, " & _
-                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
+                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  27) as Dated " & _
                                              "from VchItemRef as v where  RecType = " & RectypeID & " " & dateFilter & " and " & selectedPartyQry & "    group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
                 End If
             End If
@@ -500,7 +500,7 @@ Public Class frmPendingVch
                                             "(select top 1 vchcode from Vchitemref where refcode = v.refcode and VchType = 26) as vchcode , " & _
                                             "(select top 1 vchno from Vchitemref where refcode = v.refcode and VchType =  26) as vchno, " & _
                                             "(select top 1 Dated from Vchitemref where refcode = v.refcode and VchType =  26) as Dated " & _
-                                            "from VchItemRef as v where    RecType = " & RectypeID & " " & dateFilter & " and  " & selectedPartyQry & " and RecType = 5   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
+                                            "from VchItemRef as v where    RecType = " & RectypeID & " " & dateFilter & " and  " & selectedPartyQry & "   group by refcode having Sum(MainQty) <> 0) as b group by vchcode,vchno,Dated"
                 End If
             Else
                 If openVchType = 1 Then
@@ -521,11 +521,13 @@ Public Class frmPendingVch
             Fields(0) = ""
             Fields(1) = ""
 
-            Fields(0) = Trim(rsEntry.Fields("vchno").Value)
-            Fields(1) = SetDate_2_RomanNepali(rsEntry.Fields("Dated").Value)
-            Dim itmx As New ListViewItem(Fields)
-            itmx.Tag = rsEntry.Fields("Vchcode").Value
-            ListPendingVch.Items.Add(itmx)
+            If IsDBNull(rsEntry.Fields("vchno").Value) = False Then
+                Fields(0) = Trim(rsEntry.Fields("vchno").Value)
+                Fields(1) = SetDate_2_RomanNepali(rsEntry.Fields("Dated").Value)
+                Dim itmx As New ListViewItem(Fields)
+                itmx.Tag = rsEntry.Fields("Vchcode").Value
+                ListPendingVch.Items.Add(itmx)
+            End If
 
 
             rsEntry.MoveNext()

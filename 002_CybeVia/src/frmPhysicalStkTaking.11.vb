@@ -101,11 +101,12 @@ Partial Public Class frmPhysicalStkTaking
             ' Bin lines are matched by the 1-based grid position I + 1, while AddFldInfo uses
             ' Srno. For example, the third line loaded (I = 2) reads GridSrNo 3, whatever its Srno
             ' is.
+            If rsItmUBC.State = 1 Then rsItmUBC.Close()
             rsItmUBC = C_EQ.RunTmpSqlQueryExecute("SELECT *  FROM  VchBinItem  where  FormID = '" & Replace(FormID, "'", "''") & "' and  GridSrNo = " & I + 1, 1)
             vI = 0
             Do While Not (rsItmUBC.EOF)
                 ReDim Preserve vchData.GridInfo(I).udtVchItemMCBinRef(vI)
-                vchData.GridInfo(I).ItemSerialNo = rsINS.Fields("SerialNo").Value
+                If IsDBNull(rsINS.Fields("SerialNo").Value) = False Then vchData.GridInfo(I).ItemSerialNo = rsINS.Fields("SerialNo").Value
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).SrNo = rsItmUBC.Fields("SrNo").Value
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).GridSrNo = rsItmUBC.Fields("GridSrNo").Value
                 vchData.GridInfo(I).udtVchItemMCBinRef(vI).MCCode = rsItmUBC.Fields("MasterCode1").Value
@@ -289,6 +290,8 @@ Partial Public Class frmPhysicalStkTaking
         Loop
         ''-- Record Loop end
         rsINS.Close()
+        If rsItmUBC.State = 1 Then rsItmUBC.Close()
+        If cntAltRec.State = 1 Then cntAltRec.Close()
         Exit Sub
 ERR1:
         ' The numeric labels inside the loop give Erl a value, so the message title shows the last

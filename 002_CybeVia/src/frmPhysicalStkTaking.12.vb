@@ -23,6 +23,7 @@ Partial Public Class frmPhysicalStkTaking
             ' form.
             frmMsgOk.Dispose()
         End If
+        rsTmp.Close()
         GetMismatchWarning = Retval
     End Function
 
@@ -58,8 +59,8 @@ Partial Public Class frmPhysicalStkTaking
             Else
                 lblQty.Text = KPQuantityFormat(0, ConfInventoryVij.QtyDecimal)
             End If
-            rsSerial.Close()
         End If
+        rsSerial.Close()
     End Sub
 
     ''' <summary>

@@ -7,8 +7,8 @@ Partial Public Class frmPhysicalStkTaking
     ''' row, and it is stored one-based as ItemSrno, so row 0 is saved as ItemSrno 1.
     ''' </summary>
     Private Sub InsertParameterSaleGrid(ByVal ItemGridSrno As Integer)
-        ' Any runtime error, such as CDbl on an empty quantity cell, jumps to the empty handler
-        ' and ends the sub without a message.
+        ' Any runtime error, such as CDbl on an empty quantity cell, jumps to the handler, which
+        ' shows the error and ends the sub.
         On Error GoTo err_Renamed
 
         ' If all five parameter cells of the row are hidden, nothing is deleted or written.
@@ -46,6 +46,12 @@ Partial Public Class frmPhysicalStkTaking
         Dim TotalExice As Double = 0
 
         Dim rsParam1 As New ADODB.Recordset
+
+        ' Quantities and MRP are converted before the delete, so a bad cell leaves the saved row intact.
+        Dim MainQty As Double = CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value)
+        Dim AltQty As Double = CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_AltQty).Value)
+        Dim SubQty As Double = CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_SubQty).Value)
+        Dim MRPValue As Double = CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MRP).Value)
 
         'Save to the Param Security 
         rsParam = GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where FormID = '" & FormID & "' and   ItemSrno = " & ItemGridSrno + 1 & " ", Just_InsertQuery:=1)
@@ -103,14 +109,15 @@ Partial Public Class frmPhysicalStkTaking
                             "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "#," _
                             & "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# ,  " _
                             & MasterItemDet.MasterCode & " ," & vchData.MatCent & "," & 0 & "," & Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_Bin).Value & "," & _
-                            ItemGridSrno + 1 & " , " & 1 & ", " & CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MainQty).Value) & ", " & 0.0 & ", " _
-                            & CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_AltQty).Value) & " , " & 0.0 & " , " _
-                            & CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_SubQty).Value) & ", " & 0.0 & " , " _
-                            & CDbl(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_MRP).Value) & ", " & CDbl(MasterItemDet.MainSalePrice) & ", " _
+                            ItemGridSrno + 1 & " , " & 1 & ", " & MainQty & ", " & 0.0 & ", " _
+                            & AltQty & " , " & 0.0 & " , " _
+                            & SubQty & ", " & 0.0 & " , " _
+                            & MRPValue & ", " & CDbl(MasterItemDet.MainSalePrice) & ", " _
                             & CDbl(MasterItemDet.MainSalePrice) & ", " & CDbl(MasterItemDet.MainSalePrice) & ", '' , '" & Replace(Paravalue(0), "'", "''") & "', '" & Replace(Paravalue(1), "'", "''") & "', '" & Replace(Paravalue(2), "'", "''") & "', '" & Replace(Paravalue(3), "'", "''") & "', '" & Replace(Paravalue(4), "'", "''") & "', " & 0.0 & " , 0 , 0 , " & 0.0 & " , '" & Replace(Convert.ToString(Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_UBC).Value), "'", "''") & "', 0, '', 1 , " & 0.0 & ", 0, " & 0.0 & " , " & 0.0 & " , " & 0.0 & " , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , #" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , ''," & 0 & ",0,0," & vchData.MatCent & "," & Me.KpGridW1.Grid.Rows(ItemGridSrno).Cells(GrdTag_Bin).Value & ",'','','') ", Just_InsertQuery:=1)
 
         Exit Sub
 err_Renamed:
+        MsgBox(Err.Description)
     End Sub
 
     Private Sub txtType2_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtType2.Text_GotFocus

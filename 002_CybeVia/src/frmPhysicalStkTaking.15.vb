@@ -22,9 +22,9 @@ Partial Public Class frmPhysicalStkTaking
         ' of Nothing is 0.
         If tmpC1 = GrdTag_Item And Len(Me.KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Item).Value) > 0 Then
             tmpItemudt1 = GALRAZO.NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(tmpR1).ItemCode, "", True, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
-            tmpStkBal = GlobalConstant.C_MS.GetStk_Balance(GlobalConstant.C_MS.MasterName2Code(Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Item).Value, 6, 0), GlobalConstant.C_MS.MasterName2Code(txtMC.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
+            tmpStkBal = GlobalConstant.C_MS.GetStk_Balance(GlobalConstant.C_MS.MasterName2Code(Me.KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_Item).Value, 6, 0), GlobalConstant.C_MS.MasterName2Code(txtMC.TextBox1.Text, 11, 0), vchData.VchDate, ModVchCode, 0, 0, False, 0)
             ' GetGridMRP takes the one-based row number, hence the + 1.
-            Me.lblStk.Text = tmpStkBal.StkBalanceString & "  " & GetGridMRP(Me.KpGridW1.Grid.CurrentRow.Index + 1)
+            Me.lblStk.Text = tmpStkBal.StkBalanceString & "  " & GetGridMRP(tmpR1 + 1)
 
             If tmpItemudt1.MaintainStk = True And GlobalConstant.ConfInventoryVij.ShowItemsCurrentBalanceVchEntry = True Then Me.lblStk.Visible = True
 
@@ -38,6 +38,8 @@ Partial Public Class frmPhysicalStkTaking
                     frmVchItemGrp.Dispose()
                 End If
             End If
+        Else
+            GoTo TestExit
         End If
         'Testing End
 

@@ -366,6 +366,8 @@ Partial Public Class frmPhysicalStkTaking
 
         End If
 
+        rs.Close()
+
 
     End Sub
 #End Region
@@ -377,10 +379,10 @@ Partial Public Class frmPhysicalStkTaking
 
 #Region "Narration Process"
     Private Sub txtNarration1_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNarration1.Text_KeyDown
-        EnterKey_Narration()
+        If e.KeyCode = Keys.Enter Then EnterKey_Narration()
     End Sub
     Private Sub txtNarration2_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNarration2.Text_KeyDown
-        EnterKey_Narration()
+        If e.KeyCode = Keys.Enter Then EnterKey_Narration()
     End Sub
 
     ''' <summary>

@@ -200,8 +200,8 @@ Partial Public Class frmPhysicalStkTaking
         End If
 
         If txtType2.TextBox1.Text = "UBC" Then
-            ' UBC stays hidden in UBC mode; only the parameter columns are shown.
-            KpGridW1.Grid.Columns(GrdTag_UBC).Visible = False
+            ' UBC is shown in UBC mode, together with the parameter columns.
+            KpGridW1.Grid.Columns(GrdTag_UBC).Visible = True
 
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
@@ -227,9 +227,9 @@ Partial Public Class frmPhysicalStkTaking
         End If
 
         If txtType2.TextBox1.Text = "Parameter Batch" Then
-            ' The parameter batch column stays hidden in this mode; only the parameter columns are
-            ' shown.
-            KpGridW1.Grid.Columns(GrdTag_ParaBatch).Visible = False
+            ' The parameter batch column is shown in this mode, together with the parameter
+            ' columns.
+            KpGridW1.Grid.Columns(GrdTag_ParaBatch).Visible = True
             If GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 1 Then
                 KpGridW1.Grid.Columns(GrdTag_Para1).Visible = True
             ElseIf GlobalConstant.ConfInventoryVij.udtInvParameterDet.NumberofParameter = 2 Then

@@ -287,8 +287,10 @@ Partial Public Class frmPhysicalStkTaking
                         ' each row having had its code stored, as is done for the current row
                         ' above.
                         ParaGrpCode = C_MS.MasterCode2ParGrpCode(vchData.GridInfo(RowGrid.Index).ItemCode)
-                        ' ConfigParam is not loaded in this branch. SrNo here is whatever the last
-                        ' load in the dropdown-enabled branch left in it.
+                        ' ConfigParam is loaded for this row's group, with config type 0 read as
+                        ' -1 as in the dropdown-enabled branch.
+                        Dim udtRowGrp As MasterStuctures.udtMasterItemGrp = LoadItemGrpMaster(ParaGrpCode)
+                        If udtRowGrp.ParameterConfigType = 0 Then ConfigParam = C_Config.LoadConfigParameter(-1) Else ConfigParam = C_Config.LoadConfigParameter(ParaGrpCode)
                         For Idx As Integer = 0 To ConfigParam.SrNo - 1
                             If Idx = 0 And ConfigParam.Predefine1 = 1 Then
                                 ' For a predefined slot, the row's value is turned into its code
@@ -451,6 +453,8 @@ Partial Public Class frmPhysicalStkTaking
 
                         Dim ParaGrpCode As Long
                         ParaGrpCode = C_MS.MasterCode2ParGrpCode(vchData.GridInfo(RowGrid.Index).ItemCode)
+                        Dim udtRowGrp As MasterStuctures.udtMasterItemGrp = LoadItemGrpMaster(ParaGrpCode)
+                        If udtRowGrp.ParameterConfigType = 0 Then ConfigParam = C_Config.LoadConfigParameter(-1) Else ConfigParam = C_Config.LoadConfigParameter(ParaGrpCode)
 
                         ' The row's barcode joins its group as a sixth condition. A candidate is
                         ' then left out only when its five parameters and its barcode all match

@@ -47,6 +47,9 @@ Partial Public Class frmPriceList
         If txtUBCBatchNo.TextBox1.Text = "" And txtUBCBatchNo.Visible = True Then
             Exit Sub
         End If
+        If Not (IsNumeric(txtTab5MRP.TextBox1.Text) And IsNumeric(txtTab5SalePrice.TextBox1.Text) And IsNumeric(txtTab5SalePrice2.TextBox1.Text) And IsNumeric(txtTab5SalePrice3.TextBox1.Text)) Then
+            Exit Sub
+        End If
         ' Hidden open boxes are blanked first. A visible predefined box then overwrites its open
         ' box, so a predefined value wins even when the open box is hidden.
         If txtPara5Open1.Visible = False Then
@@ -219,7 +222,7 @@ Partial Public Class frmPriceList
                         ",UBCBatch=''" & _
                         "   where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtDate4.TextBox1.Text, False)) & "" & _
                         " and ItemCode = " & GridParameter.Grid.Rows(j).Cells(GrdTag_P_ItemCode).Value & _
-                        " and Type =4    and [Parameter1]  = '" & strConditions(0) & "'  and [Parameter2]  = '" & strConditions(1) & "'  and [Parameter3]  = '" & strConditions(2) & "'  and [Parameter4]  = '" & strConditions(3) & "'  and [Parameter5]  = '" & strConditions(4) & "' "
+                        " and Type =4    and [Parameter1]  = '" & strConditions(0) & "'  and [Parameter2]  = '" & strConditions(1) & "'  and [Parameter3]  = '" & strConditions(2) & "'  and [Parameter4]  = '" & strConditions(3) & "'  and [Parameter5]  = '" & strConditions(4) & "' and [UBCBatch]='' "
                     w_EqualTo = 0 : w_RecInserted = 0 : w_BackColor = ""
                     SQLTEST__Rs = C_EQ.RunSqlQueryExecute(InsertSql, w_EqualTo, w_RecInserted, w_BackColor)
                 Else

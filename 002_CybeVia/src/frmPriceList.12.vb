@@ -156,12 +156,11 @@ Partial Public Class frmPriceList
                 Next
 
 
-                ' And binds before Or: (found a later visible cell And current column is not 75)
-                ' Or found column > 75. So Enter on column 75 goes to the next row even when
-                ' visible cells follow it. Example: on column 75 with column 76 visible, Tempi is
-                ' 76 > 75, so focus moves to 76.
+                ' Focus stays in the row only when a later visible cell is found And (current
+                ' column is not 75 Or found column > 75). Example: on column 75 with column 76
+                ' visible, Tempi is 76 > 75, so focus moves to 76.
                 If Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = Tempi) _
-                    And Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75 Then
+                    And (Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75) Then
                     GridSerialNo.Grid.CurrentCell = GridSerialNo.Grid.Rows(GridSerialNo.Grid.CurrentRow.Index).Cells(TabTo)
                 Else
                     If GridSerialNo.Grid.CurrentRow.Index + 1 = GridSerialNo.Grid.RowCount Then
@@ -222,7 +221,7 @@ Partial Public Class frmPriceList
             ' Same test as in RowColEnter: column 75 ends the row unless the next visible column
             ' lies beyond 75.
             If Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = Tempi) _
-                And Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75 Then
+                And (Not (GridSerialNo.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75) Then
 
                 GridSerialNo.Grid.CurrentCell = GridSerialNo.Grid.Rows(GridSerialNo.Grid.CurrentRow.Index).Cells(TabTo)
                 GridSerialNo.Focus()
@@ -376,10 +375,10 @@ Partial Public Class frmPriceList
                 Next
 
 
-                ' (Later visible cell found And current column is not 75) Or found column > 75;
+                ' Later visible cell found And (current column is not 75 Or found column > 75);
                 ' otherwise go to the next row or the save button.
                 If Not (GridBatch.Grid.CurrentCell.ColumnIndex = Tempi) _
-                    And Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75 Then
+                    And (Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75) Then
                     GridBatch.Grid.CurrentCell = GridBatch.Grid.Rows(GridBatch.Grid.CurrentRow.Index).Cells(TabTo)
                 Else
                     If GridBatch.Grid.CurrentRow.Index + 1 = GridBatch.Grid.RowCount Then
@@ -435,7 +434,7 @@ Partial Public Class frmPriceList
             GridBatch.Focus()
 
             If Not (GridBatch.Grid.CurrentCell.ColumnIndex = Tempi) _
-                And Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75 Then
+                And (Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75) Then
 
                 GridBatch.Grid.CurrentCell = GridBatch.Grid.Rows(GridBatch.Grid.CurrentRow.Index).Cells(TabTo)
                 GridBatch.Focus()
@@ -492,7 +491,7 @@ Partial Public Class frmPriceList
             ' Column 75 ends the row unless the next visible column lies beyond 75; the last row
             ' leads to cmdSaveTab3.
             If Not (GridBatch.Grid.CurrentCell.ColumnIndex = Tempi) _
-                And Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75 Then
+                And (Not (GridBatch.Grid.CurrentCell.ColumnIndex = 75) Or Tempi > 75) Then
 
                 GridBatch.Grid.CurrentCell = GridBatch.Grid.Rows(GridBatch.Grid.CurrentRow.Index).Cells(TabTo)
                 GridBatch.Focus()

@@ -20,15 +20,14 @@ Partial Public Class frmPriceList
                 End If
             Next
 
-            ' And binds tighter than Or, so this reads (a later visible column was found and the
-            ' current column is not 75) or the found column is past 75. Otherwise Enter wraps to
-            ' column 0 of the next row.
-            If GridParameter.Grid.CurrentCell.ColumnIndex <> PreColIndex And GridParameter.Grid.CurrentCell.ColumnIndex <> 75 _
-            Or PreColIndex > 75 Then
-                ' CntCol still holds the column where the loop exited, so nothing may change it
-                ' between the loop and here. Example: from column 2, with column 3 hidden and
+            ' A later visible column was found and (the current column is not 75 or the found
+            ' column is past 75). Otherwise Enter wraps to column 0 of the next row.
+            If GridParameter.Grid.CurrentCell.ColumnIndex <> PreColIndex And (GridParameter.Grid.CurrentCell.ColumnIndex <> 75 _
+            Or PreColIndex > 75) Then
+                ' PreColIndex holds the visible column the loop found, or the current column if
+                ' none was found. Example: from column 2, with column 3 hidden and
                 ' column 4 visible, Enter lands on column 4.
-                GridParameter.Grid.CurrentCell = GridParameter.Grid.Rows(GridParameter.Grid.CurrentRow.Index).Cells(CntCol)
+                GridParameter.Grid.CurrentCell = GridParameter.Grid.Rows(GridParameter.Grid.CurrentRow.Index).Cells(PreColIndex)
             Else
                 If GridParameter.Grid.CurrentRow.Index + 1 = GridParameter.Grid.RowCount Then
                     ' Enter on the last row leaves the grid for the save button instead of

@@ -133,10 +133,10 @@ Partial Public Class frmPriceList
             ' Lookup key: date, item code, Type 3 and the batch number, with apostrophes doubled.
             RecordSetCheck = C_EQ.RunSqlQueryReturn("SELECT *  FROM DateWisePriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtDate3.TextBox1.Text, False)) & " and ItemCode = " & CLng(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_ItemCode).Value) & "  and Type = 3  and [Parameter1]  = '" & Replace(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_BatchNo).Value & "", "'", "''") & "'  ", 0)
             If RecordSetCheck.RecordCount > 0 Then
-                ' The update writes only Type, item, group and v1 to v4.
+                ' The update writes Type, item, group, v1 to v4, CompDiscount and CompMarkup.
                 sql = "Update  DateWisePriceStracture set  [Type] = " & 3 & "  ,[ItemCode] = " & CLng(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_ItemCode).Value) & " ,[ItemGrp] = " & _
                                CLng(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_ItemGrp).Value) & " ,[v1] = " & CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_MRP).Value) & " ,[v2] = " & CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_SalePrice1).Value) & " ,[v3] = " & _
-                               CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_SalePrice2).Value) & " ,[v4]=" & CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_SalePrice3).Value) & "   where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtDate3.TextBox1.Text, False)) & " and ItemCode = " & _
+                               CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_SalePrice2).Value) & " ,[v4]=" & CDbl(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_SalePrice3).Value) & " ,[CompDiscount] = '" & Replace(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_CompoundDiscount).Value & "", "'", "''") & "' ,[CompMarkup] = '" & Replace(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_CompoundMarkup).Value & "", "'", "''") & "'   where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtDate3.TextBox1.Text, False)) & " and ItemCode = " & _
                                CLng(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_ItemCode).Value) & " and Type =3   and [Parameter1]  = '" & Replace(GridBatch.Grid.Rows(VarI).Cells(GrdTag_B_BatchNo).Value & "", "'", "''") & "' "
 
                 RecordSet = C_EQ.RunSqlQueryExecute(sql, 0, 0, "")

@@ -108,10 +108,10 @@ Partial Public Class frmPriceList
                     GridBatch.Grid.Rows(I).Cells(GrdTag_B_CompoundDiscount).Value = Rs2.Fields("CompDiscount").Value
                     GridBatch.Grid.Rows(I).Cells(GrdTag_B_CompoundMarkup).Value = Rs2.Fields("CompMarkup").Value
                 Else
-                    GridBatch.Grid.Rows(I).Cells(GrdTag_S_MRP).Value = KPCurrencyFormat(0, 2)
-                    GridBatch.Grid.Rows(I).Cells(GrdTag_S_SalePrice1).Value = KPCurrencyFormat(0, 2)
-                    GridBatch.Grid.Rows(I).Cells(GrdTag_S_SalePrice2).Value = KPCurrencyFormat(0, 2)
-                    GridBatch.Grid.Rows(I).Cells(GrdTag_S_SalePrice3).Value = KPCurrencyFormat(0, 2)
+                    GridBatch.Grid.Rows(I).Cells(GrdTag_B_MRP).Value = KPCurrencyFormat(0, 2)
+                    GridBatch.Grid.Rows(I).Cells(GrdTag_B_SalePrice1).Value = KPCurrencyFormat(0, 2)
+                    GridBatch.Grid.Rows(I).Cells(GrdTag_B_SalePrice2).Value = KPCurrencyFormat(0, 2)
+                    GridBatch.Grid.Rows(I).Cells(GrdTag_B_SalePrice3).Value = KPCurrencyFormat(0, 2)
                     GridBatch.Grid.Rows(I).Cells(GrdTag_B_CompoundDiscount).Value = KPCurrencyFormat(0, 2)
                     GridBatch.Grid.Rows(I).Cells(GrdTag_B_CompoundMarkup).Value = KPCurrencyFormat(0, 2)
                 End If

@@ -336,7 +336,7 @@ Partial Public Class frmPriceList
            ' there. And binds tighter than Or, so a visible column past index 75 always moves the
            ' cell right. Otherwise the cell moves right only when a later visible column exists
            ' and the current column is not 75.
-           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or lastcol > 75 Then
+           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or (lastcol > 75 And GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) Then
                GridItemWise.Grid.CurrentCell = GridItemWise.Grid.Rows(GridItemWise.Grid.CurrentRow.Index).Cells(J)
            ElseIf (GridItemWise.Grid.CurrentRow.Index + 1) = GridItemWise.Grid.RowCount Then
                cmdSaveTab1.Focus()
@@ -398,7 +398,7 @@ Partial Public Class frmPriceList
            ' This is the same navigation rule as the grid's own Enter handler. The grid and both
            ' inline editors have to stay in step, or Enter will move differently depending on
            ' whether an editor was open.
-           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or lastcol > 75 Then
+           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or (lastcol > 75 And GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) Then
                GridItemWise.Grid.CurrentCell = GridItemWise.Grid.Rows(GridItemWise.Grid.CurrentRow.Index).Cells(J)
                GridItemWise.Focus()
            ElseIf (GridItemWise.Grid.CurrentRow.Index + 1) = GridItemWise.Grid.RowCount Then
@@ -447,7 +447,7 @@ Partial Public Class frmPriceList
            txtItemDisMark.Visible = False
            GridItemWise.Focus()
 
-           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or lastcol > 75 Then
+           If (GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) And (GridItemWise.Grid.CurrentCell.ColumnIndex <> 75) Or (lastcol > 75 And GridItemWise.Grid.CurrentCell.ColumnIndex <> lastcol) Then
                GridItemWise.Grid.CurrentCell = GridItemWise.Grid.Rows(GridItemWise.Grid.CurrentRow.Index).Cells(J)
                GridItemWise.Focus()
            ElseIf (GridItemWise.Grid.CurrentRow.Index + 1) = GridItemWise.Grid.RowCount Then

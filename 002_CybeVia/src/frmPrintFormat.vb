@@ -30,6 +30,10 @@ Public Class frmPrintFormat
     End Sub
 
     Private Sub cmdSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If Len(Trim(txtSeriesName.TextBox1.Text)) = 0 OrElse FormatNameExists() Then
+            txtSeriesName_Validated(sender, e)
+            Exit Sub
+        End If
        
         ' Rename path. It updates the name in place and closes, so none of the create defaults
         ' below are applied.
@@ -38,8 +42,8 @@ Public Class frmPrintFormat
             Dim aString() As String
             Dim Successfull As Boolean
             ' Single quotes are doubled so the name stays inside the SQL string literal. The row
-            ' is matched by code and master type 105.
-            aString = New String() {"UPDATE Master1 SET  Name = '", Replace(Me.txtSeriesName.TextBox1.Text, "'", "''"), "'   where code = ", ModMasterCode, " and mastertype  = 105"}
+            ' is matched by code and master type 105 or 106.
+            aString = New String() {"UPDATE Master1 SET  Name = '", Replace(Me.txtSeriesName.TextBox1.Text, "'", "''"), "'   where code = ", ModMasterCode, " and mastertype in (105, 106)"}
             C_EQ.RunSqlQueryExecute(String.Concat(aString), False, False, "")
 
             ' Hands the new name back to the caller through Master_AltM.
@@ -455,7 +459,7 @@ Public Class frmPrintFormat
         ' The lookup key joins the tag and the name. For example, tag "SALE" and name "Retail"
         ' give "SALE-Retail". A hit counts as a duplicate only when its code differs from
         ' ModMasterCode, so keeping a format's current name during a rename passes.
-        If C_MS.MasterSeriesIDName2Code(SeriesTag & "-" & txtSeriesName.TextBox1.Text, 105) > 0 And ModMasterCode <> CLng(C_MS.MasterSeriesIDName2Code(SeriesTag & "-" & txtSeriesName.TextBox1.Text, 105)) Then
+        If FormatNameExists() Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -468,6 +472,12 @@ Public Class frmPrintFormat
         End If
 
     End Sub
+
+    ' Looks under the master type Save uses: 105 when PrintingTypeInvAccount is 1, else 106.
+    Private Function FormatNameExists() As Boolean
+        Dim found As Long = CLng(C_MS.MasterSeriesIDName2Code(SeriesTag & "-" & txtSeriesName.TextBox1.Text, IIf(PrintingTypeInvAccount = 1, 105, 106)))
+        Return found > 0 And ModMasterCode <> found
+    End Function
 
     Private Sub frmVchSeries_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

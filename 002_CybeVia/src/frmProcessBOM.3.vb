@@ -449,9 +449,9 @@ Partial Public Class FrmProcessBOM
             End If
 
             ' Parameters of rows with parameters switched off are deleted by matching on GridSrNo
-            ' alone.
+            ' and the master code.
             If udt.udtGridDetails(cnt).ParamYesNo = False Then
-                tmpSql = "Delete FROM ProcessBomParameter where GridSrNo = " & cnt & " "
+                tmpSql = "Delete FROM ProcessBomParameter where GridSrNo = " & cnt & " and Mastercode=" & ModMasterCode & " "
                 C_EQ.RunTmpSqlQueryExecute(tmpSql, 1)
 
             End If
@@ -465,7 +465,7 @@ Partial Public Class FrmProcessBOM
         If udt.EnableParameter = False Then
             ' With parameters disabled, the rows stored under GridSrNo -1 for the produced item
             ' are deleted.
-            tmpSql = "Delete FROM ProcessBomParameter where GridSrNo = -1 "
+            tmpSql = "Delete FROM ProcessBomParameter where GridSrNo = -1 and Mastercode=" & ModMasterCode & " "
             C_EQ.RunTmpSqlQueryExecute(tmpSql, 1)
 
         End If

@@ -297,10 +297,10 @@ Public Class frmProcessBOMPopUp
         GlobalConstant.ProcessBom_Worker = txtGridWorker.TextBox1.Text
         GlobalConstant.ProcessBom_Machine = txtGridMachine.TextBox1.Text
         GlobalConstant.ProcessBom_DefaultMC = txtProcessMC.TextBox1.Text
-        ' CDbl raises an exception on empty or non-numeric labour text. By then the fields above
-        ' have already been cleared or overwritten, so the globals are left half updated and the
-        ' form stays open.
-        GlobalConstant.ProcessBom_Labourcharges = CDbl(KPCurrencyFormat(CDbl(txtLabourCharges.TextBox1.Text), 2))
+        ' Empty or non-numeric labour text keeps the 0 set above.
+        If IsNumeric(txtLabourCharges.TextBox1.Text) Then
+            GlobalConstant.ProcessBom_Labourcharges = CDbl(KPCurrencyFormat(CDbl(txtLabourCharges.TextBox1.Text), 2))
+        End If
         GlobalConstant.ProcessBom_TransferToFrom = txtTransferToFrom.TextBox1.Text
         GlobalConstant.ProcessBom_WastageType = txtWastageType.TextBox1.Text
         GlobalConstant.ProcessBom_BaseItem = txtBaseItem.TextBox1.Text
@@ -532,6 +532,8 @@ Public Class frmProcessBOMPopUp
     ''' process type, as the form load does.
     ''' </summary>
     Private Sub txtGridArea_Text_Change(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtGridArea.Text_Change
+        Label2.Enabled = True
+        txtGridMC.Enabled = True
         If GlobalConstant.ConfInventoryVij.udtInvProcessManageDet.EnableWorker Then
             Label5.Enabled = True
             txtGridWorker.Enabled = True
@@ -586,6 +588,12 @@ Public Class frmProcessBOMPopUp
             txtProcessMC.Enabled = True
             Label2.Enabled = False
             txtGridMC.Enabled = False
+            Label5.Enabled = False
+            txtGridWorker.Enabled = False
+            Label6.Enabled = False
+            txtGridMachine.Enabled = False
+            Label8.Enabled = False
+            txtLabourCharges.Enabled = False
         Else
             Label5.Enabled = False
             txtGridWorker.Enabled = False

@@ -174,8 +174,9 @@ Public Class frmProcessList
                 frmPendingVch.PartyCode = 0
                 frmPendingVch.PickOrdQuatChallan = 4
                 frmPendingVch.tmpDate = tempdate
-                ' When range is ALL, tmpProcess is not reassigned above, so the pending list and
-                ' the refcode query below use the value it already held.
+                ' When range is ALL, the refcode query below uses the group's process list from
+                ' txtProcessRange_Validated. The pending list takes one code only, so it gets the
+                ' value tmpProcess already held.
                 frmPendingVch.tmpProcess = tmpProcess
                 frmPendingVch.ShowDialog(Me)
                 tmppVchcode = CodeList(frmPendingVch.TextBox1.Text)
@@ -186,7 +187,7 @@ Public Class frmProcessList
                 ' For example, refcodes 15 and 22 give "-11,15,22", and no rows gives "-11".
                 tmppRefcode = "-11"
                 SQL1 = ""
-                SQL1 = SQL1 & " select refcode from vchitemref where v4 in(" & tmpProcess & ") and vchcode in  (" & tmppVchcode & ") " & _
+                SQL1 = SQL1 & " select refcode from vchitemref where v4 in(" & If(txtProcessRange.TextBox1.Text <> "ALL", CStr(tmpProcess), tempprocess) & ") and vchcode in  (" & tmppVchcode & ") " & _
                          " and  v5 in(2,3) and t3<>'1' and v6=2 and rectype=41 " & _
                          " and  DueDate>= " & KP_DateQry(tempdate, 0) & "  and vchtype=30 and method=1"
                 RS2 = New ADODB.Recordset : RS2 = C_EQ.RunSqlQueryReturn(SQL1, 1)
@@ -312,7 +313,7 @@ Public Class frmProcessList
                 tmppRefcode = "-11"
                 SQL2 = ""
                 ' Same as the type 11 query except v6=1.
-                SQL2 = SQL2 & " select refcode from vchitemref where v4 in(" & tmpProcess & ") and vchcode in  (" & tmppVchcode & ") " & _
+                SQL2 = SQL2 & " select refcode from vchitemref where v4 in(" & If(txtProcessRange.TextBox1.Text <> "ALL", CStr(tmpProcess), tempprocess) & ") and vchcode in  (" & tmppVchcode & ") " & _
                          " and  v5 in(2,3) and t3<>'1' and v6=1 and rectype=41 " & _
                          " and  DueDate>= " & KP_DateQry(tempdate, 0) & "  and vchtype=30 and method=1"
                 RS3 = New ADODB.Recordset : RS3 = C_EQ.RunSqlQueryReturn(SQL2, 1)
@@ -348,7 +349,7 @@ Public Class frmProcessList
                     SQL2 = ""
                     ' Unlike the type 11 and 4 queries, this one limits by party and v5 in(1,3),
                     ' and requires t3='1'.
-                    SQL2 = SQL2 & " select refcode from vchitemref where v4 in(" & tmpProcess & ") and vchcode in  (" & tmppVchcode & ") " & _
+                    SQL2 = SQL2 & " select refcode from vchitemref where v4 in(" & If(txtProcessRange.TextBox1.Text <> "ALL", CStr(tmpProcess), tempprocess) & ") and vchcode in  (" & tmppVchcode & ") " & _
                              " and  v5 in(1,3) and partycode= " & tmppartycode & " and v6=2 and rectype=41 " & _
                              " and  DueDate>= " & KP_DateQry(tempdate, 0) & "  and vchtype=30 and method=1 and t3='1'"
                     RS3 = New ADODB.Recordset : RS3 = C_EQ.RunSqlQueryReturn(SQL2, 1)
@@ -380,7 +381,7 @@ Public Class frmProcessList
                 If Len(tmppVchcode) > 0 Then
                     tmppRefcode = "-11"
                     SQL = ""
-                    SQL = SQL & " select refcode from vchitemref where v4 in(" & tmpProcess & ") and vchcode in  (" & tmppVchcode & ") " & _
+                    SQL = SQL & " select refcode from vchitemref where v4 in(" & If(txtProcessRange.TextBox1.Text <> "ALL", CStr(tmpProcess), tempprocess) & ") and vchcode in  (" & tmppVchcode & ") " & _
                              " and  v5 in(1,3) and  v6 in (1,2) and rectype=41 " & _
                              " and  DueDate>= " & KP_DateQry(tempdate, 0) & "  and vchtype=30 and method=1 "
                     RS1 = New ADODB.Recordset : RS1 = C_EQ.RunSqlQueryReturn(SQL, 1)

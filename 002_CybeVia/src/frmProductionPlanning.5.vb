@@ -54,7 +54,7 @@ Partial Public Class frmProductionPlanning
 
         Row = 0
         RecSet = C_EQ.RunSqlQueryReturn(tstr, 1)
-        ' The grid is sized to every fetched record, including those skipped below.
+        ' The grid is first sized to every fetched record, then trimmed to the kept rows after the loop.
         KpGridW1.Grid.RowCount = RecSet.RecordCount
         Do While Not RecSet.EOF
             ' Only records with a positive total are written, and Row advances only for them, so
@@ -116,6 +116,7 @@ Partial Public Class frmProductionPlanning
 
             RecSet.MoveNext()
         Loop
+        KpGridW1.Grid.RowCount = Row
         RecSet.Close()
 
         ' Row headers are numbered from 1. The column colours are set once per row, so they are

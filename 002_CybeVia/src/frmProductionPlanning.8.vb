@@ -590,6 +590,8 @@ Partial Public Class frmProductionPlanning
 
         End If
 
+        KpGridW1.Grid.RowCount = m_RowIndex
+
         For Each dgvRow As DataGridViewRow In KpGridW1.Grid.Rows
             ' Row headers show 1-based serial numbers. The column colours set below apply to whole
             ' columns, not to this row.

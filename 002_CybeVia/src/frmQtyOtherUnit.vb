@@ -110,19 +110,33 @@ Public Class frmQtyOtherUnit
         If e.KeyCode = Windows.Forms.Keys.Escape Then
             Me.Close()
         ElseIf e.KeyCode = Keys.F2 Then
+            ' F2 leaves the focus where it is, so the focused quantity box's sign rule (its
+            ' Validated handler) is run here before the values are read.
+            If Me.ActiveControl Is txtAltQty Then txtAltQty_Validated(txtAltQty, e)
+            If Me.ActiveControl Is txtFreeAltQty Then txtFreeAltQty_Validated(txtFreeAltQty, e)
+            If Me.ActiveControl Is txtSubQty Then txtSubQty_Validated(txtSubQty, e)
+            If Me.ActiveControl Is txtFreeSubQty Then txtFreeSubQty_Validated(txtFreeSubQty, e)
             CmdSave_Click(sender, e)
         End If
     End Sub
 
     ''' <summary>
-    ''' F2 calls this straight from the key handler, so the focused box has not yet run its
-    ''' Validated sign rule when the values are read. Derived boxes are refreshed only on Enter, so
-    ''' each box is read exactly as it is shown. Every box must hold a number here, because CDbl
-    ''' raises on blank or non-numeric text.
+    ''' F2 runs the focused box's Validated sign rule before calling this, so it has run when
+    ''' the values are read. Derived boxes are refreshed only on Enter, so
+    ''' each box is read exactly as it is shown. A blank box is saved as zero, and any other text
+    ''' must be a number, because CDbl raises on non-numeric text.
     ''' </summary>
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
 
         YesNoClick = 0
+        If Trim(txtAltConFact.TextBox1.Text) = "" Then txtAltConFact.TextBox1.Text = "0.00"
+        If Trim(txtAltQty.TextBox1.Text) = "" Then txtAltQty.TextBox1.Text = "0.00"
+        If Trim(txtFreeAltQty.TextBox1.Text) = "" Then txtFreeAltQty.TextBox1.Text = "0.00"
+        If Trim(txtAltPrice.TextBox1.Text) = "" Then txtAltPrice.TextBox1.Text = "0.00"
+        If Trim(txtSubConvFact.TextBox1.Text) = "" Then txtSubConvFact.TextBox1.Text = "0.00"
+        If Trim(txtSubQty.TextBox1.Text) = "" Then txtSubQty.TextBox1.Text = "0.00"
+        If Trim(txtFreeSubQty.TextBox1.Text) = "" Then txtFreeSubQty.TextBox1.Text = "0.00"
+        If Trim(txtSubPrice.TextBox1.Text) = "" Then txtSubPrice.TextBox1.Text = "0.00"
 
 
         If tmpAltConFact <> CDbl(txtAltConFact.TextBox1.Text) Then
@@ -508,8 +522,8 @@ Public Class frmQtyOtherUnit
             txtFreeSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtFreeAltQty.TextBox1.Text) * CDbl(txtSubConvFact.TextBox1.Text), ConfInventoryVij.SubUnitDecimal)
             ' When ConFTypeAU reads alt unit "/" unit, the factor counts alt units per main unit,
             ' so factor 12 and main qty 5 give an alt qty of 60. Otherwise the factor counts main
-            ' units per alt unit, and 60 / 12 gives 5. A zero factor makes the Double division
-            ' return Infinity or NaN rather than raise an error.
+            ' units per alt unit, and 60 / 12 gives 5. A zero factor skips the division, so the
+            ' zero quantities worked out above are kept.
             If GrdTag_ConFTypeAU = GrdTag_AltUnit & "/" & GrdTag_Unit Then
 
 
@@ -517,7 +531,7 @@ Public Class frmQtyOtherUnit
                 txtAltQty.TextBox1.Text = KPQuantityFormat(CDbl(txtAltConFact.TextBox1.Text) * GrdTag_Qty, ConfInventoryVij.AltQtyDecimal)
                 txtFreeAltQty.TextBox1.Text = KPQuantityFormat(CDbl(txtAltConFact.TextBox1.Text) * MainFreeQtyValue, ConfInventoryVij.AltQtyDecimal)
 
-            Else
+            ElseIf CDbl(txtAltConFact.TextBox1.Text) <> 0 Then
                 'GDN. NOTE QC No. 23
                 txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(txtAltConFact.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
                 txtFreeAltQty.TextBox1.Text = KPQuantityFormat(MainFreeQtyValue / CDbl(txtAltConFact.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
@@ -738,19 +752,19 @@ Public Class frmQtyOtherUnit
             If Trim(txtAltQty.TextBox1.Text) = "" Then txtAltQty.TextBox1.Text = "0.00"
             EditText = False
             ' In the Sub/Unit and Unit/Sub forms the sub qty comes from GrdTag_Qty, so typing a
-            ' new alt qty does not change it there. The result is first rounded with
-            ' AltQtyDecimal, and the sign step below formats it again with SubUnitDecimal.
+            ' new alt qty does not change it there. The result is rounded with
+            ' SubUnitDecimal, and the sign step below formats it again with the same setting.
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
 
-                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtSubConvFact.TextBox1.Text) * GrdTag_Qty, ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtSubConvFact.TextBox1.Text) * GrdTag_Qty, ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
 
-                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtAltQty.TextBox1.Text) / CDbl(txtSubConvFact.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtAltQty.TextBox1.Text) / CDbl(txtSubConvFact.TextBox1.Text), ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
 
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(txtSubConvFact.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / CDbl(txtSubConvFact.TextBox1.Text), ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtSubConvFact.TextBox1.Text) * CDbl(txtAltQty.TextBox1.Text), ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(CDbl(txtSubConvFact.TextBox1.Text) * CDbl(txtAltQty.TextBox1.Text), ConfInventoryVij.SubUnitDecimal)
             End If
             ' tmpNegativeQty decides the sign. True forces a negative sub qty and False a
             ' non-negative one, so 3 becomes -3 or -3 becomes 3. Zero is only formatted again.

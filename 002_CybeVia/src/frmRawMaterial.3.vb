@@ -29,12 +29,14 @@ Partial Public Class frmRawMaterial
                     Exit For
                 End If
 
-                rsTmp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("Select * from VchJobDetails where  FormID = '" & Replace(FormID, "'", "''") & "' and   method = 1 and  ItemSrNo = " & ItemSrno & " and  SrNo = " & i + 1, 1)
+                rsTmp = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("Select * from VchJobDetails where  FormID = '" & Replace(FormID, "'", "''") & "' and   method = 1 and  VchCode = " & Vchcode & " and  ItemSrNo = " & ItemSrno & " and  SrNo = " & i + 1, 1)
 
-                If rsTmp.RecordCount = 0 Then
-                    qry = "Insert into  VchJobDetails (FormID ,ItemSrNo,SrNo,method) VALUES "
-                    qry &= " ('" & Replace(FormID, "'", "''") & "' ," & ItemSrno & "," & i + 1 & ",1 )"
-                    rsTmp = GlobalConstant.C_EQ.RunTmpSqlQueryExecute(qry, 1)
+                Dim blnNewRow As Boolean = (rsTmp.RecordCount = 0)
+                If rsTmp.State = ObjectStateEnum.adStateOpen Then rsTmp.Close()
+                If blnNewRow Then
+                    qry = "Insert into  VchJobDetails (FormID ,ItemSrNo,SrNo,method,VchCode) VALUES "
+                    qry &= " ('" & Replace(FormID, "'", "''") & "' ," & ItemSrno & "," & i + 1 & ",1," & KP_LongValue(Vchcode) & " )"
+                    GlobalConstant.C_EQ.RunTmpSqlQueryExecute(qry, 1)
                 End If
 
                 Dim Rec As New List(Of NewGlobalConstant.Galaxy)
@@ -114,7 +116,7 @@ Partial Public Class frmRawMaterial
                     If icnt > 0 Then qry &= ","
                     qry &= obj.ColumnName & " = " & obj.ColumnValue
                 Next
-                qry &= " where  FormID = '" & Replace(FormID, "'", "''") & "' and   method = 1 and  ItemSrNo = " & ItemSrno & " and  SrNo = " & i + 1 & ""
+                qry &= " where  FormID = '" & Replace(FormID, "'", "''") & "' and   method = 1 and  VchCode = " & Vchcode & " and  ItemSrNo = " & ItemSrno & " and  SrNo = " & i + 1 & ""
                 GlobalConstant.C_EQ.RunTmpSqlQueryExecute(qry, 1)
             Next
             CompInfo.YesNoClick = 1

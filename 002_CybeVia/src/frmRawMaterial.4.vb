@@ -11,10 +11,10 @@ Partial Public Class frmRawMaterial
         Dim UDTM As GALRAZO.NewMasterService.udtMasterItem = GlobalConstant.C_NMS.LoadItemMaster(ItemCode, "", False, 0, 9, Date.MinValue, 0)
         txtUnit.ListBox1.Items.Clear()
         txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(UDTM.MainUnit))
-        ' Duplicates are skipped only between main and alternate, and between alternate and sub.
-        ' If main and sub are the same but differ from alternate, that unit is listed twice.
+        ' Duplicates are skipped between main and alternate, and between sub and both main and alternate.
+        ' Each distinct unit is listed once.
         If UDTM.MainUnit <> UDTM.AltUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(UDTM.AltUnit))
-        If UDTM.AltUnit <> UDTM.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(UDTM.SubUnit))
+        If UDTM.AltUnit <> UDTM.SubUnit AndAlso UDTM.MainUnit <> UDTM.SubUnit Then txtUnit.ListBox1.Items.Add(GlobalConstant.C_MS.MasterCode2Name(UDTM.SubUnit))
 
         KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName).Value = UDTM.Name
         KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_Unit).Value = UDTM.MainUnitName
@@ -53,8 +53,8 @@ Partial Public Class frmRawMaterial
         KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ListPriceSU).Value = GlobalConstant.KPCurrencyFormat(UDTM.SubPurPrice, 2)
 
         ' The computed cost overwrites the main-unit list price set just above. It passes the
-        ' MainQty cell as it stands before the quantities below are filled.
-        KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemCosting(UDTM.MasterCode, MCCode, Dated, KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_MainQty).Value, 0, 0), 2)
+        ' quantity that the MainQty cell is given below.
+        KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(GlobalConstant.C_MS.ItemCosting(UDTM.MasterCode, MCCode, Dated, GlobalConstant.KPQuantityFormat(1 * MainQty, GlobalConstant.ConfInventoryVij.QtyDecimal), 0, 0), 2)
 
         ' Moving the current cell to tmpRow is what makes CurrentRow.Index equal tmpRow in the
         ' calculation below. Without it, the other rows would be changed.

@@ -116,6 +116,7 @@ Partial Public Class frmRefSchedules
 
         Dim strVal As String = ""
         strVal = txtFreq.TextBox1.Text & txtBasis.TextBox1.Text
+        If txtDateEnd.TextDateBefore < txtDateStart.TextDateBefore AndAlso strVal.EndsWith("Average") Then Exit Sub
         If strVal = "DailyAverage" Then
             ' Period counts come from TextDateBefore on both date controls, not from the typed
             ' text. The +1 counts both ends: 1st to 10th is 10 days, so 500 becomes 50.

@@ -50,8 +50,8 @@ Public Class frmRemovalDate
             LstP.ListBox1.Items.Add("AM")
             LstP.ListBox1.Items.Add("PM")
 
-            ' "tt" gives the current culture's designator; anything other than "AM" selects PM.
-            If d.ToString("tt") = "AM" Then
+            ' Hours before noon select AM; the rest select PM.
+            If d.Hour < 12 Then
                 LstP.TextBox1.Text = "AM"
             Else
                 LstP.TextBox1.Text = "PM"
@@ -60,7 +60,7 @@ Public Class frmRemovalDate
             LstR.ListBox1.Items.Add("AM")
             LstR.ListBox1.Items.Add("PM")
 
-            If d.ToString("tt") = "AM" Then
+            If d.Hour < 12 Then
                 LstR.TextBox1.Text = "AM"
             Else
                 LstR.TextBox1.Text = "PM"

@@ -36,6 +36,7 @@ Public Class frmRestore
         Dim objReader As StreamReader
         objReader = New StreamReader(txtDataDir.TextBox1.Text & "\Disk.DS")
         LReadStr = objReader.ReadLine
+        objReader.Close()
         STArray = Split(LReadStr, "ƒ")
         kk = STArray(0)
         tmpStr = STArray(2)
@@ -180,7 +181,7 @@ ErrGoTo:
                         Application.DoEvents()
                         For IX = 0 To ListView1.Items.Count - 1
                             If "COMP" & Format(IX + 1, "0000") <> ListView1.Items(IX).SubItems(1).Text Then
-                                tmpRestoreCode = "COMP" & Format(IX + 2, "0000")
+                                tmpRestoreCode = "COMP" & Format(IX + 1, "0000")
                                 Exit For
                             Else
                                 tmpRestoreCode = "COMP" & Format((IX + 2), "0000")
@@ -225,6 +226,11 @@ ErrGoTo:
                         Com = CStr(rs.Fields("name").Value)
                         Com = Com.PadRight(35, " ") & "(" & Format(Now(), "dd-MM-yyyy") & ")"
                         rs1.Open("update CompanyInfo set [name] =  '" & Replace(Com, "'", "''") & "'", db, ADODB.CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+                        rs.Close()
+                        If rs1.State() = ADODB.ObjectStateEnum.adStateOpen Then
+                            rs1.Close()
+                        End If
+                        db.Close()
 
                         KpBackScreen1.ProgBar.Visible = False
                         Application.DoEvents()
@@ -556,6 +562,7 @@ Err_1:
             MsgBox("Data Directory Not Set")
             Exit Sub
         End If
+        MsgBox(Err.Description)
     End Sub
     Private Sub ListView1_DrawColumnHeader(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DrawListViewColumnHeaderEventArgs) Handles ListView1.DrawColumnHeader
         Dim sf As New StringFormat
@@ -610,6 +617,7 @@ Err_1:
             masterCon.Close()
         End If
         masterCon.Open()
+        Try
         Sql = ""
         Sql = "ALTER DATABASE  " & QuoteSqlName(namedb) & " SET SINGLE_USER WITH ROLLBACK IMMEDIATE"
         Dim cmd As SqlClient.SqlCommand = New SqlCommand(Sql, masterCon)
@@ -624,6 +632,9 @@ Err_1:
         Sql = "drop database " & QuoteSqlName(namedblog) & ""
         cmd = New SqlClient.SqlCommand(Sql, masterCon)
         cmd.ExecuteNonQuery()
+        Finally
+            masterCon.Close()
+        End Try
 
         Restore_SQL_NewCompany(OldDBName, False)
 
@@ -1009,6 +1020,7 @@ restore:
         sql = " ALTER DATABASE " & QuoteSqlName(dbName_) & "  MODIFY FILE ( NAME = " & SqlText(p12) & ", newname = " & SqlText(dbName_ & "_log") & ");"
         cmd12 = New SqlCommand(sql, con3)
         cmd12.ExecuteNonQuery()
+        con3.Close()
         If EnterDate Then
             ConStr = "Data Source=" & Server_ & ";User ID=" & User_ & ";Password=" & PasswdDB_P & ";Initial Catalog=" & tmpRestoreCode & ""
             con3 = New SqlConnection(ConStr)
@@ -1066,6 +1078,7 @@ restore:
         Dim objReader As StreamReader
         objReader = New StreamReader(txtDataDir.TextBox1.Text & "\Disk.DS")
         LReadStr = objReader.ReadLine
+        objReader.Close()
         DeleteDirectory(txtDataDir.TextBox1.Text & "\DataDS")
         ZipFile.ExtractToDirectory(txtDataDir.TextBox1.Text & "\DataDS.BKP", txtDataDir.TextBox1.Text & "\DataDS")
 
@@ -1133,7 +1146,7 @@ restore:
         End If
         Exit Sub
 ErrGoTo:
-        If tmpRestoreStatus Then
+        If tmpRestoreStatus Or CompInfo.YesNoClick = 999 Then
             frmMsgOk.MsgImg.Image = My.Resources.cry
             frmMsgOk.lblTitle.Text = "Warning Restore Data !"
             If CompInfo.YesNoClick = 1 Then

@@ -69,6 +69,7 @@ Public Class frmSaleMan
             txtMobNo.TextBox1.Text = .MobNo
             txtName.TextBox1.Text = .Name
             txtPrintName.TextBox1.Text = .PrintName
+            txtTelNo.TextBox1.Text = .Telno
             txtSalesAccCredit.TextBox1.Text = C_MS.MasterCode2Name(.SalesManCreditAcc)
 
             ' Each debit mode list is given a single entry in Load, so only a stored value of 0
@@ -116,6 +117,7 @@ Public Class frmSaleMan
             If RCheckList.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & RCheckList.Fields("username").Value & "  " & RCheckList.Fields("entrydate").Value
             End If
+            RCheckList.Close()
 
 
             ' The label holds only "(" unless the "Added By" part was appended, so the separator
@@ -129,6 +131,7 @@ Public Class frmSaleMan
             If RCheckList.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & RCheckList.Fields("username").Value & "  " & RCheckList.Fields("entrydate").Value
             End If
+            RCheckList.Close()
 
             ' The label is closed with ")" even when neither query returned a row, in which case
             ' it reads "()".

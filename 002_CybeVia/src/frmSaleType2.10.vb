@@ -360,7 +360,7 @@ Partial Public Class frmSaleType2
         ' visible, focus goes from column 2 of 6 to column 3. From the last column, or when every
         ' column to the right is hidden, it goes to column 0 of the next row.
         If Not KpGridW1.Grid.CurrentCell.ColumnIndex = Cnt1 And Not KpGridW1.Grid.CurrentCell.ColumnIndex = KpGridW1.Grid.ColumnCount - 1 Then
-            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Cnt3)
+            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Cnt1)
         Else
             ' On the last row Index + 1 is out of range. Under On Error Resume Next that
             ' assignment is skipped and the current cell does not change.

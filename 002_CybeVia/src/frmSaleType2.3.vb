@@ -113,6 +113,7 @@ Partial Public Class frmSaleType2
                 If e.KeyCode = Keys.F12 And e.Alt = False Then
                     If cmdQuit.Enabled = False Then Exit Sub
 
+                    YesNoClick = 27
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.smile
                     frmMsgYesNo.lblTitle.Text = "Alert"

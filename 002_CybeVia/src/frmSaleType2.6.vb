@@ -32,7 +32,7 @@ Partial Public Class frmSaleType2
         End If
         ' The width is reset on each pass, whatever columns end up visible.
         KpGridW1.Width = 1000
-        If ((txtAccInfo.TextBox1.Text = "Fixed Account") Or (txtAccInfo.TextBox1.Text = "Tax % Wise") And
+        If (((txtAccInfo.TextBox1.Text = "Fixed Account") Or (txtAccInfo.TextBox1.Text = "Tax % Wise")) And
             (txtRegion.TextBox1.Text = "Local") And
             (txtTaxation.TextBox1.Text = "Multi Tax Item Wise")) Then
             If txtTaxation.TextBox1.Text = "Single Tax Voucher Wise" Then

@@ -58,6 +58,7 @@ Public Class frmSelectMultipleMaster
                 rs.MoveNext()
             Loop
         End If
+        rs.Close()
         ' Selected fields come back in their saved SrNo order.
         rs1 = C_EQ.RunSqlQueryReturn("select fieldname,TagName from AccItemMultiConfig where list=2 and type=2 order by srno", 1)
         If rs1.RecordCount > 0 Then
@@ -67,6 +68,7 @@ Public Class frmSelectMultipleMaster
                 rs1.MoveNext()
             Loop
         End If
+        rs1.Close()
     End Sub
     Private Sub Item_List()
         Dim rs As New ADODB.Recordset
@@ -244,12 +246,20 @@ Public Class frmSelectMultipleMaster
             ' KeyPress fires before the text changes, so the typed character is added by hand.
             ' With no match the key is swallowed, so the box only ever holds a prefix that matches
             ' an entry.
-            ListBox1.SelectedIndex = ListBox1.FindString(txtSearch.Text & e.KeyChar)
-            If (ListBox1.SelectedIndex = ListBox.NoMatches) Then
+            Dim idx As Int32 = ListBox1.FindString(txtSearch.Text & e.KeyChar)
+            If (idx = ListBox.NoMatches) Then
                 e.KeyChar = Chr(0)
+            Else
+                ListBox1.SelectedIndex = idx
             End If
         Else
-            ListBox1.SelectedIndex = ListBox1.FindString(txtSearch.Text)
+            Dim s As String = txtSearch.Text
+            If txtSearch.SelectionLength > 0 Then
+                s = s.Remove(txtSearch.SelectionStart, txtSearch.SelectionLength)
+            ElseIf txtSearch.SelectionStart > 0 Then
+                s = s.Remove(txtSearch.SelectionStart - 1, 1)
+            End If
+            ListBox1.SelectedIndex = ListBox1.FindString(s)
         End If
     End Sub
 End Class

@@ -325,15 +325,16 @@ Public Class frmSelnoviaGST
             ' The first grid row always takes slot 0, whatever the slot texts hold.
             If row.Index = 0 Then Index = 0
             j = Index
+            Dim SlotUsed As Boolean = TRate(j).Visible
             If AccountCentral = True Then
                 TRate(j).Visible = True
                 TRate(j).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
 
                 TAmt(j).Visible = True
-                TAmt(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                TAmt(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(TAmt(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)), 2)
 
                 IGST(j).Visible = True
-                IGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)
+                IGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(IGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)), 2)
                 KpGroup2.Width = 416
 
                 Label5.Text = "IGST"
@@ -389,15 +390,15 @@ Public Class frmSelnoviaGST
                 TRate(j).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
 
                 TAmt(j).Visible = True
-                TAmt(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                TAmt(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(TAmt(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)), 2)
 
                 ' In CGST mode the IGST() labels carry CGST amounts under the Label5 header, which
                 ' now reads "CGST".
                 IGST(j).Visible = True
-                IGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)
+                IGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(IGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)), 2)
 
                 SGST(j).Visible = True
-                SGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)
+                SGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(SGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)), 2)
                 Label6.Visible = True
                 Label5.Text = "CGST"
                 KpGroup2.Width = 535
@@ -417,12 +418,14 @@ Public Class frmSelnoviaGST
             e.SuppressKeyPress = True
             txtqty.Visible = False
             ' Only columns 1 and 2 take edited values, and each is stored at two decimals.
+            Dim EnteredValue As Double
+            Double.TryParse(txtqty.TextBox1.Text, EnteredValue)
             If KpGridW1.Grid.CurrentCell.ColumnIndex = 1 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(1)
-                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtqty.TextBox1.Text), 2)
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(EnteredValue, 2)
             ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = 2 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(2)
-                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtqty.TextBox1.Text), 2)
+                KpGridW1.Grid.CurrentCell.Value = KPCurrencyFormat(EnteredValue, 2)
             End If
 
 
@@ -506,15 +509,16 @@ Public Class frmSelnoviaGST
             Next j
             If row.Index = 0 Then Index = 0
             j = Index
+            Dim SlotUsed As Boolean = TRate(j).Visible
             If AccountCentral = True Then
                 TRate(j).Visible = True
                 TRate(j).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
 
                 TAmt(j).Visible = True
-                TAmt(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                TAmt(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(TAmt(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)), 2)
 
                 IGST(j).Visible = True
-                IGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)
+                IGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(IGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)), 2)
                 KpGroup2.Width = 416
                 Label5.Text = "IGST"
                 Label6.Visible = False
@@ -565,13 +569,13 @@ Public Class frmSelnoviaGST
                 TRate(j).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
 
                 TAmt(j).Visible = True
-                TAmt(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                TAmt(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(TAmt(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)), 2)
 
                 IGST(j).Visible = True
-                IGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)
+                IGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(IGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)), 2)
 
                 SGST(j).Visible = True
-                SGST(j).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)
+                SGST(j).Text = KPCurrencyFormat(If(SlotUsed, CDbl(SGST(j).Text), 0.0) + CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)), 2)
                 Label6.Visible = True
                 KpGroup2.Width = 535
                 Label5.Text = "CGST"

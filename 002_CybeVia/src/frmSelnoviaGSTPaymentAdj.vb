@@ -90,9 +90,9 @@ Public Class frmSelnoviaGSTPaymentAdj
                 TRate(I).Visible = True
                 TRate(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxRate, 2) & "%"
                 TAmt(I).Visible = True
-                TAmt(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt, 2)
+                TAmt(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt * -1, 2)
                 IGST(I).Visible = True
-                IGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                IGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).IGSTAmt * -1, 2)
 
                 ' The group box is narrowed because the SGST column is hidden for inter-state
                 ' accounts.
@@ -108,56 +108,56 @@ Public Class frmSelnoviaGSTPaymentAdj
                     Total(I).Visible = True
                     ' For inter-state accounts Total moves left into the unused SGST column.
                     Total(I).Location = New System.Drawing.Point(350, 347)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 1 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 357)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 2 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 372)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 3 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 387)
 
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 4 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 402)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 5 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 417)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 6 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 432)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
                 If I = 7 Then
                     Total(I).Visible = True
                     Total(I).Location = New System.Drawing.Point(350, 447)
-                    Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt, 2)
+                    Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).IGSTAmt) * -1, 2)
                 End If
 
             Else
                 TRate(I).Visible = True
                 TRate(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxRate, 2) & "%"
                 TAmt(I).Visible = True
-                TAmt(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt, 2)
+                TAmt(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt * -1, 2)
                 IGST(I).Visible = True
                 ' For intra-state accounts the IGST label array doubles as the CGST column, and
                 ' Label5 is retitled to match.
-                IGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).CGSTAmt, 2)
+                IGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).CGSTAmt * -1, 2)
                 SGST(I).Visible = True
-                SGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).SGSTAmt, 2)
+                SGST(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).SGSTAmt * -1, 2)
 
                 Label6.Visible = True
 
@@ -166,7 +166,7 @@ Public Class frmSelnoviaGSTPaymentAdj
 
                 Label15.Location = New System.Drawing.Point(450, 324)
                 Total(I).Visible = True
-                Total(I).Text = KPCurrencyFormat(udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).CGSTAmt + udtSelnoviaReceiptRef(I).SGSTAmt, 2)
+                Total(I).Text = KPCurrencyFormat((udtSelnoviaReceiptRef(I).TaxAmt + udtSelnoviaReceiptRef(I).CGSTAmt + udtSelnoviaReceiptRef(I).SGSTAmt) * -1, 2)
             End If
         Next I
 
@@ -282,10 +282,9 @@ Public Class frmSelnoviaGSTPaymentAdj
             For Each row As DataGridViewRow In KpGridW1.Grid.Rows
                 If Me.KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Ref).Value = vbNullString Then Exit For
 
-                ' A Dim without an initializer inside a loop keeps its value across iterations. So
-                ' when all eight slots are visible with other rates, this row reuses the previous
-                ' row's slot.
-                Dim tmpIndex As Integer
+                ' This starts at -1 for each row, so when all eight slots are visible with other
+                ' rates, this row is left out of the summary.
+                Dim tmpIndex As Integer = -1
 
                 For I = 0 To 7
                     ' Slots are matched by label text, so this string must be built the same way
@@ -303,15 +302,17 @@ Public Class frmSelnoviaGSTPaymentAdj
                 ' The first grid row always takes slot 0, whatever stale text the labels still
                 ' hold.
                 If row.Index = 0 Then tmpIndex = 0
+                If tmpIndex = -1 Then Continue For
 
                 I = tmpIndex
+                Dim tmpUsed As Boolean = TRate(I).Visible
                 If AccountCentral = True Then
                     TRate(I).Visible = True
                     TRate(I).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
                     TAmt(I).Visible = True
-                    TAmt(I).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                    TAmt(I).Text = KPCurrencyFormat(CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)) + If(tmpUsed, CDbl(TAmt(I).Text), 0.0), 2)
                     IGST(I).Visible = True
-                    IGST(I).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)
+                    IGST(I).Text = KPCurrencyFormat(CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_IGSTAMT).Value, 2)) + If(tmpUsed, CDbl(IGST(I).Text), 0.0), 2)
 
                     KpGroup2.Width = 416
 
@@ -368,11 +369,11 @@ Public Class frmSelnoviaGSTPaymentAdj
                     TRate(I).Visible = True
                     TRate(I).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%"
                     TAmt(I).Visible = True
-                    TAmt(I).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)
+                    TAmt(I).Text = KPCurrencyFormat(CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TAXAMT).Value, 2)) + If(tmpUsed, CDbl(TAmt(I).Text), 0.0), 2)
                     IGST(I).Visible = True
-                    IGST(I).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)
+                    IGST(I).Text = KPCurrencyFormat(CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_CGSTAMT).Value, 2)) + If(tmpUsed, CDbl(IGST(I).Text), 0.0), 2)
                     SGST(I).Visible = True
-                    SGST(I).Text = KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)
+                    SGST(I).Text = KPCurrencyFormat(CDbl(KPCurrencyFormat(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_SGSTAMT).Value, 2)) + If(tmpUsed, CDbl(SGST(I).Text), 0.0), 2)
 
                     Label6.Visible = True
 

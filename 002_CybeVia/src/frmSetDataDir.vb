@@ -69,6 +69,7 @@ Public Class frmSetDataDir
                 frmMsgOk.lblMsg.Text = "'" & txtDataDir.TextBox1.Text & " is not a valid path.  Make sure that the path name is spelled correctly and that you are connected to the server."
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
+                key.Close()
                 Exit Sub
             Else
                 key.SetValue("SetDataDir", txtDataDir.TextBox1.Text)
@@ -87,6 +88,7 @@ Public Class frmSetDataDir
             key.SetValue("SetUser", txtUser.TextBox1.Text)
             key.SetValue("SetPassword", txtPassword.TextBox1.Text)
         End If
+        key.Close()
         Me.Close()
     End Sub
 

@@ -78,8 +78,8 @@ Public Class frmSetReportSizeFont
         ' Clearing first stops repeated Apply clicks from stacking duplicate columns and rows.
         MastList.Columns.Clear()
         MastList.Items.Clear()
-        ' A size of 0, which Val gives for empty text, makes this constructor throw.
-        MastList.Font = New Font(font, Size)
+        ' A size of 0, which Val gives for empty text, would make this constructor throw, so the font is then kept.
+        If Size > 0 Then MastList.Font = New Font(font, Size)
         MastList.Refresh()
         MastList.Columns.Add("Font Style", 100, HorizontalAlignment.Left)
         MastList.Columns.Add("Size", 100, HorizontalAlignment.Right)

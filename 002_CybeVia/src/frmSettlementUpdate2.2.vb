@@ -20,9 +20,11 @@ Partial Public Class frmSettlementUpdate2
             frmMsgOk.lblMsg.Text = "Cant be Update. Bill By Bill Reference in this Voucher."
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
+            Rs.Close()
             Exit Sub
 
         End If
+        Rs.Close()
 
 
         ' Saving continues only when tmpBalance is exactly zero. Any other value, positive or
@@ -97,6 +99,7 @@ Partial Public Class frmSettlementUpdate2
                                 ", Card8Amt = " & udtVchSettlementDetail.AmtCard8 & _
                                 ", Card9Amt = " & udtVchSettlementDetail.AmtCard9 & _
                                 ", Card10Amt = " & udtVchSettlementDetail.AmtCard10 & _
+                                ", ChequeAmt = " & udtVchSettlementDetail.AmtCheque & _
                                 ", PartyAmt = " & udtVchSettlementDetail.AmtParty & _
                                 " where  Vchcode = " & ModVchCode & "", 1, 0, "")
         ' Types 9, 10, 12 and 26 are rebuilt as sales. Every other type is rebuilt as a purchase,

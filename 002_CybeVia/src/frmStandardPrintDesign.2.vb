@@ -63,7 +63,7 @@ Partial Public Class frmStandardPrintDesign
         ' through to the next branch.
         If (e.KeyCode = Windows.Forms.Keys.S And e.Control) Or (e.KeyCode = Windows.Forms.Keys.S And e.Alt) Or (e.KeyCode = Windows.Forms.Keys.F2 And Me.Button2.Visible = True And cmdSave.Enabled = True) Then
             cmdSave_Click(sender, e)
-        ElseIf e.KeyCode = Windows.Forms.Keys.F2 Then
+        ElseIf e.KeyCode = Windows.Forms.Keys.F2 And Me.TabControl1.SelectedIndex < Me.TabControl1.TabCount - 1 Then
             Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
         ElseIf e.KeyCode = Windows.Forms.Keys.F1 And Me.TabControl1.SelectedIndex > 0 Then
             Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex - 1)

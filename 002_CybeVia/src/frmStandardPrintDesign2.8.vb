@@ -112,10 +112,9 @@ Partial Public Class frmStandardPrintDesign2
         ' Reached with a positive value only when neither name column is shown. The leftover extra
         ' width then becomes an empty filler column, so the total width is kept.
         If P_SpaceInItem > 0 Then
-            ' The header and item row get the filler without a vertical line after it, while the
-            ' five summary rows do get one.
-            tmpString = tmpString & "{BLANK_SPACE," & P_SpaceInItem & ",L}"
-            DlrItemString = DlrItemString & "{BLANK_SPACE," & P_SpaceInItem & ",L}"
+            ' All seven rows get the filler followed by a vertical line.
+            tmpString = tmpString & "{BLANK_SPACE," & P_SpaceInItem & ",L}{VERTICAL_LINE_FULL}"
+            DlrItemString = DlrItemString & "{BLANK_SPACE," & P_SpaceInItem & ",L}{VERTICAL_LINE_FULL}"
             DlrSubTotal = DlrSubTotal & "{BLANK_SPACE," & P_SpaceInItem & "}{VERTICAL_LINE_FULL}"
             DlrCarryOver = DlrCarryOver & "{BLANK_SPACE," & P_SpaceInItem & "}{VERTICAL_LINE_FULL}"
             DlrBroughtDown = DlrBroughtDown & "{BLANK_SPACE," & P_SpaceInItem & "}{VERTICAL_LINE_FULL}"
@@ -283,7 +282,7 @@ Partial Public Class frmStandardPrintDesign2
         End If
 
         If Val(txtItmConFac2Chr.TextControl) > 0 Then
-            tmpString = tmpString & "{TEXT," & txtItemConFactor1.TextControl & "," & txtItmConFac2Chr.TextControl & ",R}{VERTICAL_LINE_FULL}"
+            tmpString = tmpString & "{TEXT," & txtItemConFactor2.TextControl & "," & txtItmConFac2Chr.TextControl & ",R}{VERTICAL_LINE_FULL}"
             DlrItemString = DlrItemString & "{Item_Con_Factor_Alt_Sub," & txtItmConFac2Chr.TextControl & ",R}{VERTICAL_LINE_FULL}"
             DlrSubTotal = DlrSubTotal & "{BLANK_SPACE," & txtItmConFac2Chr.TextControl & "}{VERTICAL_LINE_FULL}"
             DlrCarryOver = DlrCarryOver & "{BLANK_SPACE," & txtItmConFac2Chr.TextControl & "}{VERTICAL_LINE_FULL}"

@@ -250,7 +250,7 @@ Public Class frmTDSTCSInfo
             End If
         End If
     End Sub
-    Private Sub txtTCSApplicable_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTCSApplicable.Text_GotFocus
+    Private Sub txtTCSApplicable_Text_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTCSApplicable.Text_GotFocus, txtTCSApplicable.Text_Change
         If C_MS.getBillByBillAccountGrp(AccountGrp) = True Then
             If txtTDSApplicable.TextBox1.Text = "Y" Or txtTCSApplicable.TextBox1.Text = "Y" Then
                 txtPartyPayee.Visible = True

@@ -293,9 +293,9 @@ Partial Public Class frmTaxCategory
             Exit Sub
         End If
         ' F2 gets here only when Button2 is hidden or cmdSave is disabled, and then it moves to
-        ' the next tab.
+        ' the next tab, if there is one.
         If e.KeyCode = 83 And e.Alt = True Or e.KeyCode = 113 Then
-            TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
+            If TabControl1.SelectedIndex < TabControl1.TabCount - 1 Then TabControl1.SelectTab(TabControl1.SelectedIndex + 1)
             Exit Sub
         End If
 

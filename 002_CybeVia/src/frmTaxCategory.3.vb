@@ -167,6 +167,11 @@ Partial Public Class frmTaxCategory
             Me.txtZeroTax.TextBox1.Text = "Taxable"
         End If
 
+        For r As Integer = 0 To KpGridW1.Grid.Rows.Count - 1
+            For c As Integer = 0 To KpGridW1.Grid.Columns.Count - 1
+                KpGridW1.Grid.Rows(r).Cells(c).Value = ""
+            Next
+        Next
         If IsArray(udtMaster.Info) = True Then
             ' Grid rows are filled in order until the first entry whose WEF is Date.MinValue,
             ' which marks the end of the dated rate history.
@@ -320,6 +325,7 @@ Partial Public Class frmTaxCategory
             If recAuditCheck.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & recAuditCheck.Fields("username").Value & "  " & recAuditCheck.Fields("entrydate").Value
             End If
+            recAuditCheck.Close()
             ' The label starts as "(", so its length is above 5 only if an "Added By" part was
             ' appended. For example, "(" alone has length 1 and gets no separator.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then
@@ -330,6 +336,7 @@ Partial Public Class frmTaxCategory
             If recAuditCheck.RecordCount > 0 Then
                 LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & recAuditCheck.Fields("username").Value & "  " & recAuditCheck.Fields("entrydate").Value
             End If
+            recAuditCheck.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             Me.LblCheckListDetail.Visible = False

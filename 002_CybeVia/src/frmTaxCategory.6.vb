@@ -232,8 +232,10 @@ Partial Public Class frmTaxCategory
                 KpGridW1.Focus()
             Else
                 ' Reached when no later visible cell keeps the move in this row. It moves to the
-                ' first cell of the next row, which must exist.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                ' first cell of the next row when there is one.
+                If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                End If
                 KpGridW1.Focus()
             End If
         End If

@@ -34,10 +34,12 @@ Start:
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessPer).Value = ""
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessBasis).Value = ""
                 Else
-                    ' Any value other than N counts as yes. Confirming it again overwrites an
-                    ' existing percentage with 0.00 and the basis with Percentage.
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessPer).Value = KPCurrencyFormat(0, 2)
-                    KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessBasis).Value = "Percentage"
+                    ' Any value other than N counts as yes. Defaults of 0.00 and Percentage are
+                    ' filled in only when no percentage has been entered yet.
+                    If Convert.ToString(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessPer).Value) = "" Then
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessPer).Value = KPCurrencyFormat(0, 2)
+                        KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessBasis).Value = "Percentage"
+                    End If
                 End If
             Else
                 If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_AcessReq Then
@@ -156,8 +158,10 @@ ErrHandler:
             End If
         Else
             txtBasisIGST.TextBox1.Text = FormatNumber(0, 2)
-            txtBasisCGST.TextBox1.Text = FormatNumber(0, 2)
-            txtBasisSGST.TextBox1.Text = FormatNumber(0, 2)
+            If CompanyInfoIxdatix.GSTType <> "VAT" Then
+                txtBasisCGST.TextBox1.Text = FormatNumber(0, 2)
+                txtBasisSGST.TextBox1.Text = FormatNumber(0, 2)
+            End If
         End If
 
     End Sub
@@ -333,6 +337,7 @@ ErrHandler:
                 Rs = C_EQ.RunSqlQueryReturn("SELECT top 1 Name FROM Master1  where mastertype =" & 25 & " order by code desc ", 1)
 
                 If Rs.RecordCount > 0 Then txtName.TextBox1.Text = Rs("Name").Value
+                Rs.Close()
             End If
         End If
     End Sub
@@ -499,9 +504,9 @@ ErrHandler:
                     Label10.Visible = False
                 End If
 
-                ' This runs after the cess block, so its result wins. With txtSpecifyACess at Y,
-                ' the additional cess percentage and basis show even when cess is N.
-                If txtSpecifyACess.TextBox1.Text = "Y" Then
+                ' This runs after the cess block, so its result wins. The additional cess
+                ' percentage and basis show only when both cess and txtSpecifyACess are Y.
+                If txtSpecifyCess.TextBox1.Text = "Y" And txtSpecifyACess.TextBox1.Text = "Y" Then
                     txtACessPer.Visible = True
                     Label10.Visible = True
                     lstACessBasis.Visible = True

@@ -118,9 +118,11 @@ Partial Public Class frmTrackFinishGoods
 
                     rsI.MoveNext()
                 Loop
+                rsI.Close()
                 i = i + 1
                 rsp.MoveNext()
             Loop
+            rsp.Close()
 
 
             ' Picks the tran2 rows with no parameter rows, using the same minus-one offset, and
@@ -161,6 +163,7 @@ Partial Public Class frmTrackFinishGoods
                 i = i + 1
                 rsI.MoveNext()
             Loop
+            rsI.Close()
 
 
         End If

@@ -167,6 +167,7 @@ Partial Public Class frmTrackFinishGoods
                 RS.MoveNext()
             Loop
         End If
+        RS.Close()
         ' The temp rows for this FormID are removed after loading, so a later load does not add
         ' them again.
         C_EQ.RunTmpSqlQueryExecute("delete from tempTrackFinishGood" & _
@@ -193,6 +194,7 @@ Partial Public Class frmTrackFinishGoods
         ' Every ItemSrno at or after the new position moves down by one. For example, inserting at
         ' index 1 makes 2 become 3 and 3 become 4.
         rs = C_EQ.RunTmpSqlQueryReturn("UPDATE FGParameterDetails SET  ItemSrno = ItemSrno + 1 where ItemSrno >= " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and FormID = '" & Replace(FormID, "'", "''") & "'", 1)
+        C_EQ.RunTmpSqlQueryExecute("UPDATE TrackFinishGoods SET  Srno = Srno + 1 where  FormID = '" & Replace(FormID, "'", "''") & "' and Srno >= " & KpGridW1.Grid.CurrentRow.Index + 1 & "  and Srno < 1000 ", 1)
 
     End Sub
 

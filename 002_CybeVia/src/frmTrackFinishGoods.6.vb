@@ -19,6 +19,7 @@ Partial Public Class frmTrackFinishGoods
         Dim SQL As String
         Dim Itemcodes As String
         Dim ItemProcess As String
+        Dim ItemPairs As String
         Dim TrackIDa As String
         Dim TrackID As Long
         Dim Iname As String
@@ -38,20 +39,22 @@ Partial Public Class frmTrackFinishGoods
         ' never empty when no rows match.
         Itemcodes = "'@1@@@@@@@'"
         ItemProcess = "-99"
+        ItemPairs = "(T1 = '@1@@@@@@@' and v4 = -99)"
         ' Grouping gives each distinct lot and process pair once for this form.
         Rs = C_EQ.RunTmpSqlQueryReturn("Select t1,v4 from vchitemref where  FormID = '" & SqlText(FormID) & "' and  RecType = 41 and AdjRecType = 41 and Method = 2 group by t1,v4 ", 1)
         Do While Rs.EOF = False
             Itemcodes = Itemcodes & ",'" & SqlText(Rs.Fields("t1").Value) & "'"
             ItemProcess = ItemProcess & "," & Rs.Fields("v4").Value
+            ItemPairs = ItemPairs & " or (T1 = '" & SqlText(Rs.Fields("t1").Value) & "' and v4 = " & Rs.Fields("v4").Value & ")"
 
             Rs.MoveNext()
         Loop
 
         If Not Itemcodes = "@1@@@@@@@" Then
             SQL = "SELECT  refcode,itemcode,ROUND(sum(mainqty),5) as mqty,ROUND(sum(altqty),5) as aqty, ROUND(sum(subqty),5) as sqty "
-            ' T1 and v4 are matched as two separate lists, so any lot may pair with any listed
-            ' process, not only the pairs read above.
-            SQL = SQL & " from vchitemref where  T1 in (" & Itemcodes & ") and v4 in (" & ItemProcess & ")   and v6 = 1 group by itemcode,refcode"
+            ' T1 and v4 are matched together, so only the lot and process pairs read above are
+            ' picked.
+            SQL = SQL & " from vchitemref where  (" & ItemPairs & ")   and v6 = 1 group by itemcode,refcode"
             ' One row per itemcode and refcode, with sums rounded to 5 decimals.
             RsTmp = C_EQ.RunSqlQueryReturn(SQL, 1)
             Do While RsTmp.EOF = False
@@ -68,6 +71,9 @@ Partial Public Class frmTrackFinishGoods
                 ' refcode is inserted unquoted, so it must be numeric.
                 SQL = "SELECT   *,(select name from master1 as m where m.code=vchitemref.itemcode and mastertype=6) as Iname from vchitemref  where  refcode = " & RsTmp.Fields("refcode").Value & "  and v6 = 1"
                 RsTracking = C_EQ.RunSqlQueryReturn(SQL, 1)
+                ' Runs once per refcode with ItemSrno I + 1 (grid row I, counted from 1), so every
+                ' tracking row of the refcode stays in FGParameterDetails.
+                C_EQ.RunTmpSqlQueryExecute("delete from  FGParameterDetails  where  FormID = '" & SqlText(FormID) & "' and ItemSrno = " & I + 1, 1)
                 Do While RsTracking.EOF = False
                     Dim Item As Long = RsTracking.Fields("itemcode").Value
                     Dim TxtRefno As String = ""
@@ -85,10 +91,6 @@ Partial Public Class frmTrackFinishGoods
                     Dim Launch_Timer As Integer = 1
                     ItemDetails = C_MS.LoadItemInfo_Vch(Item, TxtRefno, FillFromRegister, MRR, MF, Dated, CF, MultiRate, Printing, Prebook, BookingCode, MCCode, CompCode, BRCode, FirmCode, Launch_Timer)
 
-                    ' Runs once per tracking row of the same refcode, always with ItemSrno I + 1
-                    ' (grid row I, counted from 1), so only the last row of each refcode stays in
-                    ' FGParameterDetails.
-                    C_EQ.RunTmpSqlQueryExecute("delete from  FGParameterDetails  where  FormID = '" & SqlText(FormID) & "' and ItemSrno = " & I + 1, 1)
                     ' The values are positional and must follow FGParameterDetails column order.
                     ' t1 fills two columns.
                     C_EQ.RunTmpSqlQueryExecute("Insert into  FGParameterDetails VALUES ('" & SqlText(FormID) & "' , " & 0 & "," & Vchtype & "," & ItemDetails.MasterCode & "," & I + 1 & " , " & 1 & "," & CDbl(RsTracking.Fields("MainQty").Value) & "," & CDbl(RsTracking.Fields("AltQty").Value) & " ," & CDbl(RsTracking.Fields("SubQty").Value) & ", " & 0.0 & ", " & 0.0 & "," & 0.0 & "," & 0.0 & ",'', '" & SqlText(RsTracking.Fields("Para1").Value) & "', '" & SqlText(RsTracking.Fields("Para2").Value) & "', '" & SqlText(RsTracking.Fields("Para3").Value) & "', '" & SqlText(RsTracking.Fields("Para4").Value) & "','" & SqlText(RsTracking.Fields("Para5").Value) & "','" & SqlText(RsTracking.Fields("t1").Value) & "', '" & SqlText(RsTracking.Fields("t1").Value) & "',0,0) ", 1)

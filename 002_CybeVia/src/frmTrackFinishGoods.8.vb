@@ -46,7 +46,7 @@ Partial Public Class frmTrackFinishGoods
 
         ' The first blank row comes before a filled one, so the list has a gap. For example, rows
         ' "A", "", "B" give LastBlankNo 2 and LastFullNo 3, and S.No. 2 is reported.
-        If LastBlankNo < LastFullNo Then
+        If LastBlankNo > 0 And LastBlankNo < LastFullNo Then
             YesNoClick = 0
             Message = "Invalid  Item Name (S.No. - " & LastBlankNo & ")"
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -88,8 +88,8 @@ Partial Public Class frmTrackFinishGoods
         Dim Para1, Para2, Para3, Para4, Para5 As String
         Dim ItemGrp As MasterStuctures.udtMasterItemGrp
 
-        ' Clears earlier method-2 rows with v6 = 1 before the new rows are written.
-        RsTmp1 = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where method = 2 and v6  =  1  ", 1)
+        ' Clears this form's earlier method-2 rows before the new rows are written.
+        RsTmp1 = GlobalConstant.KP_Query("Delete from  VchItemRef2 where FormID = ? and method = 2 ", 2, FormID)
 
         For i = 0 To KpGridW1.Grid.Rows.Count - 1
             ' Stops at the first row with no item name. Rows after a gap are never written, so
@@ -110,7 +110,7 @@ Partial Public Class frmTrackFinishGoods
 
             ItemXtraNew.Add(New Galaxy("FormID", KP_StringValue(FormID)))
             ItemXtraNew.Add(New Galaxy("Vchcode", vchcode))
-            ItemXtraNew.Add(New Galaxy("SrNo", KP_LongValue(i)))
+            ItemXtraNew.Add(New Galaxy("SrNo", KP_LongValue(i + 1)))
             ItemXtraNew.Add(New Galaxy("RefNo", KP_StringValue(RsTmp2("RefNo").Value)))
             ItemXtraNew.Add(New Galaxy("ItemSrNo", KP_LongValue(i)))
 

@@ -163,6 +163,7 @@ Partial Public Class frmTrackFinishGoods
 
         Exit Sub
 ER:
+        Throw Err.GetException()
     End Sub
 
 

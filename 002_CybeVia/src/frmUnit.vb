@@ -98,6 +98,7 @@ Public Class frmUnit
                 ChecklistHistoryType.DataMaster & " and method=" & CheckListMethod.Added & " and vchcode=" _
                & ModMasterCode & "", 1)
             If rs.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & "Added By - " & rs.Fields("username").Value & "  " & rs.Fields("entrydate").Value
+            rs.Close()
 
             ' A label holding only "(" has length 1. It passes 5 only once the "Added By" part is
             ' present, so the separator appears only between two parts.
@@ -111,6 +112,7 @@ Public Class frmUnit
               & ModMasterCode & " order by entrydate1 desc", 1)
 
             If rs.RecordCount > 0 Then LblCheckListDetail.Text = LblCheckListDetail.Text & " Modify By - " & rs.Fields("username").Value & "  " & rs.Fields("entrydate").Value
+            rs.Close()
             LblCheckListDetail.Text = LblCheckListDetail.Text & ")"
         Else
             LblCheckListDetail.Visible = False
@@ -327,6 +329,7 @@ Public Class frmUnit
                 ModMasterCode = GlobalConstant.CopiedMaster
                 ModifyMaster_Load()
                 ModMasterCode = 0
+                If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_Add Then cmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
             End If
             Exit Sub
         End If
@@ -477,6 +480,7 @@ Public Class frmUnit
                 ModMasterCode = GlobalConstant.CopiedMaster
                 ModifyMaster_Load()
                 ModMasterCode = 0
+                If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_Add Then cmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
             End If
         Else
             If e.KeyCode = Keys.F11 And Not e.Alt Then
@@ -759,13 +763,14 @@ Public Class frmUnit
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' Because of the ElseIf, a user without Unit_Add cannot save even when modifying, if the
-        ' modify check passes.
+        ' The add right is required only for a new unit or a duplicate. The modify right is
+        ' required for an existing unit.
         If Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_Modify _
            And ModMasterCode > 0 Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
-        ElseIf Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_Add Then
+        ElseIf Not NewGlobalConstant.ConfUserControl.MasterDetails.Unit_Add _
+           And (ModMasterCode = 0 Or Master_Duplicate) Then
             cmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False
         End If
@@ -932,6 +937,7 @@ Public Class frmUnit
                 ("SELECT top 1 Name FROM Master1  where mastertype =" & CStr(MasterType.UnitMaster) & " order by code desc ", 1)
 
             If rs.RecordCount > 0 Then txtName.TextBox1.Text = CStr(rs.Fields("Name").Value)
+            rs.Close()
         End If
     End Sub
     ''' <summary>

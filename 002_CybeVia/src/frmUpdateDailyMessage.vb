@@ -4,6 +4,8 @@
 ''' </summary>
 Public Class frmUpdateDailyMessage
 
+    Private DateInitialised As Boolean
+
     ''' <summary>
     ''' KeyPreview is set in the designer, so this form-level KeyDown handler sees keys before the
     ''' focused control does.
@@ -45,10 +47,12 @@ Public Class frmUpdateDailyMessage
 
     ''' <summary>
     ''' Activated runs each time the form gets focus, including when an owned dialog such as the
-    ''' Yes/No box closes. The date field therefore returns to the financial-year start at each of
-    ''' those times.
+    ''' Yes/No box closes. The date field is therefore set to the financial-year start only the
+    ''' first time.
     ''' </summary>
     Private Sub frmUpdateDailyMessage_Activated(sender As Object, e As System.EventArgs) Handles Me.Activated
+        If DateInitialised Then Exit Sub
+        DateInitialised = True
 
         txtDate.TextBox1.Text = Format(Now, "dd-MM-yyyy")
         txtDate.TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
@@ -162,19 +166,19 @@ Public Class frmUpdateDailyMessage
             Label2.Enabled = True
             txtVchSeries.Visible = True
             txtVchSeries.ListTextSeriesType = TextSeriesType.JournalSeries
-        ElseIf txtVchType.TextBox1.Text = "Credit Note" Then
+        ElseIf txtVchType.TextBox1.Text = "Credit Note (W/o Qty.)" Then
             Label2.Enabled = True
             txtVchSeries.Visible = True
             txtVchSeries.ListTextSeriesType = TextSeriesType.CreditNoteSeries
-        ElseIf txtVchType.TextBox1.Text = "Debit Note" Then
+        ElseIf txtVchType.TextBox1.Text = "Debit Note (W/o Qty.)" Then
             Label2.Enabled = True
             txtVchSeries.Visible = True
             txtVchSeries.ListTextSeriesType = TextSeriesType.DebitNoteSeries
-        ElseIf txtVchType.TextBox1.Text = "Material Issue" Then
+        ElseIf txtVchType.TextBox1.Text = "Material Issue to Party" Then
             Label2.Enabled = True
             txtVchSeries.Visible = True
             txtVchSeries.ListTextSeriesType = TextSeriesType.MaterialIssueToParty
-        ElseIf txtVchType.TextBox1.Text = "Material Receive" Then
+        ElseIf txtVchType.TextBox1.Text = "Material Received from Party" Then
             Label2.Enabled = True
             txtVchSeries.Visible = True
             txtVchSeries.ListTextSeriesType = TextSeriesType.MaterialRecvFromParty
@@ -430,7 +434,7 @@ Public Class frmUpdateDailyMessage
         End If
 
         ' Same steps as cmdDelete_Click, followed by a confirmation box naming the date and type.
-        If sender.text = "F8 - Delete Message" Then
+        If sender.text = "F8 - Delete" Then
             YesNoClick = 0
             frmMsgYesNo.MsgImg.Image = My.Resources.save
             frmMsgYesNo.lblTitle.Text = "Delete ?"
@@ -730,6 +734,7 @@ Public Class frmUpdateDailyMessage
         ' this method.
         While RsTemp.EOF = False
             KpBackScreen1.lbl_Short4.Visible = True
+            cmdDelete.Visible = True
             ' A stored Vchtype of 0 switches the type box to "-All-", which matches how Save
             ' writes the "-All-" case.
             If RsTemp.Fields("Vchtype").Value = 0 Then

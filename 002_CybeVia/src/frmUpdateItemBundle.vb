@@ -17,6 +17,7 @@ Public Class frmUpdateItemBundle
         If e.KeyCode = Keys.F2 Then cmdSave_Click(sender, e)
     End Sub
     Private TempMaxID As Int64
+    Private SaveFailed As Boolean
     Private ConfigMisc2 As MasterStuctures.udtConfigMisc2
     Private ConfigMisc3 As MasterStuctures.udtConfigMisc3
 
@@ -106,7 +107,7 @@ Public Class frmUpdateItemBundle
         I = 0
         RS_List = C_EQ.RunSqlQueryExecute(CatSQL, 1, 0, "")
 
-        Do While Not RS_List.EOF
+        Do While Not RS_List.EOF AndAlso I < KpGridW1.Grid.Rows.Count
             KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice1).Value = KPCurrencyFormat(RS_List.Fields("SalePrice1").Value, 2)
             KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice2).Value = KPCurrencyFormat(RS_List.Fields("SalePrice2").Value, 2)
             KpGridW1.Grid.Rows(I).Cells(Grdtag_SalePrice3).Value = KPCurrencyFormat(RS_List.Fields("SalePrice3").Value, 2)
@@ -525,8 +526,9 @@ Public Class frmUpdateItemBundle
 
 
     Private Sub InsertGridChanges()
-        ' Any runtime error jumps to errGrd and ends the save with no message. Rows inserted
-        ' before the error remain, and cmdSave_Click still closes the form.
+        ' Any runtime error jumps to errGrd, which shows the error and marks the save as failed.
+        ' Rows inserted before the error remain, and cmdSave_Click keeps the form open.
+        SaveFailed = False
         On Error GoTo errGrd
         Dim I As Integer
         Dim TmpSrNo As Integer
@@ -536,10 +538,10 @@ Public Class frmUpdateItemBundle
         Dim DiscGRSQL As String = ""
         Dim SpValue As String
 
-        ' Removes every BundleUID row for this item, MC and bin, whatever its vchtype or vchcode,
+        ' Removes the opening BundleUID rows (vchtype 0, vchcode 0) for this item, MC and bin
         ' before the grid is written back in full. Because the delete runs first, any row the loop
         ' below does not reach is gone from the table.
-        RS_List = C_EQ.RunSqlQueryExecute("Delete from  BundleUID where mastercode1 = " & ItemCode & " and mastercode2 = " & MCCode & "" & _
+        RS_List = C_EQ.RunSqlQueryExecute("Delete from  BundleUID where vchtype = 0 and vchcode = 0 and mastercode1 = " & ItemCode & " and mastercode2 = " & MCCode & "" & _
             "  and  bincode  = " & BINCode & "", 1, 0, "")
         For I = 0 To KpGridW1.Grid.Rows.Count - 1
             ' Saving stops at the first row whose MRP cell is empty. That row and every later row
@@ -577,13 +579,16 @@ Public Class frmUpdateItemBundle
 
         Exit Sub
 errGrd:
+        SaveFailed = True
+        MsgBox(Err.Description)
     End Sub
 
     ''' <summary>
-    ''' Closes the form even when InsertGridChanges stopped early or hit an error.
+    ''' Closes the form unless InsertGridChanges hit an error; it still closes when the save stopped early.
     ''' </summary>
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         InsertGridChanges()
+        If SaveFailed Then Exit Sub
         YesNoClick = 1
         YesNoClick = 1
         Me.Close()

@@ -110,7 +110,9 @@ Partial Public Class frmUsers
             txtImagePath.TextBox1.Text = opf.FileName
             ' Bitmap.FromFile keeps the chosen file open for as long as the image is held by
             ' AccImage.
+            Dim oldImage As System.Drawing.Image = AccImage.Image
             AccImage.Image = System.Drawing.Bitmap.FromFile(opf.FileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
         txtUserType.Focus()
     End Sub

@@ -114,6 +114,14 @@ Partial Public Class frmUsers
                 Dim Ierrore As Integer = 0
                 Dim ssErrorString As String = ""
                 tRes = GlobalConstant.C_EQ.RunSqlQueryExecute(sSqlQuery, Ierrorl, Ierrore, ssErrorString)
+                If Ierrore <> 0 Or Len(Trim(ssErrorString)) > 0 Then
+                    frmMsgOk.MsgImg.Image = My.Resources.cry
+                    frmMsgOk.lblTitle.Text = "User Not Deleted !"
+                    frmMsgOk.lblMsg.Text = ssErrorString
+                    frmMsgOk.ShowDialog(Me)
+                    frmMsgOk.Dispose()
+                    Exit Sub
+                End If
                 Me.Close()
                 Exit Sub
 

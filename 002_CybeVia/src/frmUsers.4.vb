@@ -33,7 +33,9 @@ Partial Public Class frmUsers
                 ' A blank or all-space path skips loading. Image.FromFile throws if the file is
                 ' missing or is not an image, and keeps the file open while the image is alive.
                 If Len(Trim(txtImagePath.TextBox1.Text)) > 0 Then
+                    Dim oldImage As Image = AccImage.Image
                     AccImage.Image = Image.FromFile(txtImagePath.TextBox1.Text)
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                 End If
 
             End If
@@ -45,10 +47,10 @@ Partial Public Class frmUsers
                 SuperUserConfig = rs.Fields("C1").Value
             End If
             ' UT 0 shows Manager and 1 shows User; any other value falls through to Admin.
-            If rs.Fields("UT").Value = 0 And (Not IsDBNull(rs.Fields("UT").Value)) Then
+            If (Not IsDBNull(rs.Fields("UT").Value)) AndAlso rs.Fields("UT").Value = 0 Then
                 txtUserType.ListBox1.Text = "Manager"
                 txtUserType.TextBox1.Text = "Manager"
-            ElseIf rs.Fields("UT").Value = 1 And (Not IsDBNull(rs.Fields("UT").Value)) Then
+            ElseIf (Not IsDBNull(rs.Fields("UT").Value)) AndAlso rs.Fields("UT").Value = 1 Then
                 txtUserType.ListBox1.Text = "User"
                 txtUserType.TextBox1.Text = "User"
             Else
@@ -130,6 +132,7 @@ Partial Public Class frmUsers
                 Label21.Visible = False
             End If
         End If
+        rs.Close()
         ' Everything from the second character of a node's Name is read with Val and used as an
         ' index into a. A node named "M1005" reads a(1005) and checks it against "M1005T" or
         ' "M1005F"; any other entry leaves the checkbox as it was. A tail that is not numeric

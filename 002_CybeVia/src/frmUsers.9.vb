@@ -40,10 +40,10 @@ Partial Public Class frmUsers
             txtRecheck.Focus()
             Exit Sub
         End If
-        ' The duplicate lookup runs only when the name differs from tmpUserName, so re-saving an
-        ' existing user under its own name does not find its own row. The name is upper-cased and
+        ' The duplicate lookup runs when the name differs from tmpUserName or Master_Duplicate is
+        ' set, so re-saving an existing user under its own name does not find its own row. The name is upper-cased and
         ' apostrophes are doubled so it can sit inside the SQL literal.
-        If tmpUserName <> txtUserName.TextBox1.Text Then
+        If tmpUserName <> txtUserName.TextBox1.Text Or Master_Duplicate = True Then
             Dim m_Rs As New ADODB.Recordset
 
             m_Rs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -58,8 +58,10 @@ Partial Public Class frmUsers
                 frmMsgOk.ShowDialog(Me)
                 frmMsgOk.Dispose()
                 txtUserName.Focus()
+                m_Rs.Close()
                 Exit Sub
             End If
+            m_Rs.Close()
         End If
 
         ' YesNoClick is cleared before the dialog, so closing it without an answer leaves 0, which
@@ -671,6 +673,7 @@ Partial Public Class frmUsers
             mL_SerialNo = Val(mSrnoRs.Fields("MaxNo").Value) + 1
 
         End If
+        mSrnoRs.Close()
 
         Dim Str2 As String
         ' When Master_Duplicate is set, an insert is forced even if tmpUserName is filled. The

@@ -284,7 +284,8 @@ Partial Public Class frmVchBillingDetails
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles cmdGSTValidate.Click
         ' A non-blank result from SearchGSTIN is treated as a successful lookup. A blank result
         ' shows "Invalid GSTIN / UID."
-        If Len(Trim(SearchGSTIN(txtGSTIN.TextBox1.Text))) > 0 Then
+        Dim gstResult As String = SearchGSTIN(txtGSTIN.TextBox1.Text)
+        If Len(Trim(gstResult)) > 0 Then
 
 
             frmGSTValidate.gstno = txtGSTIN.TextBox1.Text
@@ -297,9 +298,9 @@ Partial Public Class frmVchBillingDetails
             If YesNoClick = 1 Then
 
                 Dim jsonObj As New ChilkatJsonObject
-                ' The JSON is parsed from a new SearchGSTIN call on the current GSTIN text.
-                jsonObj.Load(SearchGSTIN(txtGSTIN.TextBox1.Text))
-                txtGSTIN.TextBox1.Text = jsonObj.StringOf("gstin")
+                ' The JSON is parsed from the SearchGSTIN result obtained above.
+                jsonObj.Load(gstResult)
+                If Len(Trim(jsonObj.StringOf("gstin"))) > 0 Then txtGSTIN.TextBox1.Text = jsonObj.StringOf("gstin")
                 ' The state box receives the lookup's stcd value as-is.
                 txtState.TextBox1.Text = jsonObj.StringOf("pradr.addr.stcd")
 

@@ -714,7 +714,7 @@ ErrPart:
             Else
                 BalString = C_MS.GetBinStk_Balance(ItemMasterCode, MCCode, C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Bin).Value, 130), Dated, Vchcode)
             End If
-            If KPQuantityFormat(BalString.StkBalance, ConfInventoryVij.QtyDecimal) < CDbl(txtqty.TextBox1.Text) And Vchtype = 9 And Vchtype <> 9 And C_MS.ItemMasterMaintainStk(ItemMasterCode) = True Then
+            If Vchtype = 9 AndAlso Vchtype <> 9 AndAlso C_MS.ItemMasterMaintainStk(ItemMasterCode) = True AndAlso KPQuantityFormat(BalString.StkBalance, ConfInventoryVij.QtyDecimal) < CDbl(txtqty.TextBox1.Text) Then
                 YesNoClick = 0
                 frmMsgYesNo.tmpfocusNo = True
                 frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

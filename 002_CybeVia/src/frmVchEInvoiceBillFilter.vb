@@ -106,7 +106,7 @@ Public Class frmVchEInvoiceBillFilter
 
 
                     FrmEinvoice.GenerateInBulk = True
-                    FrmEinvoice.VchCode = Vchcode
+                    FrmEinvoice.VchCode = SSplit(SSplit2)
                     FrmEinvoice.JSON = Main_JSon
                     FrmEinvoice.ShowDialog()
                     FrmEinvoice.Dispose()

@@ -89,7 +89,7 @@ Public Class frmVchEwayBillFilter
                     Dim tmpStr As String
                     tmpStr = GenerateJson(tmpSplitArray(i))
                     FrmEway.GenerateInBulk = True
-                    FrmEway.VchCode = Vchcode
+                    FrmEway.VchCode = tmpSplitArray(i)
                     FrmEway.JSON = tmpStr
                     FrmEway.ShowDialog()
                     FrmEway.Dispose()

@@ -17,6 +17,8 @@ Public Class frmVchItemAccPost
             Me.Enabled = True
             txtAccName.Focus()
         Else
+            tmpItemPostAccCode = MasterName2Code(txtAccName.TextBox1.Text, 2)
+            GridItemCode = tmpItemPostAccCode
             Me.Close()
         End If
     End Sub

@@ -16,7 +16,7 @@ Partial Public Class frmVchItemAdjRef
         If RectypeAdjustID = 3 And (Vchtype = 5 Or Vchtype = 31 Or Vchtype = 13) Then
             RsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where FormID = '" & FormID & "' and method = 3 and ItemCode =  " & ItemMasterCode & "  ", 1)
 
-        ElseIf Vchtype = 42 Then
+        ElseIf Vchtype = 42 And RectypeAdjustID = 54 Then
             RsTemp = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where FormID = '" & FormID & "' and method = 3 and ItemCode =  " & ItemMasterCode & "  ", 1)
         Else
             If AdjustmentConsumedItem = True And Vchtype = 8 Then
@@ -85,6 +85,8 @@ Partial Public Class frmVchItemAdjRef
                     MCCode = rsMC.Fields("MCCode").Value
 
                 End If
+                rsMC.Close()
+                rsMC = Nothing
             End If
             Cols.Add(New NewGlobalConstant.Galaxy("VchType", Vchtype))
             Cols.Add(New NewGlobalConstant.Galaxy("PartyCode", PartyCode))
@@ -171,5 +173,6 @@ Partial Public Class frmVchItemAdjRef
         Next
         Exit Sub
 ERR1:
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
 End Class

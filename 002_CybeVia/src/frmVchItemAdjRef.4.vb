@@ -206,8 +206,19 @@ Partial Public Class frmVchItemAdjRef
         End If
 
         ' The allocation is written only after every check above has passed; each failure leaves
-        ' earlier through Exit Sub.
-        InsertGridMCChanges()
+        ' earlier through Exit Sub. A failed write is shown and keeps the form open.
+        Try
+            InsertGridMCChanges()
+        Catch ex As Exception
+            CompInfo.YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = ex.Message
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            KpGridW1.Focus()
+            Exit Sub
+        End Try
 
 
         ' 1 tells the caller the allocation was saved; Escape closes with 0 instead.

@@ -29,7 +29,7 @@ Partial Public Class frmVchItemAdjRef
 
             If CheckVal_Qty(MsgRefInformation, RectypeID, KpGridW1.Grid.Rows(IndRowNo).Cells(GrdTag_RefCode).Value, ItemMasterCode, FormID, Vchcode) > 0 Then
                 CompInfo.YesNoClick = 0
-                frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+                frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
 
                 System.Windows.Forms.Application.DoEvents()
                 frmMsgYesNo.lblTitle.Text = "Warning !"
@@ -132,6 +132,7 @@ Partial Public Class frmVchItemAdjRef
                     txtReference.Visible = False
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)
                     KpGridW1.Focus()
+                    RsTmpGRid.Close()
                     Exit Sub
                 ElseIf warningvalue = 1 Then
                     CompInfo.YesNoClick = 0
@@ -148,6 +149,7 @@ Partial Public Class frmVchItemAdjRef
                         txtReference.Visible = False
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)
                         KpGridW1.Focus()
+                        RsTmpGRid.Close()
                         Exit Sub
                     End If
                 End If
@@ -180,6 +182,7 @@ Partial Public Class frmVchItemAdjRef
                     txtReference.Visible = False
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)
                     KpGridW1.Focus()
+                    RsTmpGRid.Close()
                     Exit Sub
                 End If
             End If
@@ -187,6 +190,7 @@ Partial Public Class frmVchItemAdjRef
 
             RsTmpGRid.MoveNext()
         Loop
+        RsTmpGRid.Close()
 
         ' Both sides are formatted to QtyDecimal places before comparing, so they must match only
         ' as far as that precision shows.

@@ -55,8 +55,12 @@ Partial Public Class frmVchItemAdjRef
                 Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 Me.KpGridW1.Focus()
             Else
-                Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
-                Me.KpGridW1.Focus()
+                If Me.KpGridW1.Grid.CurrentRow.Index = Me.KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
+                Else
+                    Me.KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(Me.KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    Me.KpGridW1.Focus()
+                End If
             End If
             Me.txtNumber.Visible = False
             RecalculateGrid()
@@ -257,8 +261,8 @@ Partial Public Class frmVchItemAdjRef
 
         ' Shift later lines down one so stored SrNo stays equal to grid row index + 1. Example:
         ' deleting row 3 turns SrNo 4 and 5 into 3 and 4. This affects every method other than 1
-        ' for this form and item.
-        RsChk = C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemRef SET  SrNo = SrNo -1 where Method <> 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and SrNo > " & KpGridW1.Grid.CurrentRow.Index + 1 & " and itemcode = " & ItemMasterCode & "", 1)
+        ' for this form and item, limited in an adjustment voucher to the same ItemSrNo side.
+        RsChk = C_EQ.RunTmpSqlQueryReturn("UPDATE VchItemRef SET  SrNo = SrNo -1 where Method <> 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and SrNo > " & KpGridW1.Grid.CurrentRow.Index + 1 & " and itemcode = " & ItemMasterCode & If(Vchtype = VchTypeCode.Adjustment, If(AdjustmentConsumedItem = True, " and ItemSrNo > 1000", " and ItemSrNo < 1000"), "") & "", 1)
 
     End Sub
 

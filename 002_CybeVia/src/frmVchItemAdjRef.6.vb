@@ -394,10 +394,10 @@ Partial Public Class frmVchItemAdjRef
                 Exit Sub
             End If
 
-            ' And binds before Or. This reads as (a visible column lies to the right and the
-            ' current column is not 75) or ThisCol is past 75. When true, the cursor moves right
+            ' The parentheses group the Or. This reads as a visible column lies to the right and
+            ' (the current column is not 75 or ThisCol is past 75). When true, the cursor moves right
             ' within the row. Otherwise it goes to the next row's RefNo cell.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> ThisCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ThisCol > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> ThisCol And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or ThisCol > 75) Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CellCol)
             Else
                 ' This needs a row below the current one.

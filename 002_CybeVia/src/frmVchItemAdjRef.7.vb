@@ -34,17 +34,28 @@ Partial Public Class frmVchItemAdjRef
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AltQty).Value = KPQuantityFormat(AltQty - lblAltQty.Text, ConfInventoryVij.AltQtyDecimal)
                 KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value = KPQuantityFormat(SubQty - lblSubQty.Text, ConfInventoryVij.SubUnitDecimal)
             End If
+            RecalculateGrid()
 
             ' Move along this row when a later visible column exists. Otherwise sIndex still
             ' equals the current column and focus leaves the row.
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> sIndex And KpGridW1.Grid.CurrentCell.ColumnIndex <> 85) Or sIndex > 85 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(sIndex)
                 KpGridW1.Focus()
             Else
                 If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
                     cmdSave.Focus()
                 Else
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1).Visible = True Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    Else
+                        For I = 0 To KpGridW1.Grid.ColumnCount - 1
+                            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(I).Visible = True Then
+                                sIndex = I
+                                Exit For
+                            End If
+                        Next
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(sIndex)
+                    End If
                     KpGridW1.Focus()
                 End If
             End If

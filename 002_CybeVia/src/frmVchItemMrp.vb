@@ -28,10 +28,12 @@ Public Class frmVchItemMrp
         ' Rows are keyed by ItemSrno + 1, so the insert and update below must add the same offset
         ' or they will touch another line's row.
         rs = C_EQ.RunTmpSqlQueryReturn("Select * from VchItemMRPWiseDetails  where FormID = '" & safeFormID & "' and ItemSrno = " & ItemSrno + 1 & " ", 1)
+        Dim existingRows As Integer = rs.RecordCount
+        rs.Close()
         strSQL = ""
         ' A zero-valued row is inserted first so the following UPDATE always has a row to set MRP
         ' on.
-        If rs.RecordCount = 0 Then
+        If existingRows = 0 Then
             strSQL = "Insert into  VchItemMRPWiseDetails (FormID,ItemSrno,SrNo,MainQty,AltQty,SubQty,MainPrice,SalePrice1,SalePrice2,SalePrice3,v3) VALUES "
             strSQL = strSQL & " ('" & safeFormID & "'," & ItemSrno + 1 & ",1,0,0,0,0,0,0,0,0)"
             rs = C_EQ.RunTmpSqlQueryExecute(strSQL, 1)

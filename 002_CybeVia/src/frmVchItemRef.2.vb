@@ -86,6 +86,7 @@ Partial Public Class frmVchItemRef
         ' order.
         k = 0
         RSMst = C_EQ.RunTmpSqlQueryExecute(MySQL, 1)
+        Try
         Do While Not RSMst.EOF
             KpGridW1.Grid.Rows(k).Cells(GrdTag_RefCode).Value = RSMst.Fields("RefCode").Value
             KpGridW1.Grid.Rows(k).Cells(GrdTag_ItemSrno).Value = RSMst.Fields("ItemSrno").Value
@@ -102,7 +103,11 @@ Partial Public Class frmVchItemRef
 
             ' Price is read back from the MainQty cell, so that cell must be filled first. For
             ' example, Amount 1500 with MainQty "12.00" gives a price of "125.00".
-            KpGridW1.Grid.Rows(k).Cells(GrdTag_Price).Value = KPCurrencyFormat(RSMst.Fields("Amount").Value / KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value, 2)
+            If CDbl(KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value) <> 0 Then
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Price).Value = KPCurrencyFormat(RSMst.Fields("Amount").Value / KpGridW1.Grid.Rows(k).Cells(GrdTag_MainQty).Value, 2)
+            Else
+                KpGridW1.Grid.Rows(k).Cells(GrdTag_Price).Value = KPCurrencyFormat(0, 2)
+            End If
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Amount).Value = KPCurrencyFormat(RSMst.Fields("Amount").Value, 2)
             ' The due date is shown through SetDate_2_RomanNepali, not as the stored value.
             KpGridW1.Grid.Rows(k).Cells(GrdTag_Date).Value = SetDate_2_RomanNepali(RSMst.Fields("DueDate").Value)
@@ -132,7 +137,9 @@ Partial Public Class frmVchItemRef
             k = k + 1
             RSMst.MoveNext()
         Loop
-        RSMst.Close()
+        Finally
+        If RSMst IsNot Nothing Then RSMst.Close()
+        End Try
         ' Totals are recalculated once, after every record is in the grid.
         RecalculateGrid()
     End Sub

@@ -199,11 +199,11 @@ Partial Public Class frmVchItemRef
             Next
 
             If RecTypeID = 12 Then
-                sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem & " and Method = 1 "
+                sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ItemMasterCode & " and Method = 1 "
             ElseIf RectypeAdjustID = 50 Then
                 sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ItemMasterCode & " and Method = 1 "
             ElseIf RecTypeID = 29 Then
-                sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ConfInventoryVij.udtInvJobworkOutDet.EnableJobWorkOut_DefaultItem & " and Method = 1 "
+                sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ItemMasterCode & " and Method = 1 "
             Else
                 sql = sql & " where FormID = '" & sqlFormID & "' and SrNo = " & i & " and ItemCode =  " & ItemMasterCode & " and Method = 1 "
             End If

@@ -80,7 +80,7 @@ Partial Public Class frmVchItemRef
 
         Dim UDM_ItemMaster As NewMasterService.udtMasterItem = C_NMS.LoadItemMaster(ItemMasterCode)
 
-        If CheckMisMatch_Parameter(MsgRefInformation, ItemGridSrno, Vchcode, 0, Vchtype) And ConfInventoryVij.ParameterDetails And UDM_ItemMaster.ParameterDet And UDM_ItemMaster.ParameterDet = False Then
+        If CheckMisMatch_Parameter(MsgRefInformation, ItemGridSrno, Vchcode, 0, Vchtype) And ConfInventoryVij.ParameterDetails And UDM_ItemMaster.ParameterDet Then
             CompInfo.YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             Application.DoEvents()

@@ -413,9 +413,11 @@ Partial Public Class frmVchItemRef
                     KpGridW1.Focus()
                 Else
 
-                    ' Wraps to the first cell of the next row, so a row must exist below the
+                    ' Wraps to the first cell of the next row when a row exists below the
                     ' current one.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    End If
                     KpGridW1.Focus()
                     ' Focus jumps to Save only when the new row is blank and the main quantity
                     ' label equals the MainQty passed in.

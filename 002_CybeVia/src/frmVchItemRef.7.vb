@@ -370,10 +370,10 @@ Partial Public Class frmVchItemRef
                 End If
             End If
 
-            ' And binds tighter than Or, so the test reads (not on the last visible column and not
-            ' on column 75) or next visible column above 75. Example: standing on 75 with the next
+            ' The test reads: not on the last visible column, and either not on column 75 or next
+            ' visible column above 75. Example: standing on 75 with the next
             ' visible column at 80 still moves right.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> VisibleCellWidth And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or VisibleCellWidth > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> VisibleCellWidth And (KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or VisibleCellWidth > 75) Then
                 ' J holds the first visible column after the current one when the loop above left
                 ' early.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(J)

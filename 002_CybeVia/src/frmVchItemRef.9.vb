@@ -9,9 +9,9 @@ Partial Public Class frmVchItemRef
         Dim tmpPara1 As String, tmpPara2 As String, tmpPara3 As String, tmpPara4 As String, tmpPara5 As String
         Dim RS As New ADODB.Recordset
         Dim tmpSQL As String, Sn As Integer
-        ' An insert below happens only if no record at all exists for this form and item. The
+        ' An insert below happens only if no record exists for this form, item and SrNo. The
         ' update further down also matches on SrNo.
-        RS = C_EQ.RunTmpSqlQueryReturn("Select * from VchItemRef where FormID = '" & Replace(FormID, "'", "''") & "' and  ItemCode  = " & ItemMasterCode, 1)
+        RS = C_EQ.RunTmpSqlQueryReturn("Select * from VchItemRef where FormID = '" & Replace(FormID, "'", "''") & "' and  ItemCode  = " & ItemMasterCode & " and SrNo = " & GridRowIndex, 1)
         tmpSQL = ""
         ' The grid row index doubles as the record's SrNo.
         Sn = GridRowIndex
@@ -52,13 +52,13 @@ Partial Public Class frmVchItemRef
         Else
             Galaxy.Add(New Galaxy("RecType", RecTypeID))
         End If
-        ' These checks run after the chain above and add another RecType entry for the listed
+        ' These checks run after the chain above and replace its RecType entry for the listed
         ' voucher types.
-        If Vchtype = 9 Or Vchtype = 2 Then Galaxy.Add(New Galaxy("RecType", 1))  'because Sales Challan was going onpending
-        If Vchtype = 32 Then Galaxy.Add(New Galaxy("RecType", 15)) 'Damage
-        If Vchtype = 31 And MIRecType = 22 Then Galaxy.Add(New Galaxy("RecType", 10)) 'Pushed Out
-        If Vchtype = 31 And MIRecType = 23 Then Galaxy.Add(New Galaxy("RecType", 15)) 'Damage
-        If Vchtype = 31 And MIRecType = 24 Then Galaxy.Add(New Galaxy("RecType", 22)) 'Scrapped
+        If Vchtype = 9 Or Vchtype = 2 Then Galaxy(Galaxy.Count - 1) = New Galaxy("RecType", 1)  'because Sales Challan was going onpending
+        If Vchtype = 32 Then Galaxy(Galaxy.Count - 1) = New Galaxy("RecType", 15) 'Damage
+        If Vchtype = 31 And MIRecType = 22 Then Galaxy(Galaxy.Count - 1) = New Galaxy("RecType", 10) 'Pushed Out
+        If Vchtype = 31 And MIRecType = 23 Then Galaxy(Galaxy.Count - 1) = New Galaxy("RecType", 15) 'Damage
+        If Vchtype = 31 And MIRecType = 24 Then Galaxy(Galaxy.Count - 1) = New Galaxy("RecType", 22) 'Scrapped
 
         Galaxy.Add(New Galaxy("VchType", Vchtype))
         Galaxy.Add(New Galaxy("PartyCode", PartyCode))

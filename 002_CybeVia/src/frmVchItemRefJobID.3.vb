@@ -11,7 +11,7 @@ Partial Public Class frmVchItemRefJobID
 		Dim rsTemp As New ADODB.Recordset
 		Dim Qry As String
 		On Error GoTo ErrPart
-		C_EQ.RunTmpSqlQueryExecute("Delete from  VchJobDetails where ItemCode =  " & ItemMasterCode & " and RecType = 5 and Method = 1", 1)
+		C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemRef where ItemCode =  " & ItemMasterCode & " and Method = 1", 1)
 		For z As Integer = 0 To (KpGridW1.Grid.Rows.Count - 1)
 			If KpGridW1.Grid.Rows(z).Cells(GrdTag_RefNo).Value = Nothing Then Exit Sub
 			Qry = "Insert into  VchItemRef (SrNo,ItemCode,Method) VALUES "
@@ -115,14 +115,18 @@ Partial Public Class frmVchItemRefJobID
 			Qry = Qry & " where SrNo = " & z & " and ItemCode =  " & ItemMasterCode & " and Method = 1 "
 			C_EQ.RunTmpSqlQueryExecute(Qry, 1)
 		Next
+		Exit Sub
 ErrPart:
+		Err.Raise(Err.Number, Err.Source, Err.Description)
 	End Sub
 
 	Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
 
 
-		For Z As Integer = KpGridW1.Grid.CurrentCell.RowIndex - 1 To 0 Step -1
-			If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_RefNo).Value = _
+		For Y As Integer = 0 To KpGridW1.Grid.Rows.Count - 1
+		If KpGridW1.Grid.Rows(Y).Cells(GrdTag_RefNo).Value = Nothing Then Exit For
+		For Z As Integer = Y - 1 To 0 Step -1
+			If KpGridW1.Grid.Rows(Y).Cells(GrdTag_RefNo).Value = _
 										KpGridW1.Grid.Rows(Z).Cells(GrdTag_RefNo).Value Then
 				YesNoClick = 0
 				frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -134,6 +138,7 @@ ErrPart:
 				KpGridW1.Focus()
 				Exit Sub
 			End If
+		Next
 		Next
 
 		'----START--BLANK-PARA-CHECK
@@ -184,7 +189,18 @@ ErrPart:
 			Exit Sub
 		End If
 
-		InsertGridMCChanges()
+		Try
+			InsertGridMCChanges()
+		Catch ex As Exception
+			YesNoClick = 0
+			frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+			frmMsgOk.lblTitle.Text = "Invalid Data !"
+			frmMsgOk.lblMsg.Text = ex.Message
+			frmMsgOk.ShowDialog(Me)
+			frmMsgOk.Dispose()
+			KpGridW1.Focus()
+			Exit Sub
+		End Try
 
 		YesNoClick = 1
 		Me.Close()

@@ -223,6 +223,7 @@ Partial Public Class frmVchItemRefJobID
             LoadGridBinModify()
         End If
 
+        If recByPurch.State = ObjectStateEnum.adStateOpen Then recByPurch.Close()
 
         If MainQty < 0 Then
             MainQty = MainQty * -1

@@ -160,7 +160,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         ' A saved price is matched by date, item, party group, voucher type and Type 6. The date
         ' text is converted to the stored long form before comparison.
-        Dim strSql2 As String = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and ItemCode = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, MasterType.ItemParGrp, 0) & "  and PartyGrp = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, MasterType.PartyGrp, 0) & "  and VchType = " & tmpVchtype & " and Type = 6 "
+        Dim strSql2 As String = "SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & " and ItemCode = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, MasterType.ItemParGrp, 0) & "  and PartyGrp = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, MasterType.PartyGrp, 0) & "  and VchType = " & tmpVchtype & " and Type = 6 "
         Cn2 = C_EQ.RunSqlQueryReturn(strSql2, 0)
 
         ' Fields are cleared before reading, so an item with no saved row shows zeros and blanks

@@ -75,7 +75,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
     ''' <summary>
     ''' Party-group counterpart of txtApplyOn1_Validated. It reads Type 6 rows using the date in
-    ''' txtTab3Date, the item in txtItemParGrpParameter and the group in txtTab6PartyGrp.
+    ''' txtTab6Date, the item in txtItemParGrpParameter and the group in txtTab6PartyGrp.
     ''' </summary>
     Private Sub txtApplyOn2_Validated(sender As Object, e As EventArgs) Handles txtApplyOn2.Validated
         If tmpCheckValidate = False Then Exit Sub
@@ -86,7 +86,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         rsData.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         rsData2 = New ADODB.Recordset
         rsData2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
-        rsData = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)) & " and ItemCode = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & "  and PartyGrp = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & "  and VchType = " & tmpVchtype & " and Type = 6 and [ApplyOn] = " & txtApplyOn2.ListBox1.SelectedIndex & " ", 0)
+        rsData = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & " and ItemCode = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & "  and PartyGrp = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & "  and VchType = " & tmpVchtype & " and Type = 6 and [ApplyOn] = " & txtApplyOn2.ListBox1.SelectedIndex & " ", 0)
         TmpSrno = 0
         ' Reset first so that, when no row matches, the Tab 6 fields are zeroed and blanked
         ' instead of keeping stale values.

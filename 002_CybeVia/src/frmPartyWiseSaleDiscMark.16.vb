@@ -105,7 +105,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' Group rows are stored with Type 6 and matched on PartyGrp, using master type 1 to get
         ' the code. The date is parsed as day-month text and then converted to the stored long
         ' date, so only rows for that exact day load.
-        RS = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(Me.txtTab1Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(Me.txtTab6PartyGrp.TextBox1.Text, 1, 0) & " and VchType = " & Me.tmpVchtype & " and Type =6 ", 0)
+        RS = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(Me.txtTab6Date.TextBox1.Text, False)) & " and PartyGrp = " & C_MS.MasterName2Code(Me.txtTab6PartyGrp.TextBox1.Text, 1, 0) & " and VchType = " & Me.tmpVchtype & " and Type =6 ", 0)
         Dim i1 As Int64 = 0
         ' The grid is sized from RecordCount before the loop so that rows can be addressed by
         ' index i1. An empty result sets zero rows, which clears the grid.
@@ -245,7 +245,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         RSReval.CursorLocation = CursorLocationEnum.adUseClient
         ' Party rows are stored with Type 5 and matched on PartyCode, using master type 2 to get
         ' the code. They share the table with group rows and differ only by Type and key column.
-        RS = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(Me.txtTab1Date.TextBox1.Text, False)) & " and PartyCode = " & C_MS.MasterName2Code(Me.txtTab5Party.TextBox1.Text, 2, 0) & " and VchType = " & Me.tmpVchtype & " and Type =5 ", 0)
+        RS = C_EQ.RunSqlQueryReturn("SELECT *  FROM PartyPriceStracture where Dated = " & C_MS.getLongDate(GlobalConstant.SetDateString_2_DateDDMM(Me.txtTab5Date.TextBox1.Text, False)) & " and PartyCode = " & C_MS.MasterName2Code(Me.txtTab5Party.TextBox1.Text, 2, 0) & " and VchType = " & Me.tmpVchtype & " and Type =5 ", 0)
         Dim i1 As Int64 = 0
         KpGridW5.Grid.RowCount = RS.RecordCount
 

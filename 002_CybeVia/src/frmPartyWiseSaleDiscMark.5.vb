@@ -289,9 +289,6 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         Dim rsTemp1 As ADODB.Recordset
 
-        ' The label names the party and group being saved, and it is set before the save runs.
-        lblLastSave2.Text = "Last Save (Party : " & txtTab2Party.TextBox1.Text & "  Item Group : " & txtTab2ItemGrp.TextBox1.Text & ")"
-        lblLastSave2.Visible = True
         ' The date text is converted implicitly using the current culture. Text that is not a date
         ' throws here, before anything is saved.
         tmpDate = txtTab2Date.TextBox1.Text
@@ -325,6 +322,9 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' literals.
         _Discount = Replace(txtTab2Discount.TextBox1.Text, "'", "''")
         _Markup = Replace(txtTab2Markup.TextBox1.Text, "'", "''")
+        ' The label names the party and group being saved, and it is set before the save runs.
+        lblLastSave2.Text = "Last Save (Party : " & txtTab2Party.TextBox1.Text & "  Item Group : " & txtTab2ItemGrp.TextBox1.Text & ")"
+        lblLastSave2.Visible = True
         ' Type 2 marks a group entry. ItemCode is stored as 0 because the row applies to the whole
         ' item group.
         _Type = 2

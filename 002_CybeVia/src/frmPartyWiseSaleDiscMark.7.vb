@@ -17,8 +17,6 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Dim Notional As Double
         Dim InsertString As String
         Dim rsadd, rs As Recordset
-        lblLastSave3.Text = "Last Save (Party Group : " & txtTab3Party.TextBox1.Text & "  Item : " & txtTab3Items.TextBox1.Text & ")"
-        lblLastSave3.Visible = True
         Dim idate As Date
         idate = SetDateString_2_DateDDMM(txtTab3Date.TextBox1.Text, False)
 
@@ -34,6 +32,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
         DDRR = Replace(txtTab3Discount.TextBox1.Text, "'", "''")
 
         mark = Replace(txtTab3Markup.TextBox1.Text, "'", "''")
+        lblLastSave3.Text = "Last Save (Party Group : " & txtTab3Party.TextBox1.Text & "  Item : " & txtTab3Items.TextBox1.Text & ")"
+        lblLastSave3.Visible = True
 
         Dim Newtype As Integer
         Newtype = 3

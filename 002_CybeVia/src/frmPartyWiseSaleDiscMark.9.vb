@@ -7,8 +7,6 @@ Partial Public Class frmPartyWiseSaleDiscMark
     ''' exists, then relists that party group's prices for the date.
     ''' </summary>
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        lblLastSave4.Text = "Last Save (Party Group : " & txtTab4PartyGrp.TextBox1.Text & "  Item Group : " & txtTab4ItemGrp.TextBox1.Text & ")"
-        lblLastSave4.Visible = True
 
         ' The date field is read day first, the same way the reload handlers read it.
         Dim tmpDate As Date = SetDateString_2_DateDDMM(txtTab4Date.TextBox1.Text, False)
@@ -34,6 +32,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
         ' SQL literal.
         Dim tmpDiscount As String = txtTab4Discount.TextBox1.Text.Replace("'", "''")
         Dim tmpMarkUp As String = txtTab4Markup.TextBox1.Text.Replace("'", "''")
+        lblLastSave4.Text = "Last Save (Party Group : " & txtTab4PartyGrp.TextBox1.Text & "  Item Group : " & txtTab4ItemGrp.TextBox1.Text & ")"
+        lblLastSave4.Visible = True
 
         ' This screen only reads and writes Type 4 rows. The Validated handlers hard-code the same
         ' 4 in their queries, so change them together.

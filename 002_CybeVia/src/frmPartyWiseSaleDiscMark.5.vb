@@ -289,9 +289,8 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
         Dim rsTemp1 As ADODB.Recordset
 
-        ' The date text is converted implicitly using the current culture. Text that is not a date
-        ' throws here, before anything is saved.
-        tmpDate = txtTab2Date.TextBox1.Text
+        ' Parsed day-first, the same way the reload handlers read this box.
+        tmpDate = SetDateString_2_DateDDMM(txtTab2Date.TextBox1.Text, False)
         Dim _Item As Long
         Dim _ItemGrp As Long
         Dim _Party As Long

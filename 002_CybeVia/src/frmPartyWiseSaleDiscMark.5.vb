@@ -343,15 +343,15 @@ Partial Public Class frmPartyWiseSaleDiscMark
             sql = sql & " ,[PartyCode] = " & _Party & ",[PartyGrp] = " & _PartyGrp & " "
             sql = sql & " ,[ItemCode] = " & _Item & ",[ItemGrp] = " & _ItemGrp & " "
             sql = sql & " ,[Dated] = " & KP_DateQry(tmpDate, 0) & " "
-            sql = sql & " ,[MRP]=" & _MRP & ",[SalePrice] = " & _SalePrice & ",[AltPrice] = " & _AltPrice & ""
-            sql = sql & " ,[SubPrice] = " & _SubPrice & ",[CompDiscount] = '" & _Discount & "',[CompMarkup] = '" & _Markup & "' "
-            sql = sql & " ,[Notional]  = " & _Notional & ""
+            sql = sql & " ,[MRP]=" & SqlNum(_MRP) & ",[SalePrice] = " & SqlNum(_SalePrice) & ",[AltPrice] = " & SqlNum(_AltPrice) & ""
+            sql = sql & " ,[SubPrice] = " & SqlNum(_SubPrice) & ",[CompDiscount] = '" & _Discount & "',[CompMarkup] = '" & _Markup & "' "
+            sql = sql & " ,[Notional]  = " & SqlNum(_Notional) & ""
             sql = sql & " where Dated = " & KP_DateQry(tmpDate, 0) & " and ItemGrp = " & _ItemGrp & "  and PartyCode = " & _Party & " and VchType = " & tmpVchtype & " and Type =" & _Type & "  "
             C_EQ.RunSqlQueryExecute(sql, 0, 0, "")
         Else
             sql = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice] ,[AltPrice] , [SubPrice],[CompDiscount] ,[CompMarkup] ,[Notional] ) "
             sql = sql & " values ("
-            sql = sql & tmpVchtype & ", " & _Type & "," & _Party & "," & _PartyGrp & "," & _Item & "," & _ItemGrp & "," & KP_DateQry(tmpDate, 0) & "," & _MRP & "," & _SalePrice & "," & _AltPrice & "," & _SubPrice & ",'" & _Discount & "','" & _Markup & "'," & _Notional & ""
+            sql = sql & tmpVchtype & ", " & _Type & "," & _Party & "," & _PartyGrp & "," & _Item & "," & _ItemGrp & "," & KP_DateQry(tmpDate, 0) & "," & SqlNum(_MRP) & "," & SqlNum(_SalePrice) & "," & SqlNum(_AltPrice) & "," & SqlNum(_SubPrice) & ",'" & _Discount & "','" & _Markup & "'," & SqlNum(_Notional) & ""
             sql = sql & ")"
             rsTemp1 = C_EQ.RunSqlQueryExecute(sql, 0, 0, "")
         End If

@@ -51,15 +51,15 @@ Partial Public Class frmPartyWiseSaleDiscMark
             InsertString = InsertString & " ,[PartyCode] = " & Code_Party1 & ",[PartyGrp] = " & Code_Party & " "
             InsertString = InsertString & " ,[ItemCode] = " & Code_Item & ",[ItemGrp] = " & Code_ItemGrp & " "
             InsertString = InsertString & " ,[Dated] = " & KP_DateQry(idate, 0) & " "
-            InsertString = InsertString & " ,[MRP]=" & Code_Mrp & ",[SalePrice] = " & Code_Salep & ",[AltPrice] = " & Code_Altp & ""
-            InsertString = InsertString & " ,[SubPrice] = " & Code_SubP & ",[CompDiscount] = '" & DDRR & "',[CompMarkup] = '" & mark & "' "
-            InsertString = InsertString & " ,[Notional]  = " & Notional & ""
+            InsertString = InsertString & " ,[MRP]=" & SqlNum(Code_Mrp) & ",[SalePrice] = " & SqlNum(Code_Salep) & ",[AltPrice] = " & SqlNum(Code_Altp) & ""
+            InsertString = InsertString & " ,[SubPrice] = " & SqlNum(Code_SubP) & ",[CompDiscount] = '" & DDRR & "',[CompMarkup] = '" & mark & "' "
+            InsertString = InsertString & " ,[Notional]  = " & SqlNum(Notional) & ""
             InsertString = InsertString & " where Dated = " & KP_DateQry(idate, 0) & " and ItemCode = " & Code_Item & "  and PartyGrp = " & Code_Party & " and VchType = " & tmpVchtype & " and Type =" & Newtype & "  "
             C_EQ.RunSqlQueryExecute(InsertString, 0, 0, "")
         Else ''insert 
             InsertString = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice] ,[AltPrice] , [SubPrice],[CompDiscount] ,[CompMarkup] ,[Notional] ) "
             InsertString = InsertString & " values ("
-            InsertString = InsertString & tmpVchtype & ", " & Newtype & "," & Code_Party1 & "," & Code_Party & "," & Code_Item & "," & Code_ItemGrp & "," & KP_DateQry(idate, 0) & "," & Code_Mrp & "," & Code_Salep & "," & Code_Altp & "," & Code_SubP & ",'" & DDRR & "','" & mark & "'," & Notional & ""
+            InsertString = InsertString & tmpVchtype & ", " & Newtype & "," & Code_Party1 & "," & Code_Party & "," & Code_Item & "," & Code_ItemGrp & "," & KP_DateQry(idate, 0) & "," & SqlNum(Code_Mrp) & "," & SqlNum(Code_Salep) & "," & SqlNum(Code_Altp) & "," & SqlNum(Code_SubP) & ",'" & DDRR & "','" & mark & "'," & SqlNum(Notional) & ""
             InsertString = InsertString & ")"
             rsadd = C_EQ.RunSqlQueryExecute(InsertString, 0, 0, "")
 

@@ -62,15 +62,15 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
             tmpQry = tmpQry & " ,[Dated] = " & KP_DateQry(tmpDate, 0) & " "
 
-            tmpQry = tmpQry & " ,[MRP]=" & tmpMRP & "" & _
-                       ",[SalePrice] = " & tmpSalePrice & "" & _
-                       ",[AltPrice] = " & tmpAltPrice & ""
+            tmpQry = tmpQry & " ,[MRP]=" & SqlNum(tmpMRP) & "" & _
+                       ",[SalePrice] = " & SqlNum(tmpSalePrice) & "" & _
+                       ",[AltPrice] = " & SqlNum(tmpAltPrice) & ""
 
-            tmpQry = tmpQry & " ,[SubPrice] = " & tmpSubPrice & "" & _
+            tmpQry = tmpQry & " ,[SubPrice] = " & SqlNum(tmpSubPrice) & "" & _
                         ",[CompDiscount] = '" & tmpDiscount & "'" & _
                          ",[CompMarkup] = '" & tmpMarkUp & "' "
 
-            tmpQry = tmpQry & " ,[Notional]  = " & tmpNotional & ""
+            tmpQry = tmpQry & " ,[Notional]  = " & SqlNum(tmpNotional) & ""
 
             ' The key is written again here because this is what limits the update to the row
             ' found above.
@@ -101,7 +101,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
             ' The values must stay in the same order as the column list above.
             tmpQry = tmpQry & tmpVchtype & ", " & tmpType & "," & tmpPartyCode & "," & tmpPartyGrp & _
-                    "," & tmpItemCode & "," & tmpItemGrp & "," & KP_DateQry(tmpDate, 0) & "," & tmpMRP & "," & tmpSalePrice & "," & tmpAltPrice & "," & tmpSubPrice & ",'" & tmpDiscount & "','" & tmpMarkUp & "'," & tmpNotional & "" & _
+                    "," & tmpItemCode & "," & tmpItemGrp & "," & KP_DateQry(tmpDate, 0) & "," & SqlNum(tmpMRP) & "," & SqlNum(tmpSalePrice) & "," & SqlNum(tmpAltPrice) & "," & SqlNum(tmpSubPrice) & ",'" & tmpDiscount & "','" & tmpMarkUp & "'," & SqlNum(tmpNotional) & "" & _
                     ""
 
             tmpQry = tmpQry & ")"

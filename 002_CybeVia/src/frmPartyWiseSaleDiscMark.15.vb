@@ -91,7 +91,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
 
             ' CDbl throws on empty or non-numeric price text. Both prices were checked as numeric
             ' before anything was written.
-            tmpstr = "Update  PartyPriceStracture set  [VchType] = " & tmpVchtype & "  ,[Type] = 6 ,[PartyCode] = 0 ,[PartyGrp] = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & " ,[ItemCode] = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & " ,[ItemGrp] = 0  ,[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & " ,[MRP]=" & CDbl(txtTab6MRP.TextBox1.Text) & " ,[SalePrice] = " & CDbl(txtTab6SalePrice.TextBox1.Text) & ",[AltPrice] = 0,[SubPrice] = 0 ,[CompDiscount] = '" & SqlText(txtTab6Discount.TextBox1.Text) & "' ,[CompMarkup] = '" & SqlText(txtTab6Markup.TextBox1.Text) & "' ,[Notional]  = 0   ,"
+            tmpstr = "Update  PartyPriceStracture set  [VchType] = " & tmpVchtype & "  ,[Type] = 6 ,[PartyCode] = 0 ,[PartyGrp] = " & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & " ,[ItemCode] = " & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & " ,[ItemGrp] = 0  ,[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & " ,[MRP]=" & SqlNum(CDbl(txtTab6MRP.TextBox1.Text)) & " ,[SalePrice] = " & SqlNum(CDbl(txtTab6SalePrice.TextBox1.Text)) & ",[AltPrice] = 0,[SubPrice] = 0 ,[CompDiscount] = '" & SqlText(txtTab6Discount.TextBox1.Text) & "' ,[CompMarkup] = '" & SqlText(txtTab6Markup.TextBox1.Text) & "' ,[Notional]  = 0   ,"
 
             If txtPara6Open1.Visible = True Then tmpstr = tmpstr & " [Parameter1] = '" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param1).Value) & "',"
             If txtPara6Open2.Visible = True Then tmpstr = tmpstr & " [Parameter2] = '" & SqlText(KpGridW6.Grid.Rows(I).Cells(GrdTag_Param2).Value) & "',"
@@ -115,7 +115,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             ' SubPrice. Discount and markup are stored as quoted text.
             tmpstr = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice]  ,[AltPrice], [SubPrice] ,[CompDiscount] ,[CompMarkup] ,[Notional],Parameter1,Parameter2,Parameter3,Parameter4,Parameter5,ApplyOn ) "
             tmpstr = tmpstr & " values ("
-            tmpstr = tmpstr & tmpVchtype & ",6,0," & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & "," & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & ",0," & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & "," & CDbl(txtTab6MRP.TextBox1.Text) & "," & CDbl(txtTab6SalePrice.TextBox1.Text) & ",0,0,'" & SqlText(txtTab6Discount.TextBox1.Text) & "','" & SqlText(txtTab6Markup.TextBox1.Text) & "','0' ,"
+            tmpstr = tmpstr & tmpVchtype & ",6,0," & C_MS.MasterName2Code(txtTab6PartyGrp.TextBox1.Text, 1, 0) & "," & C_MS.MasterName2Code(txtItemParGrpParameter.TextBox1.Text, 6, 0) & ",0," & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab6Date.TextBox1.Text, False)) & "," & SqlNum(CDbl(txtTab6MRP.TextBox1.Text)) & "," & SqlNum(CDbl(txtTab6SalePrice.TextBox1.Text)) & ",0,0,'" & SqlText(txtTab6Discount.TextBox1.Text) & "','" & SqlText(txtTab6Markup.TextBox1.Text) & "','0' ,"
 
             ' Each parameter gets exactly one value, raw or encoded, so the column count matches
             ' the list above.

@@ -98,7 +98,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         If Rs1.RecordCount > 0 Then
             ' CDbl needs a numeric MRP and sale price; both are checked at the start, before the
             ' grid row and label change.
-            tmpQuery = "Update  PartyPriceStracture set  [VchType] = " & tmpVchtype & "  ,[Type] = 5 ,[PartyGrp] = 0 ,[PartyCode] = " & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, 2, 0) & " ,[ItemCode] = " & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, 6, 0) & " ,[ItemGrp] = 0  ,[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text, False)) & " ,[MRP]=" & CDbl(txtTab5MRP.TextBox1.Text) & " ,[SalePrice] = " & CDbl(txtTab5SalePrice.TextBox1.Text) & ",[AltPrice] = 0,[SubPrice] = 0 ,[CompDiscount] = '" & Replace(txtTab5Discount.TextBox1.Text, "'", "''") & "' ,[CompMarkup] = '" & Replace(txtTab5Markup.TextBox1.Text, "'", "''") & "' ,[Notional]  = 0   ,"
+            tmpQuery = "Update  PartyPriceStracture set  [VchType] = " & tmpVchtype & "  ,[Type] = 5 ,[PartyGrp] = 0 ,[PartyCode] = " & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, 2, 0) & " ,[ItemCode] = " & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, 6, 0) & " ,[ItemGrp] = 0  ,[Dated] = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text, False)) & " ,[MRP]=" & SqlNum(CDbl(txtTab5MRP.TextBox1.Text)) & " ,[SalePrice] = " & SqlNum(CDbl(txtTab5SalePrice.TextBox1.Text)) & ",[AltPrice] = 0,[SubPrice] = 0 ,[CompDiscount] = '" & Replace(txtTab5Discount.TextBox1.Text, "'", "''") & "' ,[CompMarkup] = '" & Replace(txtTab5Markup.TextBox1.Text, "'", "''") & "' ,[Notional]  = 0   ,"
             ' Each attribute adds exactly one fragment, either the typed text or the "@#@#@#" code
             ' form. Every fragment ends with a comma because [ApplyOn] always comes last without
             ' one.
@@ -119,7 +119,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
             tmpQuery = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice]  ,[AltPrice], [SubPrice] ,[CompDiscount] ,[CompMarkup] ,[Notional],Parameter1,Parameter2,Parameter3,Parameter4,Parameter5,ApplyOn ) "
             ' PartyGrp, ItemGrp, AltPrice, SubPrice and Notional are always written as 0 by this
             ' screen, in both branches.
-            tmpQuery = tmpQuery & " values (" & tmpVchtype & ", 5," & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, 2, 0) & ",0," & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, 6, 0) & ",0," & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text, False)) & "," & CDbl(txtTab5MRP.TextBox1.Text) & "," & CDbl(txtTab5SalePrice.TextBox1.Text) & ",0,0,'" & Replace(txtTab5Discount.TextBox1.Text, "'", "''") & "','" & Replace(txtTab5Markup.TextBox1.Text, "'", "''") & "','0' ,"
+            tmpQuery = tmpQuery & " values (" & tmpVchtype & ", 5," & C_MS.MasterName2Code(txtTab5Party.TextBox1.Text, 2, 0) & ",0," & C_MS.MasterName2Code(txtTab5Item.TextBox1.Text, 6, 0) & ",0," & C_MS.getLongDate(SetDateString_2_DateDDMM(txtTab5Date.TextBox1.Text, False)) & "," & SqlNum(CDbl(txtTab5MRP.TextBox1.Text)) & "," & SqlNum(CDbl(txtTab5SalePrice.TextBox1.Text)) & ",0,0,'" & Replace(txtTab5Discount.TextBox1.Text, "'", "''") & "','" & Replace(txtTab5Markup.TextBox1.Text, "'", "''") & "','0' ,"
             ' Values follow the column list above: Parameter1 to Parameter5 in order, then
             ' ApplyOn. The visible and hidden branches for each attribute must stay together in
             ' that order.

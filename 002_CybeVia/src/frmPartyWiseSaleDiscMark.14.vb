@@ -80,6 +80,21 @@ Partial Public Class frmPartyWiseSaleDiscMark
         txtApplyOn1.ListBox1.SelectedIndex = 0
         txtApplyOn1.ListBox1.Text = "All Parameters"
         txtApplyOn1.TextBox1.Text = "All Parameters"
+        txtPara5Predine1.Visible = False
+        txtPara5Predine2.Visible = False
+        txtPara5Predine3.Visible = False
+        txtPara5Predine4.Visible = False
+        txtPara5Predine5.Visible = False
+        txtPara5Open1.Visible = False
+        txtPara5Open2.Visible = False
+        txtPara5Open3.Visible = False
+        txtPara5Open4.Visible = False
+        txtPara5Open5.Visible = False
+        lblPar5App1.Visible = False
+        lblPar5App2.Visible = False
+        lblPar5App3.Visible = False
+        lblPar5App4.Visible = False
+        lblPar5App5.Visible = False
         ' Captions exist only for parameters 1 to 5, so indices 0 to 4 are the only ones that add
         ' anything here.
         For i = 0 To ConfInventoryVij.udtInvParameterDet.NumberofParameter - 1

@@ -1,0 +1,44 @@
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports GALRAZO
+Imports GALRAZO.Tests
+Imports Xunit
+
+' Administration > Party/Item Wise Sale Price, Discount and Markup (frmPartyWiseSaleDiscMark with VchType 9, as the
+' menu opens it), on GALRAZO's shared test company.
+Public Class PartyWiseSaleDiscMarkTests
+    Private Const Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Private Shared Function PriceForm() As CybeVia.frmPartyWiseSaleDiscMark
+        Dim F As New CybeVia.frmPartyWiseSaleDiscMark With {.tmpVchtype = 9}
+        FormKeys.Show(F)
+        Return F
+    End Function
+
+    Private Shared Sub Click(F As CybeVia.frmPartyWiseSaleDiscMark, Handler As String)
+        GetType(CybeVia.frmPartyWiseSaleDiscMark).GetMethod(Handler, Flags).Invoke(F, {Nothing, EventArgs.Empty})
+    End Sub
+
+    Private Shared Function ItemCode(Name As String) As Long
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = Name, .MCName = 201}, Nothing, Nothing)
+        Return CLng(TestCompany.Rows("Select Code from Master1 where Name = '" & Name & "'").Fields("Code").Value)
+    End Function
+
+    ' Party/Item Wise: a price saved with 05-04-2024 in the date box (day first, as the box shows dates) is stored under
+    ' 5 April 2024.
+    <Fact>
+    Public Sub PartyItemPrice_IsStoredUnderTheDayFirstDate()
+        TestCompany.Open()
+        Dim Item As Long = ItemCode("PW Date Soap")
+        Dim F As CybeVia.frmPartyWiseSaleDiscMark = PriceForm()
+        F.txtTab1Date.TextBox1.Text = "05-04-2024"
+        F.txtTab1Party.TextBox1.Text = "Cash"
+        F.txtTab1Item.TextBox1.Text = "PW Date Soap"
+        F.txtTab1MRP.TextBox1.Text = "15.00" : F.txtTab1SalePrice.TextBox1.Text = "12.00"
+        Click(F, "cmdTab1Down_Click")
+        F.Close() : F.Dispose()
+        Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select Dated from PartyPriceStracture where VchType = 9 and Type = 1 and ItemCode = " & Item, 0)
+        Assert.Equal(1, Rs.RecordCount)
+        Assert.Equal(New Date(2024, 4, 5), CDate(Rs.Fields("Dated").Value).Date)
+    End Sub
+End Class

@@ -41,4 +41,30 @@ Public Class PartyWiseSaleDiscMarkTests
         Assert.Equal(1, Rs.RecordCount)
         Assert.Equal(New Date(2024, 4, 5), CDate(Rs.Fields("Dated").Value).Date)
     End Sub
+
+    ' Party/Item Parameter Wise: an item priced with only its first parameter in use, saved again with a new MRP,
+    ' keeps one row, whose unused parameters are stored empty (as a sale's price lookup passes them).
+    <Fact>
+    Public Sub ParameterPrice_SavedTwice_UpdatesItsOneRow()
+        TestCompany.Open()
+        Dim Item As Long = ItemCode("PW Param Soap")
+        Dim F As CybeVia.frmPartyWiseSaleDiscMark = PriceForm()
+        F.TabControl1.SelectTab(4)
+        For Each C As Control In New Control() {F.txtPara5Open2, F.txtPara5Open3, F.txtPara5Open4, F.txtPara5Open5, F.txtPara5Predine1, F.txtPara5Predine2, F.txtPara5Predine3, F.txtPara5Predine4, F.txtPara5Predine5}
+            C.Visible = False
+        Next
+        F.txtPara5Open1.Visible = True
+        F.txtTab5Party.TextBox1.Text = "Cash"
+        F.txtTab5Item.TextBox1.Text = "PW Param Soap"
+        For Each MRP As String In {"20.00", "21.00"}
+            F.txtPara5Open1.TextBox1.Text = "Red"
+            F.txtTab5MRP.TextBox1.Text = MRP : F.txtTab5SalePrice.TextBox1.Text = "18.00"
+            Click(F, "Button9_Click")
+        Next
+        F.Close() : F.Dispose()
+        Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunSqlQueryReturn("Select * from PartyPriceStracture where VchType = 9 and Type = 5 and ItemCode = " & Item, 0)
+        Assert.Equal(1, Rs.RecordCount)
+        Assert.Equal(21.0, CDbl(Rs.Fields("MRP").Value))
+        Assert.Equal({"Red", "", "", "", ""}, {1, 2, 3, 4, 5}.Select(Function(n) CStr(Rs.Fields("Parameter" & n).Value)).ToArray())
+    End Sub
 End Class

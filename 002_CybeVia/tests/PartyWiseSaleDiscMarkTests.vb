@@ -67,4 +67,21 @@ Public Class PartyWiseSaleDiscMarkTests
         Assert.Equal(21.0, CDbl(Rs.Fields("MRP").Value))
         Assert.Equal({"Red", "", "", "", ""}, {1, 2, 3, 4, 5}.Select(Function(n) CStr(Rs.Fields("Parameter" & n).Value)).ToArray())
     End Sub
+
+    ' Party Group/Item Parameter Wise: Enter in the price editor on the grid's last row and last column keeps the
+    ' value and stays on that row.
+    <Fact>
+    Public Sub EnterInLastPriceCellOfLastRow_KeepsTheValue()
+        TestCompany.Open()
+        Dim F As CybeVia.frmPartyWiseSaleDiscMark = PriceForm()
+        F.TabControl1.SelectTab(5)
+        F.KpGridW6.Grid.RowCount = 1
+        F.KpGridW6.Grid.CurrentCell = F.KpGridW6.Grid.Rows(0).Cells(9)
+        F.txtNumber.TextBox1.Text = "5"
+        GetType(CybeVia.frmPartyWiseSaleDiscMark).GetMethod("txtNumber_Text_KeyDown", Flags).Invoke(F, {F.txtNumber, New KeyEventArgs(Keys.Enter)})
+        Assert.Equal("5.00", CStr(F.KpGridW6.Grid.Rows(0).Cells(9).Value))
+        Assert.Equal(0, F.KpGridW6.Grid.CurrentCell.RowIndex)
+        CybeVia.CompInfo.EnterKey_NotValid = False
+        F.Close() : F.Dispose()
+    End Sub
 End Class

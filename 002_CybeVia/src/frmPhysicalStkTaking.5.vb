@@ -90,6 +90,11 @@ Partial Public Class frmPhysicalStkTaking
         End If
 
 
+        ' Move each later row's in-memory add-field entries one row up, as for the descriptions.
+        For ii = CurrRow To LastRow
+            udtAddFieldMultiple_Details(ii) = udtAddFieldMultiple_Details(ii + 1)
+            vchData.GridInfo(ii).udtAddFieldMultiple = vchData.GridInfo(ii + 1).udtAddFieldMultiple
+        Next
         ' After renumbering, the add-field records at this index belong to the row that moved up
         ' into it. Reload them into both in-memory copies.
         RecPur = C_EQ.RunTmpSqlQueryReturn(" select  *  from AddFldInfo   where  FormID = '" & FormID & "' and GridRowIndex = " & KpGridW1.Grid.CurrentRow.Index & "   order by SrNo ", 1)

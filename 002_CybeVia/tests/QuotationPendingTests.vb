@@ -41,4 +41,18 @@ Public Class QuotationPendingTests
         Call New InventryVoucherUDT().SaveInvVoucher(Vch, 9, Nothing, 0, "QTPSA", Date.MinValue, False, False)
         Assert.Equal(6.0, CDbl(TestCompany.Rows("Select sum(MainQty) as mq from VchItemRef where refcode = " & RefCode).Fields("mq").Value))
     End Sub
+
+    ' A purchase against an open purchase quotation lists the party's pending quotation with the quotation's own date.
+    <Fact>
+    Public Sub PurchaseAgainstOpenQuote_ListsTheQuotationWithItsDate()
+        TestCompany.Open()
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "QTP3 Party", .PrintName = "QTP3 Party", .AliasName = "", .ParentGrp = 116}, 2)
+        Dim Dated As New Date(2024, 4, 12)
+        GlobalConstant.KP_Query("Insert into VchItemRef (method, PartyCode, rectype, refcode, vchcode, VchType, Dated, MainQty, vchno) values (1, ?, 17, 930301, 930301, 27, ?, 10, 'QTP3')", 1, Party, Dated)
+        Using F As New CybeVia.frmPendingVch With {.Vchtype = 2, .RectypeID = 17, .PickOrdQuatChallan = 3, .openVchType = 3, .PartyCode = Party, .tmpDate = New Date(2024, 4, 20)}
+            F.Show()
+            Dim Row As System.Windows.Forms.ListViewItem = F.ListPendingVch.Items.Cast(Of System.Windows.Forms.ListViewItem)().Single(Function(I) I.Text = "QTP3")
+            Assert.Equal(GlobalConstant.SetDate_2_RomanNepali(Dated), Row.SubItems(1).Text)
+        End Using
+    End Sub
 End Class

@@ -55,4 +55,23 @@ Public Class QuotationPendingTests
             Assert.Equal(GlobalConstant.SetDate_2_RomanNepali(Dated), Row.SubItems(1).Text)
         End Using
     End Sub
+
+    ' A sale against an open sale quotation, with the quotation list set to the parties of the party's own kind (2), lists
+    ' the party's pending quotation.
+    <Fact>
+    Public Sub SaleAgainstOpenQuote_PartiesOfTheSameKind_ListsTheQuotation()
+        TestCompany.Open()
+        Dim Party As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "QTP4 Party", .PrintName = "QTP4 Party", .AliasName = "", .ParentGrp = 116}, 2)
+        GlobalConstant.KP_Query("Insert into VchItemRef (method, PartyCode, rectype, refcode, vchcode, VchType, Dated, MainQty, vchno) values (1, ?, 2, 930401, 930401, 26, ?, 10, 'QTP4')", 1, Party, New Date(2024, 4, 12))
+        Dim PartyList As Integer = GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList
+        GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = 2
+        Try
+            Using F As New CybeVia.frmPendingVch With {.Vchtype = 9, .RectypeID = 2, .PickOrdQuatChallan = 3, .openVchType = 3, .PartyCode = Party, .tmpDate = New Date(2024, 4, 20)}
+                F.Show()
+                Assert.Contains("QTP4", F.ListPendingVch.Items.Cast(Of System.Windows.Forms.ListViewItem)().Select(Function(I) I.Text))
+            End Using
+        Finally
+            GlobalConstant.ConfInventoryVij.udtInvSaleQuotationDet.SaleQuotationPartyList = PartyList
+        End Try
+    End Sub
 End Class

@@ -711,12 +711,14 @@ Public Class frmPendingVch
             Fields(0) = ""
             Fields(1) = ""
 
-            Fields(0) = Trim(rsEntry.Fields("vchno").Value)
-            Fields(1) = SetDate_2_RomanNepali(rsEntry.Fields("Dated").Value)
+            If IsDBNull(rsEntry.Fields("vchno").Value) = False Then
+                Fields(0) = Trim(rsEntry.Fields("vchno").Value)
+                Fields(1) = SetDate_2_RomanNepali(rsEntry.Fields("Dated").Value)
 
-            Dim itmx As New ListViewItem(Fields)
-            itmx.Tag = rsEntry.Fields("Vchcode").Value
-            ListPendingVch.Items.Add(itmx)
+                Dim itmx As New ListViewItem(Fields)
+                itmx.Tag = rsEntry.Fields("Vchcode").Value
+                ListPendingVch.Items.Add(itmx)
+            End If
 
 
             rsEntry.MoveNext()
@@ -761,14 +763,16 @@ Public Class frmPendingVch
             Fields(0) = ""
             Fields(1) = ""
 
-            Fields(0) = Trim(rsEntry.Fields("vchno").Value)
-            ' The date is shown as day-month-year through Format, not through
-            ' SetDate_2_RomanNepali as in the other lists.
-            Fields(1) = Format(rsEntry.Fields("Datedd").Value, "dd-MM-yyyy")
+            If IsDBNull(rsEntry.Fields("vchno").Value) = False Then
+                Fields(0) = Trim(rsEntry.Fields("vchno").Value)
+                ' The date is shown as day-month-year through Format, not through
+                ' SetDate_2_RomanNepali as in the other lists.
+                Fields(1) = Format(rsEntry.Fields("Datedd").Value, "dd-MM-yyyy")
 
-            Dim itmx As New ListViewItem(Fields)
-            itmx.Tag = rsEntry.Fields("Vchcode").Value
-            ListPendingVch.Items.Add(itmx)
+                Dim itmx As New ListViewItem(Fields)
+                itmx.Tag = rsEntry.Fields("Vchcode").Value
+                ListPendingVch.Items.Add(itmx)
+            End If
 
 
             rsEntry.MoveNext()

@@ -69,7 +69,7 @@ Partial Public Class frmInventryVch
             ' The MRP is added to the stock text only when both the configuration and the item are
             ' MRP-wise. GetGridMRP takes a 1-based row number, so grid row 0 is passed as 1.
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And itm.MRPWise = True Then
-                lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
+                lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(tmpR1 + 1)
             Else
                 lblStk.Text = tmpstkBalance.StkBalanceString & "  "
             End If
@@ -1806,7 +1806,7 @@ Partial Public Class frmInventryVch
                 ' The stock label is rebuilt the same way as at the start, now for the chosen
                 ' centre.
                 If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And itm.MRPWise = True Then
-                    lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
+                    lblStk.Text = tmpstkBalance.StkBalanceString & "  " & GetGridMRP(tmpR1 + 1)
                 Else
                     lblStk.Text = tmpstkBalance.StkBalanceString & "  "
                 End If

@@ -91,9 +91,8 @@ Partial Public Class frmInventryVch_ReStr
             End If
 
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
-                ' GetGridMRP gets a one-based row number, e.g. row index 0 asks for row 1. It
-                ' reads the live current row, not tmpR1.
-                lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
+                ' GetGridMRP gets a one-based row number, e.g. row index 0 asks for row 1.
+                lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(tmpR1 + 1)
             Else
                 lblStk.Text = frm.StkBalanceString & "  "
             End If
@@ -2333,7 +2332,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' The stock label is rebuilt from the balance for the newly chosen godown, with
                 ' the same MRP suffix rule as at the top.
                 If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And tmpItemInfo.MRPWise = True Then
-                    lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(KpGridW1.Grid.CurrentRow.Index + 1)
+                    lblStk.Text = frm.StkBalanceString & "  " & GetGridMRP(tmpR1 + 1)
                 Else
                     lblStk.Text = frm.StkBalanceString & "  "
                 End If

@@ -49,7 +49,7 @@ Public Class frmProcessCategory
                     frmMsgOk.ShowDialog(Me)
                     frmMsgOk.Dispose()
                     Exit Sub
-                ElseIf ModMasterCode > 0 Then
+                ElseIf ModMasterCode > 0 And ConfUserControl.MasterDetails.ProcessCategory_Delete = True Then
                     If Len(Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then
                         frmMsgOk.MsgImg.Image = My.Resources.delete
                         frmMsgOk.lblTitle.Text = "Delete Master ?"

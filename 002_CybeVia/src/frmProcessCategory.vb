@@ -325,6 +325,7 @@ Public Class frmProcessCategory
             If rsadd.RecordCount > 0 Then
                 txtName.TextBox1.Text = rsadd.Fields("Name").Value
             End If
+            rsadd.Close()
 
         End If
     End Sub

@@ -238,6 +238,21 @@ Partial Public Class frmPriceList
             GridParameter.Grid.Columns(3).Visible = False
             GridParameter.Grid.Columns(4).Visible = False
             GridParameter.Grid.Columns(5).Visible = False
+            lblPar5App1.Visible = False
+            lblPar5App2.Visible = False
+            lblPar5App3.Visible = False
+            lblPar5App4.Visible = False
+            lblPar5App5.Visible = False
+            txtPara5Predine1.Visible = False
+            txtPara5Predine2.Visible = False
+            txtPara5Predine3.Visible = False
+            txtPara5Predine4.Visible = False
+            txtPara5Predine5.Visible = False
+            txtPara5Open1.Visible = False
+            txtPara5Open2.Visible = False
+            txtPara5Open3.Visible = False
+            txtPara5Open4.Visible = False
+            txtPara5Open5.Visible = False
 
             itemd = C_NMS.LoadItemMaster(mItemCode, "", False, 0, 9, DateTime.MinValue, 0)
 

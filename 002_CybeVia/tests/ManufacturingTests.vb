@@ -155,6 +155,20 @@ Public Class ManufacturingTests
         End Try
     End Sub
 
+    ' Master > Process BOM > a line's process details: Ok with the labour charge box cleared keeps the details with a
+    ' labour charge of 0 instead of failing.
+    <Fact>
+    Public Sub ProcessBomDetails_LabourChargeCleared_OkKeepsZero()
+        TestCompany.Open()
+        GlobalConstant.ProcessBom_Labourcharges = 5
+        Using F As New CybeVia.frmProcessBOMPopUp With {.ProcessType = "Output Goods"}
+            Open(F)
+            F.txtLabourCharges.TextBox1.Text = ""
+            Run(F, "cmdSave_Click")
+        End Using
+        Assert.Equal(0.0, GlobalConstant.ProcessBom_Labourcharges)
+    End Sub
+
     ' Master > BOM > Add: Enter on a by-product line's quantity left blank takes 1 instead of failing.
     <Fact>
     Public Sub BomAdd_ByProductQuantityLeftBlank_Takes1()

@@ -226,6 +226,36 @@ Public Class MasterFormTests
         End Try
     End Sub
 
+    ' A user who may modify process categories but not delete them presses F8 on an existing category and confirms: the
+    ' category stays.
+    <Fact>
+    Public Sub ProcessCategoryModify_F8WithoutDeleteRight_KeepsTheCategory()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.MasterConfig.SetProcessCategoryMaster(New GALRAZO.MasterConfig.udtMasterProcessCategory With {.Name = "Kept Process Category", .AliasName = "", .PrimaryYN = True})
+        Dim Code As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Kept Process Category", 207, 0)
+        Dim Was = ConfUserControl.MasterDetails
+        Try
+            ConfUserControl.MasterDetails.ProcessCategory_Delete = False : ConfUserControl.MasterDetails.ProcessCategory_Modify = True
+            Using F As New frmProcessCategory With {.ModMasterCode = Code}, T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each Q As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                           If TypeOf Q Is frmMsgYesNo Then
+                                               Q.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty})
+                                           ElseIf Q.Modal Then
+                                               Q.Close()
+                                           End If
+                                       Next
+                                   End Sub
+                FormKeys.Show(F)
+                T.Start()
+                F.GetType().GetMethod("frmProcessCategory_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.F8)})
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+        Assert.Equal(Code, GALRAZO.GlobalConstant.C_MS.MasterName2Code("Kept Process Category", 207, 0))
+    End Sub
+
     ' Transport Master - Add, kept open for the next entry: a master saved without typing a GSTIN keeps none, and
     ' F2 on a name already saved, pressed while the name box has focus, says so and stores no second master.
     <Fact>

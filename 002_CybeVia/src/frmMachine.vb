@@ -68,7 +68,7 @@ Public Class frmMachine
                     frmMsgOk.Dispose()
                     Exit Sub
                 End If
-                If ModMasterCode > 0 Then
+                If ModMasterCode > 0 And ConfUserControl.MasterDetails.Machine_Delete = True Then
                     ' Any non-blank text returned here blocks the delete and is shown to the user
                     ' as the reason.
                     If Len(Trim(GetMasterExistInMaster(ModMasterCode))) > 0 Then

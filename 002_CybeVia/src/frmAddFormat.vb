@@ -26,6 +26,10 @@ Public Class frmAddFormat
     End Sub
 
     Private Sub cmdSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
+        If Len(Trim(txtFormatName.TextBox1.Text)) = 0 OrElse (C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) > 0 And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205)) Then
+            txtFormatName_Validated(sender, e)
+            Exit Sub
+        End If
         
         ' Edit mode only renames. It changes Name under master type 205, the same type
         ' SaveAllMaster uses below, then returns before the buttons are disabled.

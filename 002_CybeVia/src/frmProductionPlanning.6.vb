@@ -535,6 +535,8 @@ Partial Public Class frmProductionPlanning
 
         End If
 
+        Me.KpGridW1.Grid.RowCount = Indx
+
         ' The row header shows a 1-based serial number. Column colours are set inside this loop,
         ' so they are applied only when at least one row exists. Orange marks the item, machine
         ' and parameter columns, and GreenYellow marks the reference and quantity columns.

@@ -60,7 +60,7 @@ Partial Public Class frmProductionPlanning
         Dim k As Integer
         k = 0
         ' Rows are sized before filtering. When ReportFilters(8) is not "Y", rows for items
-        ' without a shortfall are never written, so the rows past k stay blank.
+        ' without a shortfall are never written; the rows past k are cut off after the loop.
         KpGridW1.Grid.RowCount = rsItem.RecordCount + 1
         If rsItem.RecordCount > 0 Then
             Do While Not rsItem.EOF
@@ -338,7 +338,8 @@ Partial Public Class frmProductionPlanning
                 rsItem.MoveNext()
             Loop
         End If
-        ' Every row header is numbered from 1, including blank trailing rows.
+        KpGridW1.Grid.RowCount = k
+        ' Every row header is numbered from 1.
         For Each row As DataGridViewRow In KpGridW1.Grid.Rows
             row.HeaderCell.Value = String.Format("{0}", row.Index + 1)
             KpGridW1.Grid.Columns(GrdTag_Item).DefaultCellStyle.BackColor = Color.Orange

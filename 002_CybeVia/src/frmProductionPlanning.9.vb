@@ -102,8 +102,8 @@ Partial Public Class frmProductionPlanning
         RCLevel = 0
         rowIndex = 0
         ' The grid gets one row per criteria row plus one. When only shortfall rows are written,
-        ' rows after the last written index stay empty. If RecordCount comes back as -1, the grid
-        ' gets no rows and the loop below is skipped.
+        ' rows after the last written index are cut off after the loop. If RecordCount comes back
+        ' as -1, the grid gets no rows and the loop below is skipped.
         KpGridW1.Grid.RowCount = itemRs.RecordCount + 1
 
         If itemRs.RecordCount > 0 Then
@@ -437,7 +437,9 @@ Partial Public Class frmProductionPlanning
             Loop
         End If
 
-        ' Row headers are numbered from 1, including any blank rows left at the end.
+        KpGridW1.Grid.RowCount = rowIndex
+
+        ' Row headers are numbered from 1.
         For Each r As DataGridViewRow In KpGridW1.Grid.Rows
             r.HeaderCell.Value = String.Format("{0}", r.Index + 1)
 
@@ -465,7 +467,7 @@ Partial Public Class frmProductionPlanning
             KpGridW1.Grid.Columns(GrdTag_Defficiency).DefaultCellStyle.BackColor = Color.GreenYellow
         Next
 
-        ' Focus lands on the General cell of the first row, even when that row is blank.
+        ' Focus lands on the General cell of the first row.
         If KpGridW1.Grid.RowCount > 0 Then
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(GrdTag_General)
             KpGridW1.Focus()

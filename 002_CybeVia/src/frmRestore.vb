@@ -94,6 +94,7 @@ ErrGoTo:
         Dim objReader As StreamReader
         objReader = New StreamReader(txtDataDir.TextBox1.Text & "\Disk.DS")
         LReadStr = objReader.ReadLine
+        objReader.Close()
 
         STArray = Split(LReadStr, "ƒ")
         kk = STArray(0)
@@ -1170,6 +1171,7 @@ ErrGoTo:
         Dim objReader As StreamReader
         objReader = New StreamReader(txtDataDir.TextBox1.Text & "\Disk.DS")
         LReadStr = objReader.ReadLine
+        objReader.Close()
 
         STArray = Split(LReadStr, "ƒ")
         kk = STArray(0)

@@ -478,4 +478,16 @@ Public Class MasterFormTests
         End Using
         Assert.True(GALRAZO.GlobalConstant.C_MS.MasterName2Code("Blank Days Location", 11, 0) > 0)
     End Sub
+
+    ' A salesperson's Modify shows the stored telephone number, so saving the record again keeps it.
+    <Fact>
+    Public Sub SalesmanModify_ShowsTheStoredTelephoneNumber()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.MasterConfig.SetSaleManMaster(New GALRAZO.MasterConfig.udtMasterSalesMan With {.Name = "Phone Salesman", .AliasName = "", .Telno = "0172-2654321"})
+        Dim Code As Integer = CInt(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 19 and Name = 'Phone Salesman' order by Code desc").Fields("Code").Value)
+        Using F As New frmSaleMan With {.ModMasterCode = Code}
+            F.Show()
+            Assert.Equal("0172-2654321", F.txtTelNo.TextBox1.Text)
+        End Using
+    End Sub
 End Class

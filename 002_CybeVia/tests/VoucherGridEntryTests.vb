@@ -105,4 +105,17 @@ Public Class VoucherGridEntryTests
             End Try
         End Using
     End Sub
+
+    ' The line's quantity in other units (alt unit Box of 12 Pcs): the alt price box cleared and saved is taken as 0.00,
+    ' not refused with an error on the blank text.
+    <Fact>
+    Public Sub OtherUnitQty_ClearedPriceBox_SavesAsZero()
+        TestCompany.Open()
+        Using F As New CybeVia.frmQtyOtherUnit With {.GrdTag_Unit = "Pcs", .GrdTag_MainUnit = "Pcs", .GrdTag_AltUnit = "Box", .GrdTag_SubUnit = "Box", .GrdTag_ConFTypeAU = "Pcs/Box", .GrdTag_Qty = 24, .MainQtyValue = 24, .AltConFact = 12, .AltQtyValue = 2}
+            F.Show()
+            F.txtAltPrice.TextBox1.Text = ""
+            F.GetType().GetMethod("CmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal({0.0, 12.0, 2.0}, {GlobalConstant.tmpAltPrice, GlobalConstant.tmpAltConFact, GlobalConstant.tmpAltQty})
+        End Using
+    End Sub
 End Class

@@ -257,4 +257,20 @@ Public Class ProductionPlanningTests
             GlobalConstant.Lic_Demo = Demo : NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman = Books
         End Try
     End Sub
+
+    ' Critical level, item wise, short items only: an item at its level (no stock against a level of 0) is left out, and
+    ' the sheet keeps no blank row for it.
+    <Fact>
+    Public Sub CriticalLevelItemWise_ShortOnly_ItemAtItsLevel_LeavesNoBlankRow()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanAtLvl")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        Dim F As New CybeVia.frmProductionPlanning With {.ReportId = "CriticalLevelBasedItemWise", .ReportFilters = New ArrayList From {"ONE", "", "PlanAtLvl Item", "ALL", "", "", "30-04-2024", "N", "N", "N", "Reorder", "Indent", "N"}}
+        Try
+            F.Show()
+            F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal(0, F.KpGridW1.Grid.RowCount)
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

@@ -103,7 +103,10 @@ Public Class frmQCOtherUnit
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         ElseIf e.KeyCode = Keys.F2 Then
-            ' F2 saves exactly as the Save button does.
+            ' F2 leaves the focus where it is, so the focused quantity box's sign rule (its
+            ' Validated handler) is run here, as leaving it for the Save button does, and then saves.
+            If Me.ActiveControl Is txtAltQty Then txtAltQty_Validated(txtAltQty, e)
+            If Me.ActiveControl Is txtSubQty Then txtSubQty_Validated(txtSubQty, e)
             Call CmdSave_Click(sender, e)
 
         End If

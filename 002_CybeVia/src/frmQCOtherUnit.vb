@@ -113,13 +113,18 @@ Public Class frmQCOtherUnit
     End Sub
 
     ''' <summary>
-    ''' CDbl raises InvalidCastException on blank or non-numeric text, so every box read here must
-    ''' hold a number. The values stored are the rounded displayed text, not the raw figures passed
-    ''' in.
+    ''' A blank box is saved as zero; any other text must be a number, because CDbl raises
+    ''' InvalidCastException on non-numeric text. The values stored are the rounded displayed text,
+    ''' not the raw figures passed in.
     ''' </summary>
     Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
 
         YesNoClick = 0
+        If Trim(txtMainQty.TextBox1.Text) = "" Then txtMainQty.TextBox1.Text = "0.00"
+        If Trim(txtAltConFact.TextBox1.Text) = "" Then txtAltConFact.TextBox1.Text = "0.00"
+        If Trim(txtAltQty.TextBox1.Text) = "" Then txtAltQty.TextBox1.Text = "0.00"
+        If Trim(txtSubConvFact.TextBox1.Text) = "" Then txtSubConvFact.TextBox1.Text = "0.00"
+        If Trim(txtSubQty.TextBox1.Text) = "" Then txtSubQty.TextBox1.Text = "0.00"
         If tmpAltConFact <> CDbl(Me.txtAltConFact.TextBox1.Text) Then
             YesNoClick = 1
         End If

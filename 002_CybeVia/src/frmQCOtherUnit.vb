@@ -357,7 +357,8 @@ Public Class frmQCOtherUnit
             If GrdTag_ConFTypeAU = GrdTag_AltUnit & "/" & GrdTag_Unit Then
                 txtAltQty.TextBox1.Text = KPQuantityFormat(txtAltConFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 'Multiple convfcator
-            Else
+            ElseIf CDbl(txtAltConFact.TextBox1.Text) <> 0 Then
+                ' A zero factor skips the division, so the zero alt quantity worked out above is kept.
                 txtAltQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtAltConFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
                 ' divide conv factor
             End If

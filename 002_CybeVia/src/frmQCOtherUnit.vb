@@ -512,13 +512,13 @@ Public Class frmQCOtherUnit
 
             EditText = False
             If GrdTag_ConFTypeSU = GrdTag_SubUnit & "/" & GrdTag_Unit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * GrdTag_Qty, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_AltUnit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtAltQty.TextBox1.Text / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf GrdTag_ConFTypeSU = GrdTag_Unit & "/" & GrdTag_SubUnit Then
-                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(GrdTag_Qty / txtSubConvFact.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             Else
-                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                txtSubQty.TextBox1.Text = KPQuantityFormat(txtSubConvFact.TextBox1.Text * txtAltQty.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             End If
             ' Sign rule: when tmpNegativeQty is True a positive result is negated, otherwise a
             ' negative one is. For example, 4.5 becomes -4.50 when negative quantities are

@@ -118,4 +118,18 @@ Public Class VoucherGridEntryTests
             Assert.Equal({0.0, 12.0, 2.0}, {GlobalConstant.tmpAltPrice, GlobalConstant.tmpAltConFact, GlobalConstant.tmpAltQty})
         End Using
     End Sub
+
+    ' The same box on a line of negative quantities: 5 typed in the alt quantity and F2 pressed there saves -5, as
+    ' leaving the box does.
+    <Fact>
+    Public Sub OtherUnitQty_NegativeLine_F2InTheTypedBox_SavesItNegative()
+        TestCompany.Open()
+        Using F As New CybeVia.frmQtyOtherUnit With {.GrdTag_Unit = "Pcs", .GrdTag_MainUnit = "Pcs", .GrdTag_AltUnit = "Box", .GrdTag_SubUnit = "Box", .GrdTag_ConFTypeAU = "Pcs/Box", .GrdTag_Qty = -24, .MainQtyValue = -24, .AltConFact = 12, .AltQtyValue = -2, .tmpNegativeQty = True}
+            FormKeys.Show(F)
+            F.ActiveControl = F.txtAltQty
+            F.txtAltQty.TextBox1.Text = "5"
+            F.GetType().GetMethod("frmQtyOtherUnit_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.F2)})
+            Assert.Equal(-5.0, GlobalConstant.tmpAltQty)
+        End Using
+    End Sub
 End Class

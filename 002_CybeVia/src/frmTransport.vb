@@ -361,6 +361,7 @@ Public Class frmTransport
             End If
             rsT.MoveNext()
         End While
+        rsT.Close()
     End Sub
 
     Private Sub txtTransport_Text_Change(sender As Object, e As EventArgs) Handles txtTransport.Text_Change

@@ -27,7 +27,6 @@ Public Class frmUnitConver
             Exit Sub
         End If
         If ModMasterCode = 0 Then ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
-        Call ModifyMaster_Load()
         ModMasterCode = C_MS.MasterName2Code(LoadPrvMasterCode(txtMainUnit.TextBox1.Text, "UnitCover").Replace("'", "''"), 16)
         If ModMasterCode = 0 Then
             ModMasterCode = C_MS.MasterName2Code(txtMainUnit.TextBox1.Text, 16)

@@ -227,7 +227,7 @@ Public Class frmUnitConver
         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
         Else
             Me.Close()
         End If

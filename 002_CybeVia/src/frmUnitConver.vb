@@ -71,6 +71,7 @@ Public Class frmUnitConver
                 ModMasterCode = CopiedMaster
                 Call ModifyMaster_Load()
                 ModMasterCode = 0
+                If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False Then CmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
                 Exit Sub
             End If
 
@@ -357,6 +358,7 @@ Public Class frmUnitConver
                 ModMasterCode = CopiedMaster
                 Call ModifyMaster_Load()
                 ModMasterCode = 0
+                If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False Then CmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
                 Exit Sub
             End If
         ElseIf (e.KeyCode = Keys.F11) And e.Alt = False Then
@@ -472,6 +474,7 @@ Public Class frmUnitConver
                 ModMasterCode = CopiedMaster
                 Call ModifyMaster_Load()
                 ModMasterCode = 0
+                If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False Then CmdSave.Enabled = False : KpBackScreen1.lbl_Short3.Visible = False
                 Exit Sub
             End If
         ElseIf e.KeyCode = Keys.PageUp Then
@@ -524,9 +527,10 @@ Public Class frmUnitConver
             KpBackScreen1.lbl_Short5.Visible = True
         End If
 
-        ' With no Modify right on an existing record, Save stays enabled here and cmdSave_Click
-        ' refuses it instead. A missing Add right disables Save for a new or duplicated record.
-        If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Modify = False And ModMasterCode > 0 Then
+        ' With no Modify right but with the Add right on an existing record, Save stays enabled here
+        ' and cmdSave_Click refuses it instead. A missing Add right disables Save for a new or
+        ' duplicated record.
+        If NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Modify = False And ModMasterCode > 0 And NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = True Then
         ElseIf NewGlobalConstant.ConfUserControl.MasterDetails.UnitConversion_Add = False And (ModMasterCode = 0 Or Master_Duplicate = True) Then
             CmdSave.Enabled = False
             KpBackScreen1.lbl_Short3.Visible = False

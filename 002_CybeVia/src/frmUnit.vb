@@ -182,7 +182,7 @@ Public Class frmUnit
         frmMsgYesNo.lblMsg.Text = "Do you want to quit ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Then Exit Sub Else Me.Close()
+        If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub Else Me.Close()
     End Sub
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click

@@ -25,7 +25,7 @@ Public Class frmUpdateDailyMessage
 
     Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles cmdQuit.Click
         ' YesNoClick is reset before the dialog opens so a value left by an earlier dialog is not
-        ' taken as Yes. The dialog sets it to non-zero for Yes.
+        ' taken as Yes. The dialog sets it to 1 for Yes and to 27 for Escape.
         YesNoClick = 0
         frmMsgYesNo.MsgImg.Image = My.Resources.save
         frmMsgYesNo.lblTitle.Text = "Quit ?"
@@ -35,7 +35,7 @@ Public Class frmUpdateDailyMessage
         ' with fresh label text.
         frmMsgYesNo.Dispose()
 
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
         Else
             Me.Close()
         End If
@@ -198,7 +198,7 @@ Public Class frmUpdateDailyMessage
 
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
             Exit Sub
         End If
 
@@ -442,7 +442,7 @@ Public Class frmUpdateDailyMessage
 
             frmMsgYesNo.ShowDialog(Me)
             frmMsgYesNo.Dispose()
-            If YesNoClick = 0 Then
+            If YesNoClick = 0 Or YesNoClick = 27 Then
                 Exit Sub
             End If
             cmdSave.Enabled = False
@@ -816,7 +816,7 @@ Public Class frmUpdateDailyMessage
         frmMsgYesNo.lblMsg.Text = "Do you want this Daily Message ?"
         frmMsgYesNo.ShowDialog(Me)
         frmMsgYesNo.Dispose()
-        If YesNoClick = 0 Then
+        If YesNoClick = 0 Or YesNoClick = 27 Then
             Exit Sub
         End If
         cmdSave.Enabled = False

@@ -856,9 +856,8 @@ Public Class frmUpdateTrportDetail
 
             frmF3Transport.lblTitle.Text = "Modify Transport Master"
             frmF3Transport.CreateF3MasterCode = 70
-            ' The name to modify comes from the transport editor's box, not from the grid cell, so
-            ' it is whatever that box last held.
-            frmF3Transport.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(txtTransport.TextBox1.Text, 70, 0)
+            ' The name to modify comes from the Transport cell of the current row.
+            frmF3Transport.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Convert.ToString(KpGridUpdateTransportDetail.Grid.Rows(Me.KpGridUpdateTransportDetail.Grid.CurrentRow.Index).Cells(GrdTag_Transport).Value), 70, 0)
             frmF3Transport.ShowDialog(Me)
             frmF3Transport.Dispose()
 

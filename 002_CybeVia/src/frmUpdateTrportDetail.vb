@@ -37,6 +37,8 @@ Public Class frmUpdateTrportDetail
     ''' focus. Escape closes without saving; F2 saves all rows as the Save button does.
     ''' </summary>
     Private Sub frmUpdateTransportDetail_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        ' The form is disabled while a save runs, and then takes no keys.
+        If Not Me.Enabled Then Exit Sub
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         End If
@@ -757,6 +759,8 @@ Public Class frmUpdateTrportDetail
         rsTemp1 = New ADODB.Recordset
         rsTemp = New ADODB.Recordset
         tempProgBar = 1
+        Me.Enabled = False
+        Try
         For LoopI = 0 To KpGridUpdateTransportDetail.Grid.RowCount - 1
             ' tempProgBar starts at 1, so the bar shows each row as done rather than before it
             ' starts: with 4 rows it shows 25, 50, 75 and 100. An empty grid skips the loop, so
@@ -766,7 +770,8 @@ Public Class frmUpdateTrportDetail
             tempProgBar = tempProgBar + 1
 
             ' The sleeps and DoEvents let the progress bar repaint while the loop runs on the UI
-            ' thread. DoEvents also lets other UI events run in the middle of the save.
+            ' thread. The form is disabled meanwhile, so no key or click starts another save or
+            ' closes it in the middle of this one.
             System.Threading.Thread.Sleep(1)
             Application.DoEvents()
             System.Threading.Thread.Sleep(1)
@@ -799,6 +804,9 @@ Public Class frmUpdateTrportDetail
             rsTemp = GlobalConstant.C_EQ.RunSqlQueryExecute(tempSqlStr, 1, 0, "")
 
         Next LoopI
+        Finally
+            Me.Enabled = True
+        End Try
         KpBackScreen1.ProgBar.Visible = False
         frmMsgOk.MsgImg.Image = My.Resources.AutoNo
         frmMsgOk.lblTitle.Text = "Data Update"

@@ -490,4 +490,21 @@ Public Class MasterFormTests
             Assert.Equal("0172-2654321", F.txtTelNo.TextBox1.Text)
         End Using
     End Sub
+
+    ' Unit Modify for a user with the Modify right but not the Add right: Save stays on for the existing unit.
+    <Fact>
+    Public Sub UnitModify_ModifyRightWithoutAddRight_KeepsSave()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = ConfUserControl.MasterDetails
+        Try
+            ConfUserControl.MasterDetails.Unit_Add = False : ConfUserControl.MasterDetails.Unit_Modify = True
+            Using F As New frmUnit With {.ModMasterCode = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where MasterType = 8").Fields("Code").Value)}
+                F.Show()
+                FormKeys.WaitFor(Function() F.Enabled, "the form taking input")
+                Assert.True(F.cmdSave.Enabled)
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+    End Sub
 End Class

@@ -214,4 +214,32 @@ Public Class AdministrationTests
             Assert.NotEqual(0, CInt(TestCompany.Rows("Select BlockMaster from MasterHelp where Mastercode = " & Code).Fields("BlockMaster").Value))
         End Using
     End Sub
+
+    ' House Keeping > Update Daily Message: a saved message stays when the delete prompt is closed with Escape.
+    <Fact>
+    Public Sub UpdateDailyMessage_EscapeInTheDeletePrompt_KeepsTheMessage()
+        TestCompany.Open()
+        Using F As New CybeVia.frmUpdateDailyMessage, T As New Timer With {.Interval = 200}
+            Dim Answer As Keys = Keys.Enter
+            AddHandler T.Tick, Sub()
+                                   For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                       If TypeOf Open Is CybeVia.frmMsgYesNo Then
+                                           GetType(CybeVia.frmMsgYesNo).GetMethod(If(Answer = Keys.Escape, "frmMsgYesNo_KeyDown", "cmdOk_Click"), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Open, {Open, New KeyEventArgs(Answer)})
+                                       Else
+                                           Open.Close()
+                                       End If
+                                   Next
+                               End Sub
+            T.Start()
+            FormKeys.Show(F)
+            F.txtDate.TextBox1.Text = "01-01-2024"
+            F.txtVchType.TextBox1.Text = "-All-"
+            F.txtMsg1.TextBox1.Text = "Escape keeps this message"
+            GetType(CybeVia.frmUpdateDailyMessage).GetMethod("Button1_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal(1, TestCompany.Rows("Select Msg1 from DailyMassage where Msg1 = 'Escape keeps this message'").RecordCount)
+            Answer = Keys.Escape
+            GetType(CybeVia.frmUpdateDailyMessage).GetMethod("cmdDelete_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal(1, TestCompany.Rows("Select Msg1 from DailyMassage where Msg1 = 'Escape keeps this message'").RecordCount)
+        End Using
+    End Sub
 End Class

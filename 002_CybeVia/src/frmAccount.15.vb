@@ -9,7 +9,8 @@ Partial Public Class frmAccount
     ''' confirmed, overwrites the address, state, PIN, PAN and dealer-type fields.
     ''' </summary>
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
-        If Len(Trim(GlobalConstant.SearchGSTIN(txtGST.TextBox1.Text))) > 0 Then
+        Dim gstResult As String = GlobalConstant.SearchGSTIN(txtGST.TextBox1.Text)
+        If Len(Trim(gstResult)) > 0 Then
             frmGSTValidate.gstno = txtGST.TextBox1.Text
             frmGSTValidate.CompMast = "Update In Master"
             frmGSTValidate.ShowDialog()
@@ -20,11 +21,11 @@ Partial Public Class frmAccount
             ' form as it was.
             If CompInfo.YesNoClick = 1 Then
                 Dim json As New Chilkat_v9_5_0.ChilkatJsonObject
-                json.Load(GlobalConstant.SearchGSTIN(txtGST.TextBox1.Text))
+                json.Load(gstResult)
 
-                ' This replaces the typed number with the lookup's gstin, and the PAN below is cut
-                ' from this replaced value.
-                txtGST.TextBox1.Text = json.StringOf("gstin")
+                ' This replaces the typed number with the lookup's gstin, when it gives one, and the
+                ' PAN below is cut from this value.
+                If Len(Trim(json.StringOf("gstin"))) > 0 Then txtGST.TextBox1.Text = json.StringOf("gstin")
 
                 txtState.TextBox1.Text = json.StringOf("pradr.addr.stcd")
                 txtAltState.TextBox1.Text = json.StringOf("pradr.addr.stcd")

@@ -186,9 +186,9 @@ err_Renamed:
     End Sub
 
     Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
-        ' Any non-blank lookup result counts as a known GSTIN; the same lookup runs again below to
-        ' load the JSON.
-        If Len(Trim(GlobalConstant.SearchGSTIN(txtGSTIN.TextBox1.Text))) > 0 Then
+        ' Any non-blank lookup result counts as a known GSTIN; the JSON below is loaded from it.
+        Dim gstResult As String = GlobalConstant.SearchGSTIN(txtGSTIN.TextBox1.Text)
+        If Len(Trim(gstResult)) > 0 Then
 
 
             frmGSTValidate.gstno = txtGSTIN.TextBox1.Text
@@ -204,11 +204,11 @@ err_Renamed:
             If CompInfo.YesNoClick = 1 Then
 
                 Dim json As New Chilkat_v9_5_0.ChilkatJsonObject
-                json.Load(GlobalConstant.SearchGSTIN(txtGSTIN.TextBox1.Text))
+                json.Load(gstResult)
 
-                ' The typed GSTIN is replaced by the one from the lookup, and the PAN below is cut
-                ' from this value.
-                txtGSTIN.TextBox1.Text = json.StringOf("gstin")
+                ' The typed GSTIN is replaced by the one from the lookup, when it gives one, and the
+                ' PAN below is cut from this value.
+                If Len(Trim(json.StringOf("gstin"))) > 0 Then txtGSTIN.TextBox1.Text = json.StringOf("gstin")
                 txtState.TextBox1.Text = json.StringOf("pradr.addr.stcd")
 
                 Dim _Add1, _Add2, _Add3, _Add4 As String

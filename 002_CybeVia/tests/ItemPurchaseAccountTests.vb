@@ -53,4 +53,20 @@ Public Class ItemPurchaseAccountTests
         Dim Posted As ADODB.Recordset = TestCompany.Rows("Select Sum(Amount) As Amt From Tran2 Where TranType = 0 And MasterCode1 = " & Feed & " And VchCode = (Select Max(VchCode) From Tran1 Where VchType = 2)")
         Assert.Equal({1.0, 200.0}, {Asked, Val(Posted.Fields("Amt").Value & "")})
     End Sub
+
+    ' The account name changed in Item Account and the dialog closed with its close label: the line takes the
+    ' account now named.
+    <Fact>
+    Public Sub CloseLabel_TakesTheNamedAccount()
+        TestCompany.Open()
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "IPA Grain Purchase", .UnderGrp = 126})
+        Dim Grain As Long = GlobalConstant.C_MS.MasterName2Code("IPA Grain Purchase", 2, 0)
+        CybeVia.GlobalVariables.tmpItemPostAccCode = GlobalConstant.C_MS.MasterName2Code("Cash", 2, 0)
+        Using F As New CybeVia.frmVchItemAccPost
+            F.Show()
+            F.txtAccName.TextBox1.Text = "IPA Grain Purchase"
+            F.GetType().GetMethod("lblClose_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {F.lblClose, EventArgs.Empty})
+        End Using
+        Assert.Equal(Grain, CybeVia.GlobalVariables.tmpItemPostAccCode)
+    End Sub
 End Class

@@ -25,4 +25,17 @@ Public Class ModifyVchBinTests
         Assert.Equal(2.5, CDbl(Rs.Fields("V1").Value))
         Assert.Equal(250.0, CDbl(Rs.Fields("V6").Value))
     End Sub
+
+    ' Bin Info: the quantity editor cleared and Enter pressed takes the line's quantity as 0.
+    <Fact>
+    Public Sub ClearedQuantity_OnEnter_IsTakenAsZero()
+        TestCompany.Open()
+        Using F As New CybeVia.frmVchBinInfo With {.FormID = "BINQ", .Vchtype = 2, .ItemMasterCode = 5, .MCCode = 201, .Dated = New Date(2024, 4, 10)}
+            F.Show()
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(2)
+            F.txtqty.TextBox1.Text = ""
+            F.GetType().GetMethod("txtqty_Text_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F, {F.txtqty, New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.Enter)})
+            Assert.Equal(GlobalConstant.KPQuantityFormat(0, GlobalConstant.ConfInventoryVij.QtyDecimal), F.KpGridW1.Grid.Rows(0).Cells(2).Value & "")
+        End Using
+    End Sub
 End Class

@@ -50,4 +50,30 @@ Public Class JobWorkAdjustmentTests
         F.GetType().GetMethod("txtRefFinishGoods_KeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, {Box, New KeyPressEventArgs(ChrW(8))})
         Return List.Items(1).Selected
     End Function
+
+    ' An issue reference adjusted on voucher type 42 and saved twice keeps one working row, not one per save.
+    <Fact>
+    Public Sub Type42IssueAdjustment_SavedTwice_KeepsOneRow()
+        TestCompany.Open()
+        ' The calendar the program makes in its folder at start; the save looks each row's date up in it.
+        Dim Cal As String = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "NepaliDate.dds")
+        If Not IO.File.Exists(Cal) Then
+            IO.File.WriteAllBytes(Cal, New Byte() {})
+            Dim C As New ADODB.Connection
+            C.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Cal)
+            C.Execute("CREATE TABLE Nepalidate ([RomanDate] DATETIME, [NepaliDay] DOUBLE, [NepaliMonth] DOUBLE, [NepaliYear] DOUBLE)")
+            C.Close()
+        End If
+        Using F As New CybeVia.frmVchItemAdjRef With {.FormID = "ADJ42", .Vchtype = 42, .RectypeAdjustID = 3, .RectypeID = 3, .ItemMasterCode = 5, .Dated = New Date(2024, 4, 10)}
+            F.Show()
+            F.KpGridW1.Grid.Rows(0).Cells(0).Value = "ISS-1"
+            F.KpGridW1.Grid.Rows(0).Cells(6).Value = "5.00"
+            F.KpGridW1.Grid.Rows(0).Cells(9).Value = "10-04-2024"
+            For Each Save In {1, 2}
+                F.GetType().GetMethod("InsertGridMCChanges", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+            Next
+        End Using
+        Dim Rs As ADODB.Recordset = GlobalConstant.C_EQ.RunTmpSqlQueryReturn("Select count(*) as n from VchItemRef where FormID = 'ADJ42'")
+        Assert.Equal(1, CInt(Rs.Fields("n").Value))
+    End Sub
 End Class

@@ -4,11 +4,13 @@ Partial Public Class frmVchItemRef
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        ' Only the current row's ref no is checked for duplicates. It is compared with each row
-        ' above it, walking up from the row just before it to row 0.
-        Dim m_CurrentRowIndex As Integer = KpGridW1.Grid.CurrentCell.RowIndex - 1
+        ' Each filled row's ref no is compared with each row above it, walking up from the row
+        ' just before it to row 0.
+        For Y As Integer = 0 To KpGridW1.Grid.Rows.Count - 1
+        If KpGridW1.Grid.Rows(Y).Cells(Me.GrdTag_RefNo).Value = Nothing Then Exit For
+        Dim m_CurrentRowIndex As Integer = Y - 1
         While m_CurrentRowIndex >= 0
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(Me.GrdTag_RefNo).Value = KpGridW1.Grid.Rows(m_CurrentRowIndex).Cells(Me.GrdTag_RefNo).Value Then
+            If KpGridW1.Grid.Rows(Y).Cells(Me.GrdTag_RefNo).Value = KpGridW1.Grid.Rows(m_CurrentRowIndex).Cells(Me.GrdTag_RefNo).Value Then
                 CompInfo.YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 Application.DoEvents()
@@ -22,6 +24,7 @@ Partial Public Class frmVchItemRef
             End If
             m_CurrentRowIndex -= 1
         End While
+        Next
 
         For Each m_GridRow As DataGridViewRow In KpGridW1.Grid.Rows
             ' Checking stops at the first row with no main quantity, so rows after it are not

@@ -324,6 +324,8 @@ Partial Public Class frmVchItemRef
 
         End If
 
+        If Rs.State = ObjectStateEnum.adStateOpen Then Rs.Close()
+
         ' The three quantities are flipped together, keyed on MainQty alone.
         If MainQty < 0 Then
             MainQty = MainQty * -1

@@ -377,6 +377,9 @@ Partial Public Class frmVchItemRef
                 ' J holds the first visible column after the current one when the loop above left
                 ' early.
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(J)
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                ' On the last row there is no next row to move to, so Enter goes to Save instead.
+                cmdSave.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_RefNo)
                 ' CurrentRow is now the new row. Save gets focus only when that row's first cell

@@ -279,6 +279,9 @@ Partial Public Class frmVchItemRefJobID
             If (KpGridW1.Grid.CurrentCell.ColumnIndex <> J And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75) Or J > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(I)
                 KpGridW1.Focus()
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                ' On the last row there is no next row to move to, so Enter goes to Save instead.
+                cmdSave.Focus()
             Else
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
                 KpGridW1.Focus()

@@ -373,9 +373,11 @@ Partial Public Class frmVchItemRefJobID
                 ' through Exit For. Example: with current column 4, columns 5 and 6 hidden and 7
                 ' visible, both b and ColIndex are 7.
                 KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColIndex)
+            ElseIf KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                ' On the last row there is no next row to move to, so Enter goes to Save instead.
+                cmdSave.Focus()
             Else
-                ' A row below the current one must exist. After this line, CurrentRow refers to
-                ' that new row in the test below.
+                ' After this line, CurrentRow refers to the row below in the test below.
                 KpGridW1.Grid.CurrentCell = Me.KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_RefNo)
                 ' And does not short-circuit, so lblMainQty must hold a number even when Cells(0)
                 ' is filled, or CDbl throws. The quantities must match exactly as doubles for

@@ -40,4 +40,30 @@ Public Class OrderRefTests
             GlobalConstant.KP_Query("Delete from VchOpenRefSetting where FormID = 'OORSO'", 2)
         End Try
     End Sub
+
+    ' A job work in reference (record type 12) is saved under the configured default job work item, and the
+    ' saved row carries what its grid row holds.
+    <Fact>
+    Public Sub JobWorkInReference_Save_KeepsTheRowsValues()
+        TestCompany.Open()
+        Dim Saved As Double = GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem
+        GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem = 9299
+        Dim F As New CybeVia.frmVchItemRef With {.FormID = "ORTJW", .RecTypeID = 12, .ItemMasterCode = 9201, .tmpMethod = 1, .Dated = New Date(2026, 4, 1)}
+        Try
+            F.KpGridW1.Grid.ColumnCount = 24
+            F.KpGridW1.Grid.RowCount = 2
+            F.KpGridW1.Grid.Rows(0).Cells(0).Value = "JW/1"
+            F.KpGridW1.Grid.Rows(0).Cells(9).Value = "5"
+            GetType(CybeVia.frmVchItemRef).GetMethod("InsertGridMCChanges", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select RefNo, ItemCode, MainQty from VchItemRef where FormID = 'ORTJW'", 2)
+            Assert.Equal("JW/1", CStr(Rs.Fields("RefNo").Value & ""))
+            Assert.Equal(9299.0, CDbl(Rs.Fields("ItemCode").Value))
+            Assert.Equal(5.0, CDbl(Rs.Fields("MainQty").Value))
+        Finally
+            F.Dispose()
+            GlobalConstant.ConfInventoryVij.udtInvJobworkInDet.EnableJobWorkIn_DefaultItem = Saved
+            GlobalConstant.KP_Query("Delete from VchItemRef where FormID = 'ORTJW'", 2)
+        End Try
+    End Sub
+
 End Class

@@ -66,4 +66,27 @@ Public Class OrderRefTests
         End Try
     End Sub
 
+    ' A quantity entered on the second reference line is kept for that line, beside the first line's.
+    <Fact>
+    Public Sub SecondReferenceLine_QuantityEntered_IsKept()
+        TestCompany.Open()
+        Dim F As New CybeVia.frmVchItemRef With {.FormID = "ORTUR", .RecTypeID = 4, .Vchtype = 12, .ItemMasterCode = 9202, .tmpMethod = 1, .Dated = New Date(2026, 4, 1)}
+        Try
+            F.KpGridW1.Grid.ColumnCount = 24
+            F.KpGridW1.Grid.RowCount = 3
+            For R As Integer = 0 To 1
+                F.KpGridW1.Grid.Rows(R).Cells(0).Value = "SO/" & (R + 1)
+                F.KpGridW1.Grid.Rows(R).Cells(9).Value = CStr(R + 2)
+                F.KpGridW1.Grid.Rows(R).Cells(12).Value = "2026-04-01"
+                GetType(CybeVia.frmVchItemRef).GetMethod("UpdateRowSetting", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, New Object() {R})
+            Next
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select RefNo, MainQty from VchItemRef where FormID = 'ORTUR' and SrNo = 1", 2)
+            Assert.False(Rs.EOF)
+            Assert.Equal("SO/2", CStr(Rs.Fields("RefNo").Value & ""))
+            Assert.Equal(3.0, CDbl(Rs.Fields("MainQty").Value))
+        Finally
+            F.Dispose()
+            GlobalConstant.KP_Query("Delete from VchItemRef where FormID = 'ORTUR'", 2)
+        End Try
+    End Sub
 End Class

@@ -63,6 +63,7 @@ Partial Public Class frmVchItemRefJobID
         rsTmp = C_EQ.RunTmpSqlQueryExecute(xSql, 1)
         ' Row i is written in place, so the grid must already hold at least as many rows as there
         ' are records. Rows follow SrNo order.
+        Try
         While Not rsTmp.EOF
             KpGridW1.Grid.Rows(i).Cells(GrdTag_RefCode).Value = rsTmp.Fields("RefCode").Value
             KpGridW1.Grid.Rows(i).Cells(GrdTag_ItemSrno).Value = rsTmp.Fields("ItemSrno").Value
@@ -92,7 +93,9 @@ Partial Public Class frmVchItemRefJobID
             i = i + 1
             rsTmp.MoveNext()
         End While
-        rsTmp.Close()
+        Finally
+        If rsTmp IsNot Nothing Then rsTmp.Close()
+        End Try
 
         ' Runs once, after every record has been placed.
         RecalculateGrid()

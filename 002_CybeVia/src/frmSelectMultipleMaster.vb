@@ -87,6 +87,7 @@ Public Class frmSelectMultipleMaster
                 rs.MoveNext()
             Loop
         End If
+        rs.Close()
         rs1 = C_EQ.RunSqlQueryReturn("select fieldname,TagName from AccItemMultiConfig where list=2 and type=6 order by srno", 1)
         If rs1.RecordCount > 0 Then
             Do While Not rs1.EOF
@@ -95,6 +96,7 @@ Public Class frmSelectMultipleMaster
                 rs1.MoveNext()
             Loop
         End If
+        rs1.Close()
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdRight.Click
         If ListBox1.SelectedItem = Nothing Then

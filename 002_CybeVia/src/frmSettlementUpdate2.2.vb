@@ -56,21 +56,20 @@ Partial Public Class frmSettlementUpdate2
 
         udtVchSettlementDetail.AccountParty = C_MS.MasterName2Code(lblAccParty.Text, 2, 0)
 
-        ' CDbl throws if a box is empty or not a number, so every amount box must hold a number,
-        ' zero included, before saving.
-        udtVchSettlementDetail.AmtCash = CDbl(txtCashAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard1 = CDbl(txtCardAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard2 = CDbl(txtCard2Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard3 = CDbl(txtCard3Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard4 = CDbl(txtCard4Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard5 = CDbl(txtCard5Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard6 = CDbl(txtCard6Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard7 = CDbl(txtCard7Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard8 = CDbl(txtCard8Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard9 = CDbl(txtCard9Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard10 = CDbl(txtCard10Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCheque = CDbl(txtChequeAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtParty = CDbl(txtPartyAmt.TextBox1.Text)
+        ' An empty amount box is saved as zero.
+        udtVchSettlementDetail.AmtCash = AmtValue(txtCashAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard1 = AmtValue(txtCardAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard2 = AmtValue(txtCard2Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard3 = AmtValue(txtCard3Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard4 = AmtValue(txtCard4Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard5 = AmtValue(txtCard5Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard6 = AmtValue(txtCard6Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard7 = AmtValue(txtCard7Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard8 = AmtValue(txtCard8Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard9 = AmtValue(txtCard9Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard10 = AmtValue(txtCard10Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCheque = AmtValue(txtChequeAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtParty = AmtValue(txtPartyAmt.TextBox1.Text)
 
         udtVchSettlementDetail.NarrCash = txtNarrCash.TextBox1.Text
         udtVchSettlementDetail.NarrCard1 = txtNarrCard1.TextBox1.Text

@@ -20,7 +20,7 @@ Partial Public Class frmStandardPrintDesign2
         ' to the next branch and moves to the next tab.
         If (e.KeyCode = Keys.S And e.Control) Or (e.KeyCode = Keys.S And e.Alt) Or (e.KeyCode = Keys.F2 And Button2.Visible = True And cmdSave.Enabled = True) Then
             cmdSave_Click(sender, e)
-        ElseIf e.KeyCode = Keys.F2 Then
+        ElseIf e.KeyCode = Keys.F2 And Me.TabControl1.SelectedIndex < Me.TabControl1.TabCount - 1 Then
             Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex + 1)
         ElseIf e.KeyCode = Keys.F1 And Me.TabControl1.SelectedIndex > 0 Then
             Me.TabControl1.SelectTab(Me.TabControl1.SelectedIndex - 1)

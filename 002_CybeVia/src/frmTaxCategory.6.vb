@@ -224,8 +224,10 @@ Partial Public Class frmTaxCategory
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i + 2)
                 ElseIf KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_PriceBasedTax And KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_PriceBasedTax).Value = "N" Then
                     ' Price-based tax set to N ends the row here. Like the else branch below, this
-                    ' needs a row under the current one.
-                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    ' moves only when there is a row under the current one.
+                    If KpGridW1.Grid.CurrentRow.Index + 1 < KpGridW1.Grid.Rows.Count Then
+                        KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                    End If
                 Else
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 End If

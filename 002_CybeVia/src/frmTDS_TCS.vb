@@ -321,6 +321,7 @@ Public Class frmTDS_TCS
             If Rs.RecordCount > 0 Then
                 LblCheckListDetail.Text += "Added By - " & Rs.Fields("username").Value & "  " & Rs.Fields("entrydate").Value
             End If
+            Rs.Close()
             ' The text starts as "(", which is 1 character. A length above 5 means the "Added By"
             ' part was appended and needs a separator.
             If Len(Trim(LblCheckListDetail.Text)) > 5 Then LblCheckListDetail.Text += "  ;  "
@@ -328,6 +329,7 @@ Public Class frmTDS_TCS
             If Rs.RecordCount > 0 Then
                 LblCheckListDetail.Text += " Modify By - " & Rs.Fields("username").Value & "  " & Rs.Fields("entrydate").Value
             End If
+            Rs.Close()
             LblCheckListDetail.Text += ")"
         Else
             LblCheckListDetail.Visible = False

@@ -273,7 +273,9 @@ Public Class frmTDS_TCS
         txtDate.TextBox1.Text = Format(udtMasterTDS.Dated, "dd-MM-yyyy")
 
         ' The upper bound stops one short because saving always adds a trailing spare element.
-        ' Changing either side alone drops the last row or reads the empty slot.
+        ' Changing either side alone drops the last row or reads the empty slot. The rows of the
+        ' master shown before are cleared first.
+        BlankGrid()
         For i As Integer = 0 To UBound(udtMasterTDS.gridSetting) - 1
             ' An unused slot has SrNo 0, which equals Nothing for a number, so reading stops at
             ' the first unset entry.

@@ -235,6 +235,8 @@ Public Class frmTDS_TCS
         Next i
 
         C_MConfig.SetTDSMaster(udtMasterTDS, CurrentUser)
+        ' The cleared form takes a new master, so the next save does not overwrite this one.
+        Me.ModMasterCode = 0
 
         ' The current cell is moved back to row 0 before the grid is cleared.
         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(0).Cells(0)

@@ -633,7 +633,7 @@ Public Class frmTDS_TCS
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(Math.Min(KpGridW1.Grid.CurrentRow.Index + 1, KpGridW1.Grid.RowCount - 1)).Cells(0)
                 KpGridW1.Focus()
             End If
         End If
@@ -709,7 +709,7 @@ Public Class frmTDS_TCS
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(Math.Min(KpGridW1.Grid.CurrentRow.Index + 1, KpGridW1.Grid.RowCount - 1)).Cells(0)
                 KpGridW1.Focus()
             End If
         End If
@@ -737,7 +737,7 @@ Public Class frmTDS_TCS
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex + 1)
                 KpGridW1.Focus()
             Else
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(0)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(Math.Min(KpGridW1.Grid.CurrentRow.Index + 1, KpGridW1.Grid.RowCount - 1)).Cells(0)
                 KpGridW1.Focus()
             End If
         End If

@@ -507,4 +507,33 @@ Public Class MasterFormTests
             ConfUserControl.MasterDetails = Was
         End Try
     End Sub
+
+    ' TDS Category Master - Modify: saving clears the screen for the next entry, so a master typed there and saved
+    ' is added as a new one and the master just saved keeps its name.
+    <Fact>
+    Public Sub TDSCategoryModify_Saved_NextEntrySaved_IsANewMaster()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.TDSCategory_Add = True : ConfUserControl.MasterDetails.TDSCategory_Modify = True
+        Dim Code As Func(Of String, Long) = Function(N) GALRAZO.GlobalConstant.C_MS.MasterName2Code(N, 201, 0)
+        Dim Msgs As New List(Of String)
+        Using T As Timer = AnswerYes(Msgs)
+            For Each Modify As Long In {0, 1}
+                Using F As New frmTDS_TCS
+                    If Modify = 1 Then F.ModMasterCode = Code("TDS Keep")
+                    F.Show()   ' runs the form's Load; the stored master's payee rows are typed again below
+                    For Each Name As String In If(Modify = 1, {"TDS Keep", "TDS Next"}, {"TDS Keep"})
+                        F.txtName.TextBox1.Text = Name
+                        F.txtDate.TextBox1.Text = "01-04-2026"
+                        F.KpGridW1.Grid.Rows(0).Cells(0).Value = "Others"
+                        F.KpGridW1.Grid.Rows(0).Cells(1).Value = "100.00"
+                        F.KpGridW1.Grid.Rows(0).Cells(2).Value = "1.00"
+                        F.KpGridW1.Grid.Rows(0).Cells(3).Value = "2.00"
+                        F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+                    Next
+                End Using
+            Next
+        End Using
+        Assert.True(Code("TDS Keep") > 0)
+        Assert.True(Code("TDS Next") > 0 And Code("TDS Next") <> Code("TDS Keep"))
+    End Sub
 End Class

@@ -242,4 +242,17 @@ Public Class AdministrationTests
             Assert.Equal(1, TestCompany.Rows("Select Msg1 from DailyMassage where Msg1 = 'Escape keeps this message'").RecordCount)
         End Using
     End Sub
+
+    ' Configuration > Config Report Size and Font Style: Apply with the size box cleared keeps the list's font and
+    ' shows the font with size 0.00 (the font was made at size 0 and threw).
+    <Fact>
+    Public Sub ReportSizeFont_ApplyWithTheSizeCleared_ShowsSizeZero()
+        TestCompany.Open()
+        Using F As New CybeVia.frmSetReportSizeFont
+            F.Show()
+            F.txtFontSize.TextBox1.Text = ""
+            F.GetType().GetMethod("Button1_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+            Assert.Equal("0.00", F.MastList.Items(0).SubItems(1).Text)
+        End Using
+    End Sub
 End Class

@@ -536,4 +536,26 @@ Public Class MasterFormTests
         Assert.True(Code("TDS Keep") > 0)
         Assert.True(Code("TDS Next") > 0 And Code("TDS Next") <> Code("TDS Keep"))
     End Sub
+
+    ' Add Tax Category for a user without the Add right (Save is off): F2 on the last tab leaves that tab selected (it
+    ' selected the tab after the last one and threw).
+    <Fact>
+    Public Sub TaxCategoryAdd_WithoutAddRight_F2OnTheLastTab_StaysThere()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = ConfUserControl.MasterDetails
+        Try
+            ConfUserControl.MasterDetails.TaxCategory_Add = False
+            Using T As Timer = AnswerYes(New List(Of String)), F As New frmTaxCategory
+                F.Show()
+                Assert.False(F.cmdSave.Enabled)
+                Dim Last As Integer = F.TabControl1.TabCount - 1
+                F.TabControl1.SelectTab(Last)
+                F.ActiveControl = F.txtName
+                F.GetType().GetMethod("frmTaxCategory_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.F2)})
+                Assert.Equal(Last, F.TabControl1.SelectedIndex)
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+    End Sub
 End Class

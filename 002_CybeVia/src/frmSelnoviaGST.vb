@@ -307,6 +307,7 @@ Public Class frmSelnoviaGST
         Dim Index As Integer
         For Each row In Me.KpGridW1.Grid.Rows
             If KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Ref).Value = Nothing Then Exit For
+            Index = -1
             For j = 0 To 7
                 ' Picks a summary slot for this row: the first slot whose rate text matches, or
                 ' else the first hidden slot. The text is built as Val(rate) & "%", so a cell
@@ -324,6 +325,8 @@ Public Class frmSelnoviaGST
             Next j
             ' The first grid row always takes slot 0, whatever the slot texts hold.
             If row.Index = 0 Then Index = 0
+            ' With all eight slots taken by other rates, the row is left out of the summary.
+            If Index = -1 Then Continue For
             j = Index
             Dim SlotUsed As Boolean = TRate(j).Visible
             If AccountCentral = True Then
@@ -495,6 +498,7 @@ Public Class frmSelnoviaGST
         Dim Index As Integer
         For Each row In Me.KpGridW1.Grid.Rows
             If KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_Ref).Value = Nothing Then Exit For
+            Index = -1
             For j = 0 To 7
                 If TRate(j).Text = Val(KpGridW1.Grid.Rows(row.Index).Cells(GrdTag_TaxRate).Value) & "%" Then
                     Index = j
@@ -508,6 +512,8 @@ Public Class frmSelnoviaGST
                 End If
             Next j
             If row.Index = 0 Then Index = 0
+            ' With all eight slots taken by other rates, the row is left out of the summary.
+            If Index = -1 Then Continue For
             j = Index
             Dim SlotUsed As Boolean = TRate(j).Visible
             If AccountCentral = True Then

@@ -57,19 +57,19 @@ Partial Public Class frmSettlementUpdate2
         udtVchSettlementDetail.AccountParty = C_MS.MasterName2Code(lblAccParty.Text, 2, 0)
 
         ' An empty amount box is saved as zero.
-        udtVchSettlementDetail.AmtCash = AmtValue(txtCashAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard1 = AmtValue(txtCardAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard2 = AmtValue(txtCard2Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard3 = AmtValue(txtCard3Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard4 = AmtValue(txtCard4Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard5 = AmtValue(txtCard5Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard6 = AmtValue(txtCard6Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard7 = AmtValue(txtCard7Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard8 = AmtValue(txtCard8Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard9 = AmtValue(txtCard9Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCard10 = AmtValue(txtCard10Amt.TextBox1.Text)
-        udtVchSettlementDetail.AmtCheque = AmtValue(txtChequeAmt.TextBox1.Text)
-        udtVchSettlementDetail.AmtParty = AmtValue(txtPartyAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCash = KP_DoubleValue(txtCashAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard1 = KP_DoubleValue(txtCardAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard2 = KP_DoubleValue(txtCard2Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard3 = KP_DoubleValue(txtCard3Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard4 = KP_DoubleValue(txtCard4Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard5 = KP_DoubleValue(txtCard5Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard6 = KP_DoubleValue(txtCard6Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard7 = KP_DoubleValue(txtCard7Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard8 = KP_DoubleValue(txtCard8Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard9 = KP_DoubleValue(txtCard9Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCard10 = KP_DoubleValue(txtCard10Amt.TextBox1.Text)
+        udtVchSettlementDetail.AmtCheque = KP_DoubleValue(txtChequeAmt.TextBox1.Text)
+        udtVchSettlementDetail.AmtParty = KP_DoubleValue(txtPartyAmt.TextBox1.Text)
 
         udtVchSettlementDetail.NarrCash = txtNarrCash.TextBox1.Text
         udtVchSettlementDetail.NarrCard1 = txtNarrCard1.TextBox1.Text

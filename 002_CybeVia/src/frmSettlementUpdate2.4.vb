@@ -11,20 +11,15 @@ Partial Public Class frmSettlementUpdate2
         tmpAdjAmt = 0
         ' Balance is the invoice amount minus all thirteen amount boxes: cash, cards 1 to 10,
         ' cheque and party. For example, with an invoice of 1000, cash of 600 and card 1 of 250,
-        ' the balance is 150. Each box's text is converted, an empty box counting as zero, so every
-        ' amount box must hold numeric or empty text whenever this runs.
-        tmpBalance = tmpVchAmt - (AmtValue(txtCashAmt.TextBox1.Text) + AmtValue(txtCardAmt.TextBox1.Text) + AmtValue(txtCard2Amt.TextBox1.Text) + AmtValue(txtCard3Amt.TextBox1.Text) + AmtValue(txtCard4Amt.TextBox1.Text) + AmtValue(txtCard5Amt.TextBox1.Text) + AmtValue(txtCard6Amt.TextBox1.Text) + AmtValue(txtCard7Amt.TextBox1.Text) + AmtValue(txtCard8Amt.TextBox1.Text) + AmtValue(txtCard9Amt.TextBox1.Text) + AmtValue(txtCard10Amt.TextBox1.Text) + AmtValue(txtChequeAmt.TextBox1.Text) + AmtValue(txtPartyAmt.TextBox1.Text))
+        ' the balance is 150. Each box's text is converted by KP_DoubleValue, an empty box counting as
+        ' zero.
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         ' Adjusted works out to the total of the boxes, 850 in the example above. If the boxes add
         ' up to more than the invoice, the balance goes negative, so 1100 entered against 1000
         ' gives a balance of -100.
         tmpAdjAmt = tmpVchAmt - tmpBalance
         lblAdjust.Text = "Invoice Amt. = " & GlobalConstant.KPCurrencyFormat(tmpVchAmt, 2) & "; Adjusted = " & GlobalConstant.KPCurrencyFormat(tmpAdjAmt, 2) & "; Balance Amt. = " & GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
     End Sub
-
-    Private Function AmtValue(ByVal s As String) As Double
-        If s Is Nothing OrElse s.Trim() = "" Then Return 0
-        Return CDbl(s)
-    End Function
 
     Private Sub txtCashAmt_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCashAmt.GotFocus
 
@@ -81,7 +76,7 @@ Partial Public Class frmSettlementUpdate2
         ' into the next box offers the remainder. With an invoice of 1000 and cash of 600, card 1
         ' shows 400.00 on focus. The text is compared with 0.0 as a number, so "0" and "0.00" both
         ' count as zero.
-        If AmtValue(txtCashAmt.TextBox1.Text) = 0.0 Then txtCashAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCashAmt.TextBox1.Text) = 0.0 Then txtCashAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
 
         ' This runs after the fill so the label includes the amount just filled in. In the
         ' example, adjusted becomes 1000 and the balance 0.
@@ -118,7 +113,7 @@ Partial Public Class frmSettlementUpdate2
     End Sub
 
     Private Sub txtCardAmt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCardAmt.Text_GotFocus
-        If AmtValue(txtCardAmt.TextBox1.Text) = 0.0 Then txtCardAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCardAmt.TextBox1.Text) = 0.0 Then txtCardAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
 
         Call recalculate()
     End Sub
@@ -150,7 +145,7 @@ Partial Public Class frmSettlementUpdate2
     End Sub
 
     Private Sub txtCard2Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard2Amt.Text_GotFocus
-        If AmtValue(txtCard2Amt.TextBox1.Text) = 0.0 Then txtCard2Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard2Amt.TextBox1.Text) = 0.0 Then txtCard2Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         Call recalculate()
     End Sub
 
@@ -183,7 +178,7 @@ Partial Public Class frmSettlementUpdate2
     End Sub
 
     Private Sub txtCard3Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard3Amt.Text_GotFocus
-        If AmtValue(txtCard3Amt.TextBox1.Text) = 0.0 Then txtCard3Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtCard3Amt.TextBox1.Text) = 0.0 Then txtCard3Amt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         Call recalculate()
     End Sub
 
@@ -206,7 +201,7 @@ Partial Public Class frmSettlementUpdate2
 
 
     Private Sub txtChequeAmt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtChequeAmt.Text_GotFocus
-        If AmtValue(txtChequeAmt.TextBox1.Text) = 0.0 Then txtChequeAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtChequeAmt.TextBox1.Text) = 0.0 Then txtChequeAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         Call recalculate()
 
 
@@ -221,7 +216,7 @@ Partial Public Class frmSettlementUpdate2
     End Sub
 
     Private Sub txtPartyAmt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPartyAmt.Text_GotFocus
-        If AmtValue(txtPartyAmt.TextBox1.Text) = 0.0 Then txtPartyAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
+        If KP_DoubleValue(txtPartyAmt.TextBox1.Text) = 0.0 Then txtPartyAmt.TextBox1.Text = GlobalConstant.KPCurrencyFormat(tmpBalance, 2)
         Call recalculate()
     End Sub
 

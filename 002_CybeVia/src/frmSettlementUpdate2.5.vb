@@ -65,7 +65,7 @@ Partial Public Class frmSettlementUpdate2
     Private Sub txtCard4Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard4Amt.Text_GotFocus
         ' The text is converted to a number before comparing, so "", "0", "0.00" and "0.0" all
         ' count as an empty field.
-        If AmtValue(txtCard4Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard4Amt.TextBox1.Text) = 0 Then
             ' This fills the field with the unpaid remainder. For example, a voucher of 1000.00
             ' with 600.00 cash and 300.00 on the first card gives 100.00.
             txtCard4Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
@@ -75,42 +75,42 @@ Partial Public Class frmSettlementUpdate2
     End Sub
 
     Private Sub txtCard5Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard5Amt.Text_GotFocus
-        If AmtValue(txtCard5Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard5Amt.TextBox1.Text) = 0 Then
             txtCard5Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
     End Sub
 
     Private Sub txtCard6Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard6Amt.Text_GotFocus
-        If AmtValue(txtCard6Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard6Amt.TextBox1.Text) = 0 Then
             txtCard6Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
     End Sub
 
     Private Sub txtCard7Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard7Amt.Text_GotFocus
-        If AmtValue(txtCard7Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard7Amt.TextBox1.Text) = 0 Then
             txtCard7Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
     End Sub
 
     Private Sub txtCard8Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard8Amt.Text_GotFocus
-        If AmtValue(txtCard8Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard8Amt.TextBox1.Text) = 0 Then
             txtCard8Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
     End Sub
 
     Private Sub txtCard9Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard9Amt.Text_GotFocus
-        If AmtValue(txtCard9Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard9Amt.TextBox1.Text) = 0 Then
             txtCard9Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
     End Sub
 
     Private Sub txtCard10Amt_Text_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtCard10Amt.Text_GotFocus
-        If AmtValue(txtCard10Amt.TextBox1.Text) = 0 Then
+        If KP_DoubleValue(txtCard10Amt.TextBox1.Text) = 0 Then
             txtCard10Amt.TextBox1.Text = KPCurrencyFormat(tmpBalance, 2)
         End If
         Call recalculate()
@@ -126,7 +126,7 @@ Partial Public Class frmSettlementUpdate2
         ' The balance is the voucher amount minus all thirteen fields, so it goes negative when
         ' the fields add up to more than the voucher. An empty field counts as zero. For example,
         ' 500 - (200 cash + 250 card) = 50.
-        tmpBalance = tmpVchAmt - (AmtValue(txtCashAmt.TextBox1.Text) + AmtValue(txtCardAmt.TextBox1.Text) + AmtValue(txtCard2Amt.TextBox1.Text) + AmtValue(txtCard3Amt.TextBox1.Text) + AmtValue(txtCard4Amt.TextBox1.Text) + AmtValue(txtCard5Amt.TextBox1.Text) + AmtValue(txtCard6Amt.TextBox1.Text) + AmtValue(txtCard7Amt.TextBox1.Text) + AmtValue(txtCard8Amt.TextBox1.Text) + AmtValue(txtCard9Amt.TextBox1.Text) + AmtValue(txtCard10Amt.TextBox1.Text) + AmtValue(txtChequeAmt.TextBox1.Text) + AmtValue(txtPartyAmt.TextBox1.Text))
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         ' Party is the only field after cheque, so it is the only one cleared here.
         If tmpBalance <> 0 Then
             txtPartyAmt.TextBox1.Text = "0.00"
@@ -141,7 +141,7 @@ Partial Public Class frmSettlementUpdate2
     Private Sub txtCard10Amt_Text_Validate(ByVal sender) Handles txtCard10Amt.Text_Validate
         ' This uses the same thirteen-field balance as the cheque validation. Cheque and party
         ' come after card 10, so both are cleared when money is still unallocated or overpaid.
-        tmpBalance = tmpVchAmt - (AmtValue(txtCashAmt.TextBox1.Text) + AmtValue(txtCardAmt.TextBox1.Text) + AmtValue(txtCard2Amt.TextBox1.Text) + AmtValue(txtCard3Amt.TextBox1.Text) + AmtValue(txtCard4Amt.TextBox1.Text) + AmtValue(txtCard5Amt.TextBox1.Text) + AmtValue(txtCard6Amt.TextBox1.Text) + AmtValue(txtCard7Amt.TextBox1.Text) + AmtValue(txtCard8Amt.TextBox1.Text) + AmtValue(txtCard9Amt.TextBox1.Text) + AmtValue(txtCard10Amt.TextBox1.Text) + AmtValue(txtChequeAmt.TextBox1.Text) + AmtValue(txtPartyAmt.TextBox1.Text))
+        tmpBalance = tmpVchAmt - (KP_DoubleValue(txtCashAmt.TextBox1.Text) + KP_DoubleValue(txtCardAmt.TextBox1.Text) + KP_DoubleValue(txtCard2Amt.TextBox1.Text) + KP_DoubleValue(txtCard3Amt.TextBox1.Text) + KP_DoubleValue(txtCard4Amt.TextBox1.Text) + KP_DoubleValue(txtCard5Amt.TextBox1.Text) + KP_DoubleValue(txtCard6Amt.TextBox1.Text) + KP_DoubleValue(txtCard7Amt.TextBox1.Text) + KP_DoubleValue(txtCard8Amt.TextBox1.Text) + KP_DoubleValue(txtCard9Amt.TextBox1.Text) + KP_DoubleValue(txtCard10Amt.TextBox1.Text) + KP_DoubleValue(txtChequeAmt.TextBox1.Text) + KP_DoubleValue(txtPartyAmt.TextBox1.Text))
         If tmpBalance <> 0 Then
             txtChequeAmt.TextBox1.Text = "0.00"
             txtPartyAmt.TextBox1.Text = "0.00"

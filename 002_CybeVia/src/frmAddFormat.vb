@@ -26,7 +26,7 @@ Public Class frmAddFormat
     End Sub
 
     Private Sub cmdSave_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
-        If Len(Trim(txtFormatName.TextBox1.Text)) = 0 OrElse (C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) > 0 And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205)) Then
+        If Len(Trim(txtFormatName.TextBox1.Text)) = 0 OrElse FormatNameExists() Then
             txtFormatName_Validated(sender, e)
             Exit Sub
         End If
@@ -387,7 +387,7 @@ Public Class frmAddFormat
         ' Names are unique per series. The lookup key is SeriesTag, a dash, then the name, e.g.
         ' "SALE-Retail", under master type 205. A match on the record being edited is allowed, so
         ' saving an unchanged name passes.
-        If C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) > 0 And ModMasterCode <> C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205) Then
+        If FormatNameExists() Then
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -399,4 +399,10 @@ Public Class frmAddFormat
 
         End If
     End Sub
+
+    ' Looks for the name under master type 205, the type Save uses.
+    Private Function FormatNameExists() As Boolean
+        Dim found As Long = CLng(C_MS.MasterSeriesIDName2Code(SeriesTag + "-" + txtFormatName.TextBox1.Text, 205))
+        Return found > 0 And ModMasterCode <> found
+    End Function
 End Class

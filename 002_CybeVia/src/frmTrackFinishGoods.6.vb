@@ -35,16 +35,14 @@ Partial Public Class frmTrackFinishGoods
         ' Clears this form's saved parameters before refilling, so a repeated call does not leave
         ' stale rows.
         C_EQ.RunTmpSqlQueryExecute("delete from FGParameterDetails where  FormID = '" & SqlText(FormID) & "' ", 1)
-        ' The lists start with a placeholder lot and process -99 so the IN lists built below are
-        ' never empty when no rows match.
+        ' The list and the pairs start with a placeholder lot and process -99 so the conditions
+        ' built below are never empty when no rows match.
         Itemcodes = "'@1@@@@@@@'"
-        ItemProcess = "-99"
         ItemPairs = "(T1 = '@1@@@@@@@' and v4 = -99)"
         ' Grouping gives each distinct lot and process pair once for this form.
         Rs = C_EQ.RunTmpSqlQueryReturn("Select t1,v4 from vchitemref where  FormID = '" & SqlText(FormID) & "' and  RecType = 41 and AdjRecType = 41 and Method = 2 group by t1,v4 ", 1)
         Do While Rs.EOF = False
             Itemcodes = Itemcodes & ",'" & SqlText(Rs.Fields("t1").Value) & "'"
-            ItemProcess = ItemProcess & "," & Rs.Fields("v4").Value
             ItemPairs = ItemPairs & " or (T1 = '" & SqlText(Rs.Fields("t1").Value) & "' and v4 = " & Rs.Fields("v4").Value & ")"
 
             Rs.MoveNext()

@@ -12,7 +12,7 @@ namespace GALRAZO
 	public partial class MasterConfig
 	{
 		// Master types of the sale and purchase type masters.
-		public enum MasterGroup { Sale_Type = 13, Purc_Type = 14 }
+		public enum MasterGroup { Sale_Type = GlobalConstant.ConstMasterSale_Type, Purc_Type = GlobalConstant.ConstMasterPurc_Type }
 
 		// Compacts the database file SourceDB: a copy made at TempDB is compacted and then takes the
 		// place of SourceDB. Returns the message shown to the user.
@@ -1453,7 +1453,7 @@ namespace GALRAZO
 
 		public static void SetProcessBOMMaster(udtMasterProcessBOM Master, string CurrentUser = "")
 		{
-			long Code = SaveMaster(Master, 208, Map_udtMasterProcessBOM, Master.MasterCode, CurrentUser);
+			long Code = SaveMaster(Master, GlobalConstant.ConstMasterProcessBOM, Map_udtMasterProcessBOM, Master.MasterCode, CurrentUser);
 			MasterRowIO.SaveRows("ProcessBomMaster", "MasterCode", Code, Master.udtGridDetails, MapProcessBOMRow);
 			MasterRowIO.SaveRows("ProcessBomParameter", "Mastercode", Code, Master.udtParamDetails, MapProcessBOMParam);
 		}
@@ -1500,8 +1500,8 @@ namespace GALRAZO
 			return Master;
 		}
 
-		public static void SetDiscountStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, 30, Map_udtMasterDisStruc, Master.MasterCode, CurrentUser), Master.udtDisStrdetails, MapDisRow);
-		public static void SetMarkupStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, 31, Map_udtMasterDisStruc, Master.MasterCode, CurrentUser), Master.udtDisStrdetails, MapDisRow);
+		public static void SetDiscountStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, GlobalConstant.ConstDisStructure, Map_udtMasterDisStruc, Master.MasterCode, CurrentUser), Master.udtDisStrdetails, MapDisRow);
+		public static void SetMarkupStructureMaster(udtMasterDisStruc Master, string CurrentUser = "") => MasterRowIO.SaveRows("DisStructure", "mastercode", SaveMaster(Master, GlobalConstant.ConstMarkupStructure, Map_udtMasterDisStruc, Master.MasterCode, CurrentUser), Master.udtDisStrdetails, MapDisRow);
 
 		public static udtMasterBillSundry LoadBSundryMaster(long MasterCode) => LoadMaster(new udtMasterBillSundry(), MasterCode, Map_udtMasterBillSundry);
 		public static udtMasterAccCategory LoadAccCateMaster(long MasterCode) => LoadMaster(new udtMasterAccCategory(), MasterCode, Map_udtMasterAccCategory);
@@ -1538,31 +1538,31 @@ namespace GALRAZO
 		public static udtMasterUnit LoadUnitMaster(long MasterCode) => LoadMaster(new udtMasterUnit(), MasterCode, Map_udtMasterUnit);
 		public static udtMasterWorkerGroup LoadWorkerGrpMaster(long MasterCode) => LoadMaster(new udtMasterWorkerGroup(), MasterCode, Map_udtMasterWorkerGroup);
 		public static udtMasterWorker LoadWorkerMaster(long MasterCode) => LoadMaster(new udtMasterWorker(), MasterCode, Map_udtMasterWorker);
-		public static void SetAccountCategoryMaster(udtMasterAccCategory Master, string CurrentUser = "") => SaveMaster(Master, 101, Map_udtMasterAccCategory, Master.MasterCode, CurrentUser);
-		public static void SetAccountGrpMaster(udtMasterAccGrp Master, string CurrentUser = "") => SaveMaster(Master, 1, Map_udtMasterAccGrp, Master.MasterCode, CurrentUser);
-		public static void SetBillSundryMaster(udtMasterBillSundry Master, string CurrentUser = "") => SaveMaster(Master, 9, Map_udtMasterBillSundry, Master.MasterCode, CurrentUser);
-		public static void SetBinMaster(udtMasterBin Master, string CurrentUser = "") => SaveMaster(Master, 130, Map_udtMasterBin, Master.MasterCode, CurrentUser);
-		public static void SetBomMaster(udtMasterBOM Master, string CurrentUser = "") => SaveBOMLines(Master, SaveMaster(Master, 15, Map_udtMasterBOM, Master.MasterCode, CurrentUser));
-		public static void SetCityMaster(udtCityMaster Master, string CurrentUser = "") => SaveMaster(Master, 114, Map_udtCityMaster, Master.MasterCode, CurrentUser);
-		public static void SetContactGrpMaster(udtMasterContactGrp Master, string CurrentUser = "") => SaveMaster(Master, 110, Map_udtMasterContactGrp, Master.MasterCode, CurrentUser);
-		public static void SetContactMaster(udtMasterContact Master, string CurrentUser = "") => SaveMaster(Master, 109, Map_udtMasterContact, Master.MasterCode, CurrentUser);
-		public static void SetCostCenterGrpMaster(udtMasterCostCenterGrp Master, string CurrentUser = "") => SaveMaster(Master, 3, Map_udtMasterCostCenterGrp, Master.MasterCode, CurrentUser);
-		public static void SetCostCenterMaster(udtMasterCostCenter Master, string CurrentUser = "") => SaveMaster(Master, 4, Map_udtMasterCostCenter, Master.MasterCode, CurrentUser);
-		public static void SetCountryMaster(udtCountryMaster Master, string CurrentUser = "") => SaveMaster(Master, 55, Map_udtCountryMaster, Master.MasterCode, CurrentUser);
-		public static void SetCurrencyMaster(udtMasterCurrency Master, string CurrentUser = "") => SaveMaster(Master, 7, Map_udtMasterCurrency, Master.MasterCode, CurrentUser);
-		public static void SetItemCategoryMaster(udtMasterItemCategory Master, string CurrentUser = "") => SaveMaster(Master, 121, Map_udtMasterItemCategory, Master.MasterCode, CurrentUser);
-		public static void SetMCGrpMaster(udtMasterMCGrp Master, string CurrentUser = "") => SaveMaster(Master, 10, Map_udtMasterMCGrp, Master.MasterCode, CurrentUser);
-		public static void SetMCMaster(udtMasterMC Master, string CurrentUser = "") => SaveMaster(Master, 11, Map_udtMasterMC, Master.MasterCode, CurrentUser);
-		public static void SetMachineMaster(udtMasterMachine Master, string CurrentUser = "") => SaveMaster(Master, 211, Map_udtMasterMachine, Master.MasterCode, CurrentUser);
-		public static void SetProcessCategoryMaster(udtMasterProcessCategory Master, string CurrentUser = "") => SaveMaster(Master, 207, Map_udtMasterProcessCategory, Master.MasterCode, CurrentUser);
-		public static void SetProcessMaster(udtMasterProcess Master, string CurrentUser = "") => SaveMaster(Master, 206, Map_udtMasterProcess, Master.MasterCode, CurrentUser);
-		public static void SetSaleManMaster(udtMasterSalesMan Master, string CurrentUser = "") => SaveMaster(Master, 19, Map_udtMasterSalesMan, Master.MasterCode, CurrentUser);
-		public static void SetStandardNarrMaster(udtMasterStdNarration Master, string CurrentUser = "") => SaveMaster(Master, 116, Map_udtMasterStdNarration, Master.MasterCode, CurrentUser);
-		public static void SetStateMaster(udtStateMaster Master, string CurrentUser = "") => SaveMaster(Master, 56, Map_udtStateMaster, Master.MasterCode, CurrentUser);
-		public static void SetTDSMaster(udtMasterTDS Master, string CurrentUser = "") => SaveMaster(Master, 201, Map_udtMasterTDS, Master.MasterCode, CurrentUser);
-		public static void SetTaxCategoryMaster(udtMasterTaxCategory Master, string CurrentUser = "") => SaveMaster(Master, 25, Map_udtMasterTaxCategory, Master.MasterCode, CurrentUser);
-		public static void SetTransportMaster(udtTransportMaster Master, string CurrentUser = "") => SaveMaster(Master, 70, Map_udtTransportMaster, Master.MasterCode, CurrentUser);
-		public static void SetItemGrpMaster(udtMasterItemGrp Master, string CurrentUser = "") => SaveMaster(Master, 5, Map_udtMasterItemGrp, Master.MasterCode, CurrentUser);
+		public static void SetAccountCategoryMaster(udtMasterAccCategory Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterAccCategory, Map_udtMasterAccCategory, Master.MasterCode, CurrentUser);
+		public static void SetAccountGrpMaster(udtMasterAccGrp Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterAccGrp, Map_udtMasterAccGrp, Master.MasterCode, CurrentUser);
+		public static void SetBillSundryMaster(udtMasterBillSundry Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterBSundry, Map_udtMasterBillSundry, Master.MasterCode, CurrentUser);
+		public static void SetBinMaster(udtMasterBin Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterBin, Map_udtMasterBin, Master.MasterCode, CurrentUser);
+		public static void SetBomMaster(udtMasterBOM Master, string CurrentUser = "") => SaveBOMLines(Master, SaveMaster(Master, GlobalConstant.ConstMasterBOM, Map_udtMasterBOM, Master.MasterCode, CurrentUser));
+		public static void SetCityMaster(udtCityMaster Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstDefF3City, Map_udtCityMaster, Master.MasterCode, CurrentUser);
+		public static void SetContactGrpMaster(udtMasterContactGrp Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterContactGrp, Map_udtMasterContactGrp, Master.MasterCode, CurrentUser);
+		public static void SetContactMaster(udtMasterContact Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterContact, Map_udtMasterContact, Master.MasterCode, CurrentUser);
+		public static void SetCostCenterGrpMaster(udtMasterCostCenterGrp Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterCostCenterGrp, Map_udtMasterCostCenterGrp, Master.MasterCode, CurrentUser);
+		public static void SetCostCenterMaster(udtMasterCostCenter Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterCostCenter, Map_udtMasterCostCenter, Master.MasterCode, CurrentUser);
+		public static void SetCountryMaster(udtCountryMaster Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterCountry, Map_udtCountryMaster, Master.MasterCode, CurrentUser);
+		public static void SetCurrencyMaster(udtMasterCurrency Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterCurrency, Map_udtMasterCurrency, Master.MasterCode, CurrentUser);
+		public static void SetItemCategoryMaster(udtMasterItemCategory Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterItemCategoryBoth, Map_udtMasterItemCategory, Master.MasterCode, CurrentUser);
+		public static void SetMCGrpMaster(udtMasterMCGrp Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterMCGrp, Map_udtMasterMCGrp, Master.MasterCode, CurrentUser);
+		public static void SetMCMaster(udtMasterMC Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterMC, Map_udtMasterMC, Master.MasterCode, CurrentUser);
+		public static void SetMachineMaster(udtMasterMachine Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterMachine, Map_udtMasterMachine, Master.MasterCode, CurrentUser);
+		public static void SetProcessCategoryMaster(udtMasterProcessCategory Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterProcessCategory, Map_udtMasterProcessCategory, Master.MasterCode, CurrentUser);
+		public static void SetProcessMaster(udtMasterProcess Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterProcessMaster, Map_udtMasterProcess, Master.MasterCode, CurrentUser);
+		public static void SetSaleManMaster(udtMasterSalesMan Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterSaleMan, Map_udtMasterSalesMan, Master.MasterCode, CurrentUser);
+		public static void SetStandardNarrMaster(udtMasterStdNarration Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.Master_StdNarr, Map_udtMasterStdNarration, Master.MasterCode, CurrentUser);
+		public static void SetStateMaster(udtStateMaster Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterState, Map_udtStateMaster, Master.MasterCode, CurrentUser);
+		public static void SetTDSMaster(udtMasterTDS Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterTDSTCS, Map_udtMasterTDS, Master.MasterCode, CurrentUser);
+		public static void SetTaxCategoryMaster(udtMasterTaxCategory Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterTaxCategory, Map_udtMasterTaxCategory, Master.MasterCode, CurrentUser);
+		public static void SetTransportMaster(udtTransportMaster Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstTransport, Map_udtTransportMaster, Master.MasterCode, CurrentUser);
+		public static void SetItemGrpMaster(udtMasterItemGrp Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterItemGrp, Map_udtMasterItemGrp, Master.MasterCode, CurrentUser);
 		// Accounts (type 2): the columns the account import reads and frmAccContactCreate writes an
 		// account in; TDS/TCS category V45 and TDS/TCS applicable B30 are this class' own.
 		private const string Map_udtMasterAcc = NewMasterService.MapAcc + ",BillByBill=B1,ContactPerson=T6,CountryName=V2,CSTNo=T7,EMAil=T8,Fax=T9,FreezePurType=B2,FreezeSaleType=B3,GSTIN=T10,IECode=T11,ITPan=T12,OpnBal=V1,OpnBalDRCR=V6,PrvBal=V7,PrvBalDRCR=V8,SpcDefPurType=B4,SpcDefSaleType=B5,StateName=V10,Station=T13,TelNo=T14,TIN=T15,Transport=T16,TypeDealer=V11,Ward=T17,MobileNo=T18,MobileNoAlt=T19,Website=T21,AddAlt1=T24,AddAlt2=T25,AddAlt3=T26,AddAlt4=T27,TelNoAlt=T28,ContactPersonAlt=T29,EMAilAlt=T30,SkypeAlt=T31,WebsiteAlt=T32,MultiCurrency=B6,MultiOpDefCurr=V16,MultiDefCurr=V17,City=V18,MaxCrLmt=V24,TaxType=V25,HalfDepRate=V27,BalanceCompAct=V28,TDSApplicable=B9,TCSApplicable=B10,PinCode=T71,PartyPayee=V36,DateofBirth=T90,DateOfAnniversary=T91,SpcDateofBirth=B12,SpcDateOfAnniversry=B13,TDSTCSAccount=V45,TDSTCSApplicable=B30,EnableCostCenterAmt=B14,EnableCostCenterDefAccount=B15,CostCenterDefAcc=V46,CityAlt=V21,StateNameAlt=V22,CountryNameAlt=V23,ChequeFormatName=V48";
@@ -1580,15 +1580,15 @@ namespace GALRAZO
 		// balance lookups add them up.
 		public static void SetAccountMaster(udtMasterAcc Master, string CurrentUser = "")
 		{
-			long Code = SaveMaster(Master, 2, Map_udtMasterAcc, Master.MasterCode, CurrentUser);
+			long Code = SaveMaster(Master, GlobalConstant.ConstMasterAcc, Map_udtMasterAcc, Master.MasterCode, CurrentUser);
 			MasterRowIO.SaveRows("AccBudgetTarget", "Mastercode", Code, Master.EnableBudget || Master.EnableTarget ? new[] { Master.udtAccBudgetTarget } : null, Map_AccBudgetTarget);
 			GlobalConstant.KP_Query("UPDATE Master1 SET V12 = ?, V13 = ? where Code = ?", 1, Master.OpnBalDRCR == 1 ? -Master.OpnBal : Master.OpnBal, Master.PrvBalDRCR == 1 ? -Master.PrvBal : Master.PrvBal, Code);
 		}
 		// Items (type 6), in the columns NewMasterService reads the item master from. The serial-number
 		// and batch structures are kept in their own tables (MasterSerialNumer, MasterBatch).
-		public static void SetItemMaster(NewMasterService.udtMasterItem Master, udtItemSerialNoSetting SrNoSetting, udtItemBatchSetting BatchSetting, string CurrentUser = "") => PostItemOpening(SaveMaster(Master, 6, NewMasterService.MapItemCols, Master.MasterCode, CurrentUser), Master);
-		public static void SetUnitMaster(udtMasterUnit Master, string CurrentUser = "") => SaveMaster(Master, 8, Map_udtMasterUnit, Master.MasterCode, CurrentUser);
-		public static void SetWorkerGrpMaster(udtMasterWorkerGroup Master, string CurrentUser = "") => SaveMaster(Master, 209, Map_udtMasterWorkerGroup, Master.MasterCode, CurrentUser);
-		public static void SetWorkerMaster(udtMasterWorker Master, string CurrentUser = "") => SaveMaster(Master, 210, Map_udtMasterWorker, Master.MasterCode, CurrentUser);
+		public static void SetItemMaster(NewMasterService.udtMasterItem Master, udtItemSerialNoSetting SrNoSetting, udtItemBatchSetting BatchSetting, string CurrentUser = "") => PostItemOpening(SaveMaster(Master, GlobalConstant.ConstMasterItem, NewMasterService.MapItemCols, Master.MasterCode, CurrentUser), Master);
+		public static void SetUnitMaster(udtMasterUnit Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterUnit, Map_udtMasterUnit, Master.MasterCode, CurrentUser);
+		public static void SetWorkerGrpMaster(udtMasterWorkerGroup Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterWorkerGroup, Map_udtMasterWorkerGroup, Master.MasterCode, CurrentUser);
+		public static void SetWorkerMaster(udtMasterWorker Master, string CurrentUser = "") => SaveMaster(Master, GlobalConstant.ConstMasterWorker, Map_udtMasterWorker, Master.MasterCode, CurrentUser);
 	}
 }

@@ -92,11 +92,11 @@ namespace GALRAZO
 		{
 			for (int i = 0; i < KP_MainSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_MainSeries[i], 21, "Main", "Main", KP_MainSeries[i + 1], KP_SeriesAlias[KP_MainSeries[i + 1]], 2);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_MainSeries[i], (int) GlobalConstant.MasterType.Voucher_Series, "Main", "Main", KP_MainSeries[i + 1], KP_SeriesAlias[KP_MainSeries[i + 1]], 2);
 			}
 			for (int i = 0; i < KP_OpeningSeries.Length; i += 2)
 			{
-				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_OpeningSeries[i], 21, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]], 2);
+				KP_InsertRow("Master1", "[Code],[MasterType],[Name],[PrintName],[V1],[Alias],[V6]", KP_OpeningSeries[i], (int) GlobalConstant.MasterType.Voucher_Series, "Opening", "Opening", KP_OpeningSeries[i + 1], KP_SeriesAlias[KP_OpeningSeries[i + 1]], 2);
 			}
 			for (int i = 0; i < KP_AccGroups.Length; i += 3) KP_Master((int) KP_AccGroups[i], GlobalConstant.ConstMasterAccGrp, KP_AccGroups[i + 1], "ParentGrp", KP_AccGroups[i + 2], "B5", (int) KP_AccGroups[i + 2] == 0, "T2", "0");
 			for (int i = 0; i < KP_Accounts.Length; i += 3)
@@ -184,7 +184,7 @@ namespace GALRAZO
 		{
 			for (int i = 0; i < KP_VchCaptions.Length; i += 2)
 			{
-				KP_InsertRow("VchMasterCaption", "[Vchtype],[MasterType],[SrNo],[DefaultName],[B1],[FullName],[ShortName]", KP_VchCaptions[i], 21, i / 2 + 1, KP_VchCaptions[i + 1], false, KP_VchCaptions[i + 1], KP_VchCaptions[i + 1]);
+				KP_InsertRow("VchMasterCaption", "[Vchtype],[MasterType],[SrNo],[DefaultName],[B1],[FullName],[ShortName]", KP_VchCaptions[i], (int) GlobalConstant.MasterType.Voucher_Series, i / 2 + 1, KP_VchCaptions[i + 1], false, KP_VchCaptions[i + 1], KP_VchCaptions[i + 1]);
 			}
 		}
 

@@ -17,15 +17,15 @@ namespace GALRAZO
 			{"ItemGrp", ConstMasterItemGrp}, {"ChequeFormatName", 1106}, {"Unit", ConstMasterUnit}, {"UnitCover", 16}, {"BSundry", ConstMasterBSundry}, {"MC", ConstMasterMC}, {"MCGrp", ConstMasterMCGrp},
 			{"CostCenter", ConstMasterCostCenter}, {"CostCenterGrp", ConstMasterCostCenterGrp}, {"Currency", ConstMasterCurrency}, {"Currency_BaseHide", ConstMasterCurrency}, {"Sale_Type", ConstMasterSale_Type},
 			{"Sale_Type_All", ConstMasterSale_Type}, {"Purc_Type", ConstMasterPurc_Type}, {"Purc_Type_All", ConstMasterPurc_Type}, {"TaxCategory", ConstMasterTaxCategory},
-			{"AccCategory", ConstMasterAccCategory}, {"ItemCategoryBoth", ConstMasterItemCategoryBoth}, {"ItemGrpCategory", 102}, {"AccGrpCategory", 113}, {"SalesMan", ConstMasterSaleMan},
+			{"AccCategory", ConstMasterAccCategory}, {"ItemCategoryBoth", ConstMasterItemCategoryBoth}, {"ItemGrpCategory", (int)MasterType.ItemCategoryGroup}, {"AccGrpCategory", 113}, {"SalesMan", ConstMasterSaleMan},
 			{"SalesMan1", ConstMasterSaleMan}, {"SalesMan2", ConstMasterSaleMan}, {"SalesMan3", ConstMasterSaleMan}, {"TDS_TCS", ConstMasterTDSTCS}, {"Contact", ConstMasterContact},
 			{"ContactGrp", ConstMasterContactGrp}, {"BOM", ConstMasterBOM}, {"ProcessMaster", ConstMasterProcessMaster}, {"ProcessCategory", ConstMasterProcessCategory},
 			{"ProcessBOM", ConstMasterProcessBOM}, {"Worker", ConstMasterWorker}, {"WorkerGroup", ConstMasterWorkerGroup}, {"Machine", ConstMasterMachine},
 			{"DiscountStruct", ConstDisStructure}, {"MarkupStruct", ConstMarkupStructure}, {"ItemDiscount", ConstDisStructure}, {"ItemMarkup", ConstMarkupStructure}, {"Country", ConstMasterCountry}, {"State", ConstMasterState}, {"City", ConstDefF3City},
-			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", 21}, {"AllSeries", 21}, {"BankCashAcc", ConstMasterAcc},
+			{"Transport", ConstTransport}, {"Bin", ConstMasterBin}, {"Series", (int)MasterType.Voucher_Series}, {"AllSeries", (int)MasterType.Voucher_Series}, {"BankCashAcc", ConstMasterAcc},
 			{"BankCashVchAcc", ConstMasterAcc}, {"AccountingVchPartyList", ConstMasterAcc}, {"AccountSalePurchase", ConstMasterAcc}, {"RevenueGrpAcc", ConstMasterAcc}, {"TDSDutiesTaxesAccount", ConstMasterAcc},
 			{"AccountSundryDrCr", ConstMasterAcc}, {"AccUdrStkGrp", ConstMasterAcc}, {"AccWOStkGrp", ConstMasterAcc}, {"BudgetAccGrp", ConstMasterAccGrp}, {"TargetAccGrp", ConstMasterAccGrp}, {"RepAccountGrp", ConstMasterAccGrp},
-			{"RefGrp", 1800}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}, {"ItemBundle", ConstMasterItem}
+			{"RefGrp", (int)MasterType.RefGrp}, {"Department", 112}, {"TradeType", 111}, {"VchBOMProcessList", ConstMasterBOM}, {"ItemPacking", ConstMasterItem}, {"ItemWithoutPacking", ConstMasterItem}, {"ItemBundle", ConstMasterItem}
 		};
 		// Account lists limited to the accounts under these groups (and their sub-groups): cash and
 		// bank, revenue accounts, duties & taxes, sundry debtors and creditors, stock-in-hand.
@@ -144,7 +144,7 @@ namespace GALRAZO
 				bool AllMasters = ListKind.EndsWith("All", StringComparison.OrdinalIgnoreCase) || ListKind.StartsWith("Mod", StringComparison.Ordinal) || ListKind.StartsWith("All", StringComparison.Ordinal);
 				if (!AllMasters) Sql += " and (b44 is null or b44 = 0)";
 				if (PrintVch.Length > 0) { Sql += " and V1 = ?"; Values.Add(Conversions.ToInteger(PrintVch)); }
-				if (Type == 21) { Sql += " and V1 = ?"; Values.Add(ListCode); }
+				if (Type == (int)MasterType.Voucher_Series) { Sql += " and V1 = ?"; Values.Add(ListCode); }
 				string Groups;
 				if (ListKindGroups.TryGetValue(ListKind, out Groups))
 				{

@@ -251,8 +251,8 @@ namespace GALRAZO
 		// FrmPackLstGridConfig): the packing material, its quantity and unit, and the goods packed.
 		public void InsertDefaultMaster_GridSetting(int SeriesCode, int VchType)
 		{
-			string[] GridIDs = VchType == 35 ? KP_PackGridIDs : KP_GridIDs;
-			string Shown = VchType == 35 ? ",ItemName,Qty,Unit,PackedQty,PackedUnit," : ",ItmName,Qty,Unit,ListPriceAllUnit,NetAmt,";
+			string[] GridIDs = VchType == GlobalConstant.PACKING_LIST ? KP_PackGridIDs : KP_GridIDs;
+			string Shown = VchType == GlobalConstant.PACKING_LIST ? ",ItemName,Qty,Unit,PackedQty,PackedUnit," : ",ItmName,Qty,Unit,ListPriceAllUnit,NetAmt,";
 			for (int i = 0; i < GridIDs.Length; i++)
 			{
 				int Width = GridIDs[i] == "ItmName" || GridIDs[i] == "ItemName" ? 300 : 100;

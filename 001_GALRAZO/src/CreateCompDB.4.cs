@@ -191,9 +191,6 @@ namespace GALRAZO
 			}
 		}
 
-		// Node of the master menu in Setting (frmMasterAltF3 reads NodeID = GlobalConstant.TreeMaster).
-		private const int KP_TreeMaster = 1;
-
 		// The master menu (frmMasterAltF3): name, tag its EnterClick opens, least edition that has
 		// it (the features frmFeatureOption turns off below STANDARD_Edition need it, multi-godown
 		// and unit conversion need Basic_Edition).
@@ -210,7 +207,7 @@ namespace GALRAZO
 		{
 			for (int i = 0; i < KP_MasterMenu.Length; i += 3)
 			{
-				KP_InsertRow("Setting", "[SrNo],[EditionType],[Name],[NodeID],[TagName]", i / 3 + 1, KP_MasterMenu[i + 2], KP_MasterMenu[i], KP_TreeMaster, KP_MasterMenu[i + 1]);
+				KP_InsertRow("Setting", "[SrNo],[EditionType],[Name],[NodeID],[TagName]", i / 3 + 1, KP_MasterMenu[i + 2], KP_MasterMenu[i], GlobalConstant.TreeMaster, KP_MasterMenu[i + 1]);
 			}
 		}
 	}

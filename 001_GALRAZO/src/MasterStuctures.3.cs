@@ -219,7 +219,7 @@ namespace GALRAZO
 		}
 		// The item as the item service loads it (its name, with rates for the party, voucher type
 		// and date, price list); the one-argument form loads it for a sale (voucher type 9).
-		public static udtMasterItem LoadItemMaster(long MasterCode, string ItemName = "", bool LoadRate = false, long Party = 0, long VchType = 9, DateTime VchDate = default(DateTime), int MultiPriceItemList = 0)
+		public static udtMasterItem LoadItemMaster(long MasterCode, string ItemName = "", bool LoadRate = false, long Party = 0, long VchType = GlobalConstant.SALE, DateTime VchDate = default(DateTime), int MultiPriceItemList = 0)
 		{
 			return (udtMasterItem)CopyByName(NewMasterService.LoadItemMaster(MasterCode, ref ItemName, ref LoadRate, ref Party, ref VchType, ref VchDate, ref MultiPriceItemList), typeof(udtMasterItem));
 		}

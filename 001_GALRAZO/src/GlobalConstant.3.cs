@@ -9,8 +9,7 @@ namespace GALRAZO
 		//                       the number is not found
 		public static string SearchGSTIN(string P_GSTIN)
 		{
-			string Reply = GSTNetwork.GstinSearch.Search(Strings.UCase(Strings.Trim(P_GSTIN)));
-			return Reply ?? "";
+			return GSTNetwork.GstinSearch.Search(Strings.UCase(Strings.Trim(P_GSTIN))) ?? "";
 		}
 	}
 }

@@ -57,7 +57,7 @@ namespace GALRAZO
 			int i = TagStart;
 			while (!rs.EOF && i <= Information.UBound(ParaTag_Search))
 			{
-				string BCN = Conversions.ToString(rs.Fields["BCN"].Value + "");
+				string BCN = rs.Fields["BCN"].Value + "";
 				ParaTag_Search[i] = BCN;
 				ParaTag_BCN[i] = BCN;
 				ParaTag_Par1[i] = GlobalConstant.C_MS.MasterParameterCode2Name(rs.Fields["Para1"].Value);

@@ -117,7 +117,7 @@ namespace GALRAZO
 				KP_Master(1183 + i / 4, GlobalConstant.ConstMasterSale_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 4, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1118, "V12", 1117, "V11", 1119, "V10", 1120, "V8", 1121, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 				KP_Master(1205 + i / 4, GlobalConstant.ConstMasterPurc_Type, KP_STPTs[i], "V4", KP_STPTs[i + 1], "V3", 5, "V5", KP_STPTs[i + 2], "B8", KP_STPTs[i + 3], "V9", 1113, "V12", 1112, "V11", 1114, "V10", 1115, "V8", 1116, "V15", GlobalConstant.STPTTypeTrans_Others, "T1", "0", "T2", "0", "T3", "0", "T4", "0", "T6", "0", "T7", "0");
 			}
-			// "General": the item group and location group the first commit's import form offers by default; Main Store sits in it,
+			// "General": the item group and location group the import form offers by default; Main Store sits in it,
 			// with the Stock account as its stock account (V8), as the location form saves a new one.
 			KP_Master(130, GlobalConstant.ConstMasterItemGrp, "General", "B16", true);
 			KP_Master(202, GlobalConstant.ConstMasterMCGrp, "General", "B1", true);

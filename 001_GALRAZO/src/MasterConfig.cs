@@ -1392,7 +1392,7 @@ namespace GALRAZO
 			return (T)MasterRowIO.FillFirst(Master, GlobalConstant.C_EQ.RunSqlQueryReturn(ref Sql, ref QType), Map);
 		}
 
-		// The code of a new master a user makes: the next free code above 5000, where the first commit puts the
+		// The code of a new master a user makes: the next free code above 5000, where the program keeps the
 		// user's masters (the merge deletes, and the import from an older company takes as the user's, only the
 		// masters above 5000); the predefined masters a new company gets lie below.
 		public static long NewMasterCode()

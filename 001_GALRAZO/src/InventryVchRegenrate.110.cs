@@ -17,7 +17,7 @@ namespace GALRAZO
         internal static double MCBinSign(long VchType, double TranType)
         {
             if (VchType == GlobalConstant.UNASSEMBLE) return TranType == 2 ? 1 : -1;
-            return VchType == GlobalConstant.SALE || VchType == GlobalConstant.PURCHASE_RETURN || VchType == GlobalConstant.MATERIAL_ISSUE || VchType == 40 || VchType == GlobalConstant.STOCK_TRANSFER || TranType == 2 ? -1 : 1;
+            return VchType == GlobalConstant.SALE || VchType == GlobalConstant.PURCHASE_RETURN || VchType == GlobalConstant.MATERIAL_ISSUE || VchType == GlobalConstant.INTERNAL_CHALLAN_OUT || VchType == GlobalConstant.STOCK_TRANSFER || TranType == 2 ? -1 : 1;
         }
 
         // **Purpose            :Rebuilds a saved voucher's stock-location rows (MasterBinItem) from its item

@@ -100,7 +100,7 @@ namespace GALRAZO
 			SaveInvVoucherAccounts(vchData, InventryVchtype, VchCode);
 			AccountingVoucherUDT.SaveVchBillRefs(VchCode, vchData.VchDate, vchData.OpnInfo);
 			InventryVchRegenrate Regenrate = new InventryVchRegenrate();
-			if (Array.IndexOf(new long[] { 2, 3, 9, 10 }, InventryVchtype) >= 0) Regenrate.Regenrate_SaleType(VchCode, vchData.SeriesCode, false, null, FormID, true);
+			if (Array.IndexOf(new long[] { GlobalConstant.PURCHASE, GlobalConstant.SALE_RETURN, GlobalConstant.SALE, GlobalConstant.PURCHASE_RETURN }, InventryVchtype) >= 0) Regenrate.Regenrate_SaleType(VchCode, vchData.SeriesCode, false, null, FormID, true);
 			return Regenrate.StopRegenarateProcess ? 0 : VchCode;
 		}
 	}

@@ -15,7 +15,7 @@ namespace GALRAZO
 		//                       (udtSalesman.SpecifySalesman1) in v13
 		private void SaveJobCardHeader(TranSaleVchHeaderDetails vchData, long InventryVchtype, long VchCode)
 		{
-			if (InventryVchtype != 42) return;
+			if (InventryVchtype != GlobalConstant.Job_Card_No) return;
 			GlobalConstant.KP_Query("Update Tran1 set v5 = ?, v6 = ?, v7 = ?, v8 = ?, v9 = ?, v10 = ?, v11 = ?, v12 = ?, v13 = ? where vchcode = ?", 1,
 				GlobalConstant.KP_LongValue(vchData.CashReturn ?? ""), vchData.udtSalesman.CommissionAmt1, vchData.udtSalesman.CommissionAmt2, vchData.udtSalesman.CommissionAmt3,
 				vchData.udtSalesman.Mode1, vchData.STPTSaleAccount, Conversions.ToDouble(vchData.CashCreditOption), Conversions.ToDouble(vchData.TenderCash),
@@ -25,7 +25,7 @@ namespace GALRAZO
 		// The job card's own header as SaveJobCardHeader keeps it, read back into the members frmJobCardCreation's Modify reads.
 		private void LoadJobCardHeader(ref TranSaleVchHeaderDetails H)
 		{
-			if (H.VchType != 42) return;
+			if (H.VchType != GlobalConstant.Job_Card_No) return;
 			ADODB.Recordset rs = GlobalConstant.KP_Query("Select v5, v6, v7, v8, v9, v10, v11, v12, v13 From Tran1 where vchcode = ?", 1, H.VchCode);
 			if (rs.EOF) return;
 			H.CashReturn = Conversions.ToString(Conversions.ToLong(JobCardValue(rs, "v5")));

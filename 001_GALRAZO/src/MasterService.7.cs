@@ -17,7 +17,7 @@ namespace GALRAZO
 		private static bool IsSaleSide(object VchType)
 		{
 			long T = Lng(VchType);
-			return T == 9 || T == 3 || T == 12 || T == 26;
+			return T == GlobalConstant.SALE || T == GlobalConstant.SALE_RETURN || T == GlobalConstant.SALE_ORDER || T == GlobalConstant.SALE_QUOTATION;
 		}
 
 		// The tax rate of a line: its IGST, or CGST + SGST for a local line.
@@ -142,7 +142,7 @@ namespace GALRAZO
 		}
 
 		// Item groups (5) and material centres (11) carry a bill reference group and credit days.
-		private static bool IsMC(object Code) => Lng(Value("Select MasterType From Master1 where Code = ?", Lng(Code))) == 11;
+		private static bool IsMC(object Code) => Lng(Value("Select MasterType From Master1 where Code = ?", Lng(Code))) == GlobalConstant.ConstMasterMC;
 
 		// **Purpose            :Code of the bill reference group of an item group or material centre
 		public long MasterCode2RefGrp(object Code)

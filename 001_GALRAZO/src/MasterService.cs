@@ -224,7 +224,7 @@ namespace GALRAZO
 		public long MasterSeriesName2Code(string P_SeriesName, int P_VchType)
 		{
 			long SubType = P_VchType;
-			return MasterName2Code(P_SeriesName, 21, ref SubType);
+			return MasterName2Code(P_SeriesName, (int)GlobalConstant.MasterType.Voucher_Series, ref SubType);
 		}
 
 		// **Purpose            :Code of a series or print format from "TAG-Name", where TAG is

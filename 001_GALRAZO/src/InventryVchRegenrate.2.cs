@@ -52,7 +52,6 @@ namespace GALRAZO
             frmMsgYesNo frm7;
             string Value3;
             string BS;
-            Guid BStart;
             DateTime LocalTemp_BillSundryAmtCode;
             DateTime ModifiedTime;
             DateTime VchDate;
@@ -93,28 +92,20 @@ namespace GALRAZO
             QryString = "";
             // The seven recordsets created here are placeholders only. Each one is
             // replaced by the recordset a later query returns.
-            Guid SStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs2 = new ADODB.Recordset();
 
-            BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs3 = new ADODB.Recordset();
 
-            Guid RStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs4 = new ADODB.Recordset();
 
-            Guid RRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs5 = new ADODB.Recordset();
 
-            Guid RRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs6 = new ADODB.Recordset();
 
-            Guid RRRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs7 = new ADODB.Recordset();
 
-            Guid RRRRRStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
             rs1 = new ADODB.Recordset();
 
-            ExecuteQuery MTN = GlobalConstant.C_EQ;
             ModifiedTime = DateAndTime.Now;
             // Fills a missing modification time with the current time across all of tran1, not
             // only this voucher.
@@ -122,9 +113,8 @@ namespace GALRAZO
             j = 1;
             i = 0;
             QryString = "";
-            MTN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery QNNN = GlobalConstant.C_EQ;
             // These two updates copy batchno and bcn into each other wherever one is empty,
             // table-wide. The second update runs after the first, so a row with both empty stays
             // empty. A row with one empty ends with both equal.
@@ -132,43 +122,38 @@ namespace GALRAZO
             j = 1;
             i = 0;
             QryString = "";
-            QNNN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery QRN = GlobalConstant.C_EQ;
             Value3 = "update itemparameterdetails set bcn = batchno  where bcn = ''";
             j = 1;
             i = 0;
             QryString = "";
-            QRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery EN = GlobalConstant.C_EQ;
             // A table-wide repair of master type 6 rows: where v8 equals v1 but v4 differs, v8 is
             // moved to v4.
             Value3 = "update master1 set v8 = v4 where  mastertype = 6 and v1 = v8 and v1 <> v4";
             j = 1;
             i = 0;
             QryString = "";
-            EN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery NN = GlobalConstant.C_EQ;
             // An alternate quantity of 0 on this voucher's parameter rows falls back to the main
             // quantity, for both the alternate and sub quantities.
             Value3 = "update itemparameterdetails set altqty = Mainqty, subqty = mainqty where  altqty = 0 and vchcode = " + Conversions.ToString(Vchcode) + " ";
             j = 1;
             i = 0;
             QryString = "";
-            NN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery RNRN = GlobalConstant.C_EQ;
             // A zero v5 on an item line falls back to v1 for both v5 and v8, so the sums below
             // never mix a zero alternate or sub quantity with a real main one.
             Value3 = "update tran2 set v5 = v1, v8 = v1 where  v5 = 0 and trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
             j = 1;
             i = 0;
             QryString = "";
-            RNRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery RV1 = GlobalConstant.C_EQ;
             // The quantities written to ItmMainQty, ItmAltQty and ItmSubQty are v1, v5 and v8 plus
             // v66, v69 and v72. Example: v1 = 10 and v66 = 2 gives v145 = 12. This step must
             // follow the zero fallback above.
@@ -176,12 +161,11 @@ namespace GALRAZO
             j = 1;
             i = 0;
             QryString = "";
-            RV1.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
-            ExecuteQuery RV2 = GlobalConstant.C_EQ;
             Value3 = "Select * from Tran1 where vchcode = " + Conversions.ToString(Vchcode) + "  ";
             j = 1;
-            rs3 = RV2.RunSqlQueryReturn(ref Value3, ref j);
+            rs3 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
             // A null v3 on the header skips all summary work without deleting the old rows. A v3
             // of zero also leaves early, but only after all the tidying updates above have been
             // committed. This check assumes the voucher row exists, because the field is read
@@ -195,34 +179,31 @@ namespace GALRAZO
             }
             else
             {
-                ExecuteQuery US = GlobalConstant.C_EQ;
                 // This total is for the whole voucher, across all tax rates. In modes 1 and 0,
                 // each line's share is line v11 / TotalAmt of the tax figures. TotalMQty is the
                 // divisor for spreading additional cess by quantity. Example: TotalAmt = 1000 and
                 // line v11 = 250 gives the line a quarter of each sundry amount.
                 Value3 = "Select sum(v11) as TotalAmt, sum(v1) as TotalMQty from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1  ";
                 j = 1;
-                rs5 = US.RunSqlQueryReturn(ref Value3, ref j);
+                rs5 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
 
-                ExecuteQuery UN = GlobalConstant.C_EQ;
                 // partyState is the v10 of the party master named by v80. It is null when that
                 // master row is missing, and that null is what the party check below tests. Every
                 // item line gets its row, whatever its location (MasterCode2). Tran2 has no
                 // RecType, so the lines carry their voucher's (Tran1) for the summary rows.
                 Value3 = "Select *,(select v10 from master1 where code = tran2.v80 ) as partyState,(select RecType from Tran1 where vchcode = tran2.vchcode) as RecType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 order by srno ";
                 j = 1;
-                rs3 = UN.RunSqlQueryReturn(ref Value3, ref j);
+                rs3 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                 // Each mode first deletes the voucher's existing summary rows, so running this
                 // again does not duplicate them. When VchType is not one of 2, 3, 9 or 10, the
                 // delete still runs but no rows are inserted.
                 if (STypes.TaxType == 1)
                 {
-                    ExecuteQuery UPN = GlobalConstant.C_EQ;
                     Value3 = "Delete  from GSTSummary where vchcode = " + Conversions.ToString(Vchcode);
                     j = 1;
                     i = 0;
                     QryString = "";
-                    UPN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
+                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref QryString);
 
                     // Only the first line's VchType decides whether the loop runs at all. All
                     // lines are assumed to share it.
@@ -230,14 +211,13 @@ namespace GALRAZO
                     {
                         while (!rs3.EOF)
                         {
-                            ExecuteQuery GUN = GlobalConstant.C_EQ;
                             // This per-rate total replaces the voucher-wide one in rs5, so the
                             // proportional TaxAmt below is taken against lines of the same rate
                             // v12. The later rate pass overwrites the same columns with figures
                             // based on rs.totalamt, also per rate.
                             Value3 = Conversions.ToString(Operators.ConcatenateObject("Select sum(v11) as TotalAmt from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1   and v12 =  ", rs3.Fields["v12"].Value));
                             j = 1;
-                            rs5 = GUN.RunSqlQueryReturn(ref Value3, ref j);
+                            rs5 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
 
                             oGSTData = new List<MasterStuctures.Galaxy>();
                             oGSTData.Add(new MasterStuctures.Galaxy("VchCode", Conversions.ToString(rs3.Fields["VchCode"].Value)));
@@ -534,11 +514,10 @@ namespace GALRAZO
                                 tInputValuesDetail2 = null;
                             }
                             QryString = QryString + " )";
-                            ExecuteQuery ABN = GlobalConstant.C_EQ;
                             j = 1;
                             i = 0;
                             Value3 = "";
-                            ABN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
+                            GlobalConstant.C_EQ.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
                             rs3.MoveNext();
                         }
 
@@ -546,25 +525,22 @@ namespace GALRAZO
                         // each tax rate it reads the bill sundry lines (trantype 2) whose v7
                         // matches that rate, then rewrites the share of every item line at that
                         // rate.
-                        BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
                         rs = new ADODB.Recordset();
 
-                        ExecuteQuery DS = GlobalConstant.C_EQ;
                         Value3 = "select v12,sum(v11) as totalamt,VchType from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 group by v12,VchType";
                         j = 1;
-                        rs = DS.RunSqlQueryReturn(ref Value3, ref j);
+                        rs = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                         while (!rs.EOF)
                         {
                             TaxAmt = 0;
                             IGSTAmt = 0;
                             SGSTAmt = 0;
                             CGSTAmt = 0;
-                            ExecuteQuery DSN = GlobalConstant.C_EQ;
                             // Tax sundry lines are tied to a rate through v7 equal to the item
                             // lines' v12; a local type's CGST and SGST lines through half of it.
                             Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("Select * from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 2 and v7 = ", rs.Fields["v12"].Value), " order by srno"));
                             j = 1;
-                            rs4 = STypes.Region == 0 ? GlobalConstant.KP_Query("Select * from Tran2 where vchcode = ? and trantype = 2 and v7 = ? order by srno", 1, Vchcode, GlobalConstant.KP_DoubleValue(Conversions.ToString(rs.Fields["v12"].Value), 0) / 2) : DSN.RunSqlQueryReturn(ref Value3, ref j);
+                            rs4 = STypes.Region == 0 ? GlobalConstant.KP_Query("Select * from Tran2 where vchcode = ? and trantype = 2 and v7 = ? order by srno", 1, Vchcode, GlobalConstant.KP_DoubleValue(Conversions.ToString(rs.Fields["v12"].Value), 0) / 2) : GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                             while (!rs4.EOF)
                             {
                                 // A bill sundry line with no master ends the whole call. Summary
@@ -609,16 +585,14 @@ namespace GALRAZO
                                 rs4.MoveNext();
                             }
 
-                            BStart = new Guid("00000535-0000-0010-8000-00AA006D2EA4");
                             rs6 = new ADODB.Recordset();
-                            ExecuteQuery BRN = GlobalConstant.C_EQ;
                             // Each item line at this rate gets its share: amount / rate total ×
                             // line v11. Example: CGST 45 over a total of 500, line 200, gives 18.
                             // Surcharge is Surcharge% of ActualAmt, and additional cess is rate ×
                             // main quantity. A zero rate total gives a non-finite share.
                             Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject("Select *,(select v10 from master1 where code = tran2.v80 ) as partyState from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 1 and v12 = ", rs.Fields["v12"].Value), " order by srno "));
                             j = 1;
-                            rs6 = BRN.RunSqlQueryReturn(ref Value3, ref j);
+                            rs6 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                             while (!rs6.EOF)
                             {
                                 // The sign here follows the VchType of the rate group, which the
@@ -628,40 +602,36 @@ namespace GALRAZO
                                 {
                                     if (STypes.TaxType == 1 & STypes.Region == 0)
                                     {
-                                        QRN = GlobalConstant.C_EQ;
                                         Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set  CGSTAmt = ", Operators.MultiplyObject(Operators.MultiplyObject(Operators.DivideObject(CGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value), -1)), " , SGSTAmt = "), Operators.MultiplyObject(Operators.MultiplyObject(Operators.DivideObject(SGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value), -1)), " , TaxAmt = "), Operators.MultiplyObject(Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value), -1)), " , SurchargeAmt = Surcharge/100 * ActualAmt * -1, ACessAmt = ACessRate * ItmMainQty * -1  where vchcode = "), Vchcode), " and SrNo = "), rs6.Fields["SrNo"].Value));
                                         j = 1;
                                         i = 0;
                                         BS = "";
-                                        QRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                        GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                     }
                                     else if (STypes.TaxType == 1 & STypes.Region == 1)
                                     {
-                                        QRN = GlobalConstant.C_EQ;
                                         Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set  IGSTAmt = ", Operators.MultiplyObject(Operators.MultiplyObject(Operators.DivideObject(IGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value), -1)), " , TaxAmt = "), Operators.MultiplyObject(Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value), -1)), " , SurchargeAmt = Surcharge / 100 * ActualAmt * -1, ACessAmt = ACessRate * ItmMainQty * -1 where vchcode = "), Vchcode), "  and SrNo = "), rs6.Fields["SrNo"].Value));
                                         j = 1;
                                         i = 0;
                                         BS = "";
-                                        QRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                        GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                     }
                                 }
                                 else if (STypes.TaxType == 1 & STypes.Region == 0)
                                 {
-                                    QRN = GlobalConstant.C_EQ;
                                     Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set  CGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(CGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value)), " , SGSTAmt = "), Operators.MultiplyObject(Operators.DivideObject(SGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value)), " , SurchargeAmt = Surcharge/100 * ActualAmt , ACessAmt = ACessRate * ItmMainQty  where vchcode = "), Vchcode), " and SrNo = "), rs6.Fields["SrNo"].Value));
                                     j = 1;
                                     i = 0;
                                     BS = "";
-                                    QRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                 }
                                 else if (STypes.TaxType == 1 & STypes.Region == 1)
                                 {
-                                    QRN = GlobalConstant.C_EQ;
                                     Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set  IGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(IGSTAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs.Fields["totalamt"].Value), rs6.Fields["v11"].Value)), " , SurchargeAmt = Surcharge / 100 * ActualAmt , ACessAmt = ACessRate * ItmMainQty where vchcode = "), Vchcode), "  and SrNo = "), rs6.Fields["SrNo"].Value));
                                     j = 1;
                                     i = 0;
                                     BS = "";
-                                    QRN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                 }
                                 rs6.MoveNext();
                             }
@@ -675,12 +645,11 @@ namespace GALRAZO
                     // Mode 0 builds the figures while inserting each row. It then overwrites the
                     // rates and shares from the sales type settings (STypes.IGST, CGST, SGST, Cess
                     // and AdCess).
-                    ExecuteQuery FUN = GlobalConstant.C_EQ;
                     Value3 = "Delete  from GSTSummary where vchcode = " + Conversions.ToString(Vchcode);
                     j = 1;
                     i = 0;
                     BS = "";
-                    FUN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                     if (!Conversions.ToBoolean(Operators.AndObject(Operators.AndObject(Operators.AndObject(Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 9, false), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 3, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 2, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 10, false))))
                     {
                         while (!rs3.EOF)
@@ -870,10 +839,9 @@ namespace GALRAZO
                                 IGSTAmt = 0;
                                 SGSTAmt = 0;
                                 CGSTAmt = 0;
-                                ExecuteQuery FNN = GlobalConstant.C_EQ;
                                 Value3 = "Select * from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 2  order by srno ";
                                 j = 1;
-                                rs4 = FNN.RunSqlQueryReturn(ref Value3, ref j);
+                                rs4 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                                 while (!rs4.EOF)
                                 {
                                     if (Information.IsDBNull(rs4.Fields["mastercode1"].Value))
@@ -997,24 +965,21 @@ namespace GALRAZO
                                 tInputValuesDetail4 = null;
                             }
                             QryString = QryString + " )";
-                            ExecuteQuery LKN = GlobalConstant.C_EQ;
                             j = 1;
                             i = 0;
                             Value3 = "";
-                            LKN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
+                            GlobalConstant.C_EQ.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
                             // The update right after the insert replaces the rates with the sales
                             // type's settings. TaxRate of a local type is its CGST + SGST (the
                             // inter-state branch below takes IGST). Central and state become shares
                             // of the voucher totals in rs5.
                             if (STypes.TaxType == 0 & STypes.Region == 0)
                             {
-                                ExecuteQuery PLN = GlobalConstant.C_EQ;
                                 Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set TaxRate = " + Conversions.ToString(STypes.CGST + STypes.SGST) + " , CGSTPer = " + Conversions.ToString(STypes.CGST) + " , SGSTPer = " + Conversions.ToString(STypes.SGST) + " , CGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(CGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , SGSTAmt = "), Operators.MultiplyObject(Operators.DivideObject(SGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), "   where vchcode = "), Vchcode), " and SrNo = "), rs3.Fields["SrNo"].Value));
                                 j = 1;
                                 i = 0;
                                 BS = "";
-                                PLN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
-                                ExecuteQuery DLN = GlobalConstant.C_EQ;
+                                GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                 // SurchargeAmt is worked out in SQL from the TaxAmt just stored,
                                 // so it must run after the update above. Example: Cess 1 and
                                 // TaxAmt 250 gives 2.5. Additional cess is spread by quantity:
@@ -1023,22 +988,20 @@ namespace GALRAZO
                                 j = 1;
                                 i = 0;
                                 BS = "";
-                                DLN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                             }
                             else if (STypes.TaxType == 0 & STypes.Region == 1)
                             {
-                                ExecuteQuery ULN = GlobalConstant.C_EQ;
                                 Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set TaxRate = " + Conversions.ToString(STypes.IGST) + " , IGSTPer = " + Conversions.ToString(STypes.IGST) + " , IGSTAmt = ", Operators.MultiplyObject(Operators.DivideObject(IGSTAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), " , TaxAmt = "), Operators.MultiplyObject(Operators.DivideObject(TaxAmt, rs5.Fields["totalamt"].Value), rs3.Fields["v11"].Value)), "  where vchcode = "), Vchcode), "  and SrNo = "), rs3.Fields["SrNo"].Value));
                                 j = 1;
                                 i = 0;
                                 BS = "";
-                                ULN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
-                                ExecuteQuery WNN = GlobalConstant.C_EQ;
+                                GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                                 Value3 = Conversions.ToString(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject(Operators.ConcatenateObject("UPDATE GSTSummary set Surcharge = " + Conversions.ToString(STypes.Cess) + " , SurchargeAmt = TaxAmt * " + Conversions.ToString(STypes.Cess / 100d) + " , ACessRate = " + Conversions.ToString(STypes.AdCess) + " , ACessAmt = ", Operators.DivideObject(ACessAmt, rs5.Fields["TotalMQty"].Value)), " * ItmMainQty where vchcode = "), Vchcode), "  and SrNo = "), rs3.Fields["SrNo"].Value));
                                 j = 1;
                                 i = 0;
                                 BS = "";
-                                WNN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                                GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                             }
                             rs3.MoveNext();
                         }
@@ -1049,12 +1012,11 @@ namespace GALRAZO
                     // Mode 2 writes ActualAmt inside each tax branch instead of with the
                     // quantities. Every branch therefore has to add it, or the column is left out
                     // of the insert.
-                    ExecuteQuery NLN = GlobalConstant.C_EQ;
                     Value3 = "Delete  from GSTSummary where vchcode = " + Conversions.ToString(Vchcode);
                     j = 1;
                     i = 0;
                     BS = "";
-                    NLN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                     if (!Conversions.ToBoolean(Operators.AndObject(Operators.AndObject(Operators.AndObject(Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 9, false), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 3, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 2, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 10, false))))
                     {
                         while (!rs3.EOF)
@@ -1354,10 +1316,9 @@ namespace GALRAZO
                                 IGSTAmt = 0;
                                 SGSTAmt = 0;
                                 CGSTAmt = 0;
-                                ExecuteQuery HN = GlobalConstant.C_EQ;
                                 Value3 = "Select * from Tran2 where vchcode = " + Conversions.ToString(Vchcode) + " and trantype = 2  order by srno ";
                                 j = 1;
-                                rs4 = HN.RunSqlQueryReturn(ref Value3, ref j);
+                                rs4 = GlobalConstant.C_EQ.RunSqlQueryReturn(ref Value3, ref j);
                                 while (!rs4.EOF)
                                 {
                                     if (Information.IsDBNull(rs4.Fields["mastercode1"].Value))
@@ -1483,23 +1444,21 @@ namespace GALRAZO
                                 tInputValuesDetail6 = null;
                             }
                             QryString = QryString + " )";
-                            ExecuteQuery MLN = GlobalConstant.C_EQ;
                             j = 1;
                             i = 0;
                             Value3 = "";
-                            MLN.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
+                            GlobalConstant.C_EQ.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Value3);
                             rs3.MoveNext();
                         }
                     }
                 }
                 else if (Conversions.ToBoolean(Operators.AndObject(Operators.AndObject(Operators.AndObject(Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 9, false), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 3, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 2, false)), Operators.CompareObjectNotEqual(rs3.Fields["VchType"].Value, 10, false))))
                 {
-                    ExecuteQuery XLN = GlobalConstant.C_EQ;
                     Value3 = "Delete  from GSTSummary where vchcode = " + Conversions.ToString(Vchcode);
                     j = 1;
                     i = 0;
                     BS = "";
-                    XLN.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
+                    GlobalConstant.C_EQ.RunSqlQueryExecute(ref Value3, ref j, ref i, ref BS);
                 }
             }
         }

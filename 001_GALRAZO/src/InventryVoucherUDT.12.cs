@@ -16,8 +16,7 @@ namespace GALRAZO
 		//                       names; an unknown code gives an empty header
 		public TranSaleVchHeaderDetails LoadInvVoucher(long VchCode)
 		{
-			object Head = MasterRowIO.FillFirst(new TranSaleVchHeaderDetails(), GlobalConstant.KP_Query("Select * From Tran1 where vchcode = ?", 1, VchCode), Tran1HeaderMap);
-			TranSaleVchHeaderDetails H = (TranSaleVchHeaderDetails)Head;
+			TranSaleVchHeaderDetails H = (TranSaleVchHeaderDetails)MasterRowIO.FillFirst(new TranSaleVchHeaderDetails(), GlobalConstant.KP_Query("Select * From Tran1 where vchcode = ?", 1, VchCode), Tran1HeaderMap);
 			H.SeriesName = GlobalConstant.C_MS.MasterCode2Name(H.SeriesCode);
 			H.PartyName = GlobalConstant.C_MS.MasterCode2Name(H.Party);
 			H.MatCentName = GlobalConstant.C_MS.MasterCode2Name(H.MatCent);

@@ -79,8 +79,7 @@ namespace GALRAZO
 		//                       MasterTDSConfig row of that category
 		public udtTDSTCSConfig GetTDSTCSDetails(object TDSMaster, object PayeeCategory)
 		{
-			udtTDSTCSConfig Rates = new udtTDSTCSConfig();
-			return (udtTDSTCSConfig)MasterRowIO.FillFirst(Rates, GlobalConstant.KP_Query("Select * From MasterTDSConfig where MasterCode = ? and PayeeCategory = ? order by Dated desc", 1, Lng(TDSMaster), Lng(PayeeCategory)), "TDSWithPANPer=TDSWithPan,TDSWithoutPANPer=TDSWithoutPan");
+			return (udtTDSTCSConfig)MasterRowIO.FillFirst(new udtTDSTCSConfig(), GlobalConstant.KP_Query("Select * From MasterTDSConfig where MasterCode = ? and PayeeCategory = ? order by Dated desc", 1, Lng(TDSMaster), Lng(PayeeCategory)), "TDSWithPANPer=TDSWithPan,TDSWithoutPANPer=TDSWithoutPan");
 		}
 
 		private long GrpCode(string GrpName, int MastType)

@@ -47,11 +47,11 @@ namespace GALRAZO
         // inclusive gives v61 = 100, otherwise v61 = 18, and v45 = 100 either way.
         private void RegenrateItemTaxAmt(long Vchcode, InventryVoucherUDT.udtMasterSaleType STypes)
         {
-            int j = 1, i = 0;
+            int QType = 1, Refresh = 0;
             string Err = "";
             string V61 = STypes.TaxType == 2 && STypes.TaxInclu ? "v11-(v49+v50+v51+v58+v60)" : "v49+v50+v51+v58+v60";
             string QryString = "update tran2 set v61 = " + V61 + ",v45 = v11-(v49+v50+v51+v58+v60),v3 = v11-(v49+v50+v51+v58+v60) where   trantype = 1 and vchcode = " + Conversions.ToString(Vchcode) + " ";
-            GlobalConstant.C_EQ.RunSqlQueryExecute(ref QryString, ref j, ref i, ref Err);
+            GlobalConstant.C_EQ.RunSqlQueryExecute(ref QryString, ref QType, ref Refresh, ref Err);
         }
     }
 }

@@ -102,17 +102,17 @@ namespace GALRAZO
 		// **Purpose            :Runs a select on the company database and returns its rows
 		private ADODB.Recordset Rs(string SqlStr)
 		{
-			int j = 1;
-			return GlobalConstant.C_EQ.RunSqlQueryReturn(ref SqlStr, ref j);
+			int QType = 1;
+			return GlobalConstant.C_EQ.RunSqlQueryReturn(ref SqlStr, ref QType);
 		}
 
 		// **Purpose            :Runs an action query on the company database
 		private void Exec(string SqlStr)
 		{
-			int j = 1;
-			int i = 0;
-			string x = "";
-			GlobalConstant.C_EQ.RunSqlQueryExecute(ref SqlStr, ref j, ref i, ref x);
+			int QType = 1;
+			int Refresh = 0;
+			string Err = "";
+			GlobalConstant.C_EQ.RunSqlQueryExecute(ref SqlStr, ref QType, ref Refresh, ref Err);
 		}
 
 		// **Purpose            :First column of the first row, or Nothing when there is no row

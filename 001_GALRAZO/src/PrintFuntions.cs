@@ -23,7 +23,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 // A NULL amount gives an empty line rather than an exception from Convert.
@@ -48,7 +47,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (GlobalConntion.KP_DBFY_Rs.Fields[0].Value != DBNull.Value)
@@ -80,7 +78,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -103,7 +100,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -129,7 +125,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -163,7 +158,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 // The value is converted to Double here, not Decimal as in the words methods. Very
@@ -183,7 +177,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -201,7 +194,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -219,7 +211,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -237,7 +228,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MFetchedVAL = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -386,7 +376,6 @@ namespace GALRAZO
             String query = "select t51 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO  + " and vchcode=" + TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -403,7 +392,6 @@ namespace GALRAZO
             String  query = "select t52 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO + " and vchcode=" + TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -420,7 +408,6 @@ namespace GALRAZO
                 String query = "select t53 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO  + " and vchcode="+ TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -436,7 +423,6 @@ namespace GALRAZO
                 String query = "select t54 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO  + " and vchcode="+ TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -452,7 +438,6 @@ namespace GALRAZO
                 String query = "select t55 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO  + " and vchcode="+ TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -468,7 +453,6 @@ namespace GALRAZO
                 String query = "select t56 from master1 where code in (select mastercode1 from tran2 where trantype=1 and srno="+ TMPSRNO  + " and vchcode="+ TMPVCHCODE  + ") ";
             if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
-                var MFetchedVAL = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))

@@ -248,7 +248,6 @@ namespace GALRAZO
                     if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                     GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
                 }
-                var MRetStr = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -271,7 +270,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MRetStr = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -290,7 +288,6 @@ namespace GALRAZO
                 if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                 GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
             }
-            var MRetStr = "";
             if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
             {
                 if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -309,7 +306,6 @@ namespace GALRAZO
                     if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                     GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
                 }
-                var MRetStr = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -328,7 +324,6 @@ namespace GALRAZO
                     if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                     GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
                 }
-                var MRetStr = "";
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {
                     if (!(GlobalConntion.KP_DBFY_Rs.Fields[0].Value == DBNull.Value))
@@ -349,7 +344,6 @@ namespace GALRAZO
                     if (GlobalConntion.KP_DBFY_Rs.State == 1) GlobalConntion.KP_DBFY_Rs.Close();
                     GlobalConntion.KP_DBFY_Rs.Open(query, GlobalConntion.KP_DBFY_Conn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic);
                 }
-                var MRetStr = "";
 
                 if (GlobalConntion.KP_DBFY_Rs.RecordCount > 0)
                 {

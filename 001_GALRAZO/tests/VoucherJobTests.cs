@@ -6,7 +6,7 @@ using Xunit;
 
 namespace GALRAZO.Tests
 {
-	public class VoucherIssueTests
+	public class VoucherJobTests
 	{
 		[Fact]
 		public void NewCompany_SalesSeriesPrintsTheStandardFormat()

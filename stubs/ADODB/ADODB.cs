@@ -234,7 +234,7 @@ namespace ADODB
             var row = Current();
             value = value is Field f ? f.Value : value ?? DBNull.Value;
             if (value != DBNull.Value && Types[col] != null)
-                try { value = Types[col] == typeof(bool) ? (object)Convert.ToBoolean(value) : Convert.ChangeType(value, Types[col], CultureInfo.CurrentCulture); }
+                try { value = Types[col] == typeof(bool) ? Convert.ToBoolean(value) : Convert.ChangeType(value, Types[col], CultureInfo.CurrentCulture); }
                 catch (Exception e) when (e is FormatException || e is InvalidCastException || e is OverflowException)
                 { throw JetSql.Error("Multiple-step operation generated errors. Check each status value.", 3640); }
             row[col] = value;

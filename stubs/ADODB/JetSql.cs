@@ -205,8 +205,8 @@ namespace ADODB
             foreach (char ch in code) { if (ch == ')') depth--; flat.Append(depth == 0 ? ch : ' '); if (ch == '(') depth++; }
             string f = flat.ToString();
             if (!Regex.IsMatch(f, @"^\s*select\s", I) || Regex.IsMatch(f, @"\bdistinct\b|\bgroup\s+by\b|\bunion\b|\bhaving\b|\binto\b", I)) return null;
-            var m2 = Regex.Match(f, @"\bfrom\s+(\[[^\]]+\]|\w+)\s*(\s(as\s+)?(?!where\b|order\b|limit\b)\w+\s*)?(\bwhere\b|\border\s+by\b|\blimit\b|$)", I);
-            return m2.Success ? m2.Groups[1].Value.Trim('[', ']') : null;
+            var tableMatch = Regex.Match(f, @"\bfrom\s+(\[[^\]]+\]|\w+)\s*(\s(as\s+)?(?!where\b|order\b|limit\b)\w+\s*)?(\bwhere\b|\border\s+by\b|\blimit\b|$)", I);
+            return tableMatch.Success ? tableMatch.Groups[1].Value.Trim('[', ']') : null;
         }
 
         // A command for Jet SQL on this connection; with withRowId the rowid is selected first.

@@ -14,7 +14,7 @@ namespace MDConvertDB
 {
     public class C_Connection
     {
-        const string Pwd = "password.sha256", Sql = "SQL Server is not available on this machine.";
+        const string PasswordHashEntry = "password.sha256", NoSqlServer = "SQL Server is not available on this machine.";
         string staging;
         readonly List<string> added = new List<string>();
         string hash;
@@ -58,7 +58,7 @@ namespace MDConvertDB
             catch (Exception ex) { return ex.Message; }
         }
 
-        public string CreateSQLBackup(string server, string user, string password, string database, string backupPassword) => Sql;
+        public string CreateSQLBackup(string server, string user, string password, string database, string backupPassword) => NoSqlServer;
 
         public int CloseBackup(string targetPath, ref string msg)
         {
@@ -71,7 +71,7 @@ namespace MDConvertDB
                 using (var zip = ZipFile.Open(target, ZipArchiveMode.Create))
                 {
                     for (int i = 0; i < added.Count; i++) zip.CreateEntryFromFile(Path.Combine(staging, i.ToString()), added[i]);
-                    using (var w = new StreamWriter(zip.CreateEntry(Pwd).Open())) w.Write(hash);
+                    using (var w = new StreamWriter(zip.CreateEntry(PasswordHashEntry).Open())) w.Write(hash);
                 }
                 Directory.Delete(staging, true);
                 added.Clear();
@@ -89,10 +89,10 @@ namespace MDConvertDB
                 if (!File.Exists(src)) { msg = "Backup not found: " + bkpPath; return 0; }
                 using (var zip = ZipFile.OpenRead(src))
                 {
-                    var pwd = zip.GetEntry(Pwd);
+                    var pwd = zip.GetEntry(PasswordHashEntry);
                     using (var r = new StreamReader(pwd == null ? Stream.Null : pwd.Open()))
                         if (r.ReadToEnd() != Hash(password)) { msg = "Wrong password or not a backup file."; return 0; }
-                    var files = zip.Entries.Where(e => e.FullName != Pwd && e.FullName.EndsWith("." + ext, StringComparison.OrdinalIgnoreCase)).ToList();
+                    var files = zip.Entries.Where(e => e.FullName != PasswordHashEntry && e.FullName.EndsWith("." + ext, StringComparison.OrdinalIgnoreCase)).ToList();
                     if (files.Count == 0) { msg = "The backup holds no ." + ext + " files."; return 0; }
                     foreach (var e in files)
                     {
@@ -109,7 +109,7 @@ namespace MDConvertDB
 
         public int RestoreSQLBackup(string backupPassword, string server, string user, string password, string database1, string database2, ref string msg)
         {
-            msg = Sql;
+            msg = NoSqlServer;
             return 0;
         }
     }

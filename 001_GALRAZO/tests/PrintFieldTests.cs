@@ -107,7 +107,7 @@ namespace GALRAZO.Tests
 			{
 				MethodInfo M = typeof(PrintFuntions).GetMethod(Name, BindingFlags.Public | BindingFlags.Instance);
 				if (M == null) { Failed.Add(Name + ": no method"); continue; }
-				try { M.Invoke(P, M.GetParameters().Select((a, i) => i == 0 ? VchCode : i == 1 ? (object)1L : a.DefaultValue).ToArray()); }
+				try { M.Invoke(P, M.GetParameters().Select((a, i) => i == 0 ? VchCode : i == 1 ? 1L : a.DefaultValue).ToArray()); }
 				catch (TargetInvocationException e) { Failed.Add(Name + ": " + e.InnerException.Message); }
 			}
 			Assert.True(Failed.Count == 0, string.Join("; ", Failed));

@@ -144,8 +144,8 @@ Partial Public Class frmBulkEWayEInv
             ' The automatic branches set type 4 and the JSON branches set type 3 on the same
             ' filter form.
             frmVchEwayBillFilter.EwayBillType = 4
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
@@ -153,24 +153,24 @@ Partial Public Class frmBulkEWayEInv
                     ' The list of checked rows starts with -1 and adds each voucher code after an
                     ' Æ separator. For example, checked codes 15 and 22 give "-1Æ15Æ22"; with
                     ' nothing checked it stays "-1".
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEwayBillFilter.TempVchcode = Tvbt
+            frmVchEwayBillFilter.TempVchcode = CheckedVchCodes
             frmVchEwayBillFilter.ShowDialog()
             frmVchEwayBillFilter.Dispose()
         ElseIf sender.text = "F2-E-Way Bill JSON" Then
             frmVchEwayBillFilter.EwayBillType = 3
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
                     Dim vchcode() As String = Split(MastList.Items(I).Tag, ";")
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEwayBillFilter.TempVchcode = Tvbt
+            frmVchEwayBillFilter.TempVchcode = CheckedVchCodes
             frmVchEwayBillFilter.ShowDialog()
             frmVchEwayBillFilter.Dispose()
         ElseIf sender.text = "F2-E-Way Bill Excel" Then
@@ -182,30 +182,30 @@ Partial Public Class frmBulkEWayEInv
             GoTo LoadEwayBill
         ElseIf sender.text = "F2-Auto E-Invoice" Then
             frmVchEInvoiceBillFilter.EwayBillType = 4
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
                     Dim vchcode() As String = Split(MastList.Items(I).Tag, ";")
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEInvoiceBillFilter.TempVchcode = Tvbt
+            frmVchEInvoiceBillFilter.TempVchcode = CheckedVchCodes
             frmVchEInvoiceBillFilter.ShowDialog()
             frmVchEInvoiceBillFilter.Dispose()
         ElseIf sender.text = "F2-E-Invoice JSON" Then
             frmVchEInvoiceBillFilter.EwayBillType = 3
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
                     Dim vchcode() As String = Split(MastList.Items(I).Tag, ";")
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEInvoiceBillFilter.TempVchcode = Tvbt
+            frmVchEInvoiceBillFilter.TempVchcode = CheckedVchCodes
             frmVchEInvoiceBillFilter.ShowDialog()
             frmVchEInvoiceBillFilter.Dispose()
         ElseIf sender.text = "F2-E-Invoice Excel" Then
@@ -217,30 +217,30 @@ Partial Public Class frmBulkEWayEInv
             GoTo LoadEwayBill
         ElseIf sender.text = "F2-Auto Both" Then
             frmVchEInvoiceBillFilter.EwayBillType = 4
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
                     Dim vchcode() As String = Split(MastList.Items(I).Tag, ";")
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEInvoiceBillFilter.TempVchcode = Tvbt
+            frmVchEInvoiceBillFilter.TempVchcode = CheckedVchCodes
             frmVchEInvoiceBillFilter.ShowDialog()
             frmVchEInvoiceBillFilter.Dispose()
         ElseIf sender.text = "F2-Both JSON" Then
             frmVchEInvoiceBillFilter.EwayBillType = 3
-            Dim Tvbt As String
-            Tvbt = "-1"
+            Dim CheckedVchCodes As String
+            CheckedVchCodes = "-1"
             Dim I As Integer
             For I = 0 To MastList.Items.Count - 1
                 If MastList.Items(I).Checked Then
                     Dim vchcode() As String = Split(MastList.Items(I).Tag, ";")
-                    Tvbt += "Æ" + vchcode(0)
+                    CheckedVchCodes += "Æ" + vchcode(0)
                 End If
             Next
-            frmVchEInvoiceBillFilter.TempVchcode = Tvbt
+            frmVchEInvoiceBillFilter.TempVchcode = CheckedVchCodes
             frmVchEInvoiceBillFilter.ShowDialog()
             frmVchEInvoiceBillFilter.Dispose()
         ElseIf sender.text = "F2-Both Excel" Then

@@ -244,18 +244,18 @@ Public Class FrmDelevryNoteRef
             lblSubQty.Visible = False
         End If
 
-        ' Zmn sums the widths of the visible columns only, and the form is sized from that sum.
+        ' VisibleWidth sums the widths of the visible columns only, and the form is sized from that sum.
         ' For example, RefNo, Main, Alt, Sub and Date at 100 each give 500. The grid is then 580
         ' wide and the form 650.
-        Dim Zmn As Long
-        Zmn = 0
+        Dim VisibleWidth As Long
+        VisibleWidth = 0
         For i = 0 To KpGridW1.Grid.ColumnCount - 1
             If KpGridW1.Grid.Columns(i).Visible = True Then
-                Zmn = Zmn + KpGridW1.Grid.Columns(i).Width
+                VisibleWidth = VisibleWidth + KpGridW1.Grid.Columns(i).Width
             End If
         Next
 
-        KpGridW1.Width = Zmn + 80
+        KpGridW1.Width = VisibleWidth + 80
         lblTitle.Width = KpGridW1.Width
         lblItem.Width = KpGridW1.Width
         lblOpnStk.Width = KpGridW1.Width

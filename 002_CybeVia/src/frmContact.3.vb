@@ -90,13 +90,13 @@ Partial Public Class frmContact
             If YesNoClick = 0 Then
                 ' The duplicate is a separate instance of this form, flagged with
                 ' Master_Duplicate. The source code is also placed in CopiedMaster.
-                Dim abc As New frmContact
+                Dim DuplicateForm As New frmContact
                 CopiedMaster = ModMasterCode
-                abc.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
-                abc.ModMasterCode = ModMasterCode
-                abc.Master_Duplicate = True
-                abc.ShowDialog(Me)
-                abc.Dispose()
+                DuplicateForm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
+                DuplicateForm.ModMasterCode = ModMasterCode
+                DuplicateForm.Master_Duplicate = True
+                DuplicateForm.ShowDialog(Me)
+                DuplicateForm.Dispose()
             ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                 With frmMsgOk
                     .MsgImg.Image = My.Resources.smile
@@ -219,13 +219,13 @@ Partial Public Class frmContact
                     .Dispose()
                 End With
                 If YesNoClick = 0 Then
-                    Dim abc As New frmContact
+                    Dim DuplicateForm As New frmContact
                     CopiedMaster = ModMasterCode
-                    abc.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
-                    abc.ModMasterCode = ModMasterCode
-                    abc.Master_Duplicate = True
-                    abc.ShowDialog(Me)
-                    abc.Dispose()
+                    DuplicateForm.KpBackScreen1.lblTitle.Text = "Duplicate  Master"
+                    DuplicateForm.ModMasterCode = ModMasterCode
+                    DuplicateForm.Master_Duplicate = True
+                    DuplicateForm.ShowDialog(Me)
+                    DuplicateForm.Dispose()
                 ElseIf YesNoClick = 1 And ModMasterCode > 0 Then
                     With frmMsgOk
                         .MsgImg.Image = My.Resources.smile

@@ -232,17 +232,17 @@ Public Class frmF3Transport
         ' A name counts as a duplicate only if it maps to a code other than this record's own.
         ' Saving an edit with an unchanged name therefore passes.
         If C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text, CreateF3MasterCode, 0) Then
-            Dim abc As String = Nothing
+            Dim MsgText As String = Nothing
             If C_MS.IsMasterDeactivate(C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), CreateF3MasterCode, 0)) = True Then
-                abc = "Master Name Already Exists as Deactivated Master."
+                MsgText = "Master Name Already Exists as Deactivated Master."
             Else
-                abc = "Master Name Already Exists."
+                MsgText = "Master Name Already Exists."
             End If
 
             YesNoClick = Nothing
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo
             frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = abc
+            frmMsgOk.lblMsg.Text = MsgText
             frmMsgOk.ShowDialog(Me)
             frmMsgOk.Dispose()
             txtName.Focus()

@@ -26,13 +26,13 @@ Public Class frmAddFldConfig
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         On Error GoTo Line_Err
-        Dim strXX As String
-        Dim StrYY As String
-        Dim strZZ As String
+        Dim strRow1Value As String
+        Dim strRow0Value As String
+        Dim strRow2Value As String
         Dim strTrValue As String : Dim x As Integer
-        strZZ = ""
-        strYY = ""
-        strXX = ""
+        strRow2Value = ""
+        strRow0Value = ""
+        strRow1Value = ""
         strTrValue = ""
 
         ' strTrValue stays empty when the formula is off. The duplicate test below never matches
@@ -42,11 +42,11 @@ Public Class frmAddFldConfig
         For x = 0 To KpGridV1.Grid.RowCount - 1
 
             ' A row's transfer value may not match the formula's result target or the value of an
-            ' earlier row. strYY, strXX and strZZ hold rows 0, 1 and 2 and are filled only after
+            ' earlier row. strRow0Value, strRow1Value and strRow2Value hold rows 0, 1 and 2 and are filled only after
             ' these checks, so a row is never compared with itself. Only those three rows are
             ' remembered, in line with the three-line maximum shown on the form. The Len test
             ' stops blank cells from matching the empty starting strings.
-            If (((strTrValue <> "No Where") And strTrValue = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strYY = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strXX = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strZZ = KpGridV1.Grid.Rows(x).Cells(2).Value)) And (Len(KpGridV1.Grid.Rows(x).Cells(2).Value) > 0) Then
+            If (((strTrValue <> "No Where") And strTrValue = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strRow0Value = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strRow1Value = KpGridV1.Grid.Rows(x).Cells(2).Value) Or (strRow2Value = KpGridV1.Grid.Rows(x).Cells(2).Value)) And (Len(KpGridV1.Grid.Rows(x).Cells(2).Value) > 0) Then
 
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
@@ -76,9 +76,9 @@ Public Class frmAddFldConfig
 2:
             ' "No Where" is never stored, so any number of rows may send their value nowhere
             ' without being called duplicates.
-            If x = 0 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strYY = KpGridV1.Grid.Rows(x).Cells(2).Value
-            If x = 1 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strXX = KpGridV1.Grid.Rows(x).Cells(2).Value
-            If x = 2 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strZZ = KpGridV1.Grid.Rows(x).Cells(2).Value
+            If x = 0 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strRow0Value = KpGridV1.Grid.Rows(x).Cells(2).Value
+            If x = 1 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strRow1Value = KpGridV1.Grid.Rows(x).Cells(2).Value
+            If x = 2 And (KpGridV1.Grid.Rows(x).Cells(2).Value <> "No Where") Then strRow2Value = KpGridV1.Grid.Rows(x).Cells(2).Value
         Next
 
         ' A disabled or hidden formula is blanked and forced to "N", so an old formula is never
@@ -142,9 +142,9 @@ Public Class frmAddFldConfig
         tmpString1 = Replace(Trim(tmpString1), "/", "@")
         tmpString1 = Replace(Trim(tmpString1), "/", "@")
 
-        Dim intt1 As Integer
+        Dim intOperatorPairs As Integer
         Dim i As Integer
-        intt1 = 0
+        intOperatorPairs = 0
 
 
         If tmpString1 <> vbNullString Then
@@ -152,12 +152,12 @@ Public Class frmAddFldConfig
             ' one-character formula never enters the loop.
             For i = 0 To tmpString1.Length - 2
                 If tmpString1.ToUpper.Substring(i, 2) = "@@" Then
-                    intt1 = intt1 + 1
+                    intOperatorPairs = intOperatorPairs + 1
                 End If
             Next
         End If
 
-        If intt1 > 0 Then
+        If intOperatorPairs > 0 Then
 
             YesNoClick = 0
             frmMsgOk.MsgImg.Image = My.Resources.AutoNo

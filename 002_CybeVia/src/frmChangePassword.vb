@@ -2,13 +2,13 @@ Public Class frmChangePassword
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim C1 As String
-        Dim Str123 As String
-        Str123 = "Æ"
+        Dim StrRights As String
+        StrRights = "Æ"
         For CtrlChk = 1 To 2311
             If CtrlChk = 2301 Or CtrlChk = 2302 Or CtrlChk = 2305 Or CtrlChk = 2306 Then
-                Str123 = Str123 & "M" & CtrlChk & "FÆ"
+                StrRights = StrRights & "M" & CtrlChk & "FÆ"
             Else
-                Str123 = Str123 & "M" & CtrlChk & "TÆ"
+                StrRights = StrRights & "M" & CtrlChk & "TÆ"
             End If
         Next
 
@@ -65,7 +65,7 @@ Public Class frmChangePassword
             MaintainAuditTrail = "M2312T"
             If txtDataCheckList.TextBox1.Text = "Y" Then MaintainAuditTrail = "M2312T" Else MaintainAuditTrail = "M2312F"
 
-            C1 = "'" & Str123 & MaintainAuditTrail & "Æ" & "M2313FÆM2314FÆM2315TÆM2316FÆM2317FÆM2318TÆM2319TÆM2320TÆM2321TÆM2322TÆM2323TÆM2324TÆ" & _
+            C1 = "'" & StrRights & MaintainAuditTrail & "Æ" & "M2313FÆM2314FÆM2315TÆM2316FÆM2317FÆM2318TÆM2319TÆM2320TÆM2321TÆM2322TÆM2323TÆM2324TÆ" & _
             "M2325TÆM2326TÆM2327TÆM2328TÆM2329TÆM2330TÆM2331TÆM2332TÆM2333TÆM2334TÆM2335TÆM2336TÆM2337TÆM2338TÆM2339TÆM2340TÆ" & _
             "M2341TÆM2342TÆM2343TÆM2344TÆM2345TÆM2346TÆM2347TÆM2348TÆM2349TÆM2350TÆM2351TÆM2352TÆM2353TÆM2354TÆM2355TÆM2356TÆM2357TÆM2358TÆM2359TÆM2360TÆ" & _
             "M2361TÆM2362TÆM2363TÆM2364TÆM2365TÆM2366TÆM2367TÆM2368TÆM2369TÆM2370TÆM2371TÆM2372TÆM2373TÆM2374TÆM2375TÆM2376TÆM2377TÆM2378TÆM2379TÆM2380TÆ" & _

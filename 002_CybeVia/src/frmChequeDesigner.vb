@@ -98,10 +98,10 @@ Partial Public Class frmChequeDesigner
         ' The Static flag alternates. One MouseMove moves the button, and the next stores its new
         ' position as the base. e.X and e.Y are relative to the button, which moves with the
         ' pointer.
-        Static pppp As Boolean
+        Static MoveOnThisEvent As Boolean
         If (m_Down = True) And (mOutlineDrawn = False) Then
-            pppp = Not (pppp)
-            If pppp = True Then
+            MoveOnThisEvent = Not (MoveOnThisEvent)
+            If MoveOnThisEvent = True Then
                 CType(sender, Button).Top = m_Top + (e.Y - m_Y)
                 CType(sender, Button).Left = m_Left + (e.X - m_X)
                 ' The button is clamped inside PictureBox4. It never goes above or left of zero or

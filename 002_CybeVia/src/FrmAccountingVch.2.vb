@@ -192,25 +192,25 @@ Partial Public Class FrmAccountingVch
                                     ' the bank/cash list, and more than one gives all accounts. A
                                     ' count of 0 leaves the list type as it was.
                                     If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "D" Then
-                                        Dim binD As Integer
-                                        binD = 0
+                                        Dim DebitRowCount As Integer
+                                        DebitRowCount = 0
                                         For tmpRowLoopD = 0 To KpGridW1.Grid.RowCount - 1
                                             If Len(KpGridW1.Grid.Rows(tmpRowLoopD).Cells(GrdTag_DC).Value) = 0 Then Exit For
-                                            If KpGridW1.Grid.Rows(tmpRowLoopD).Cells(0).Value = "D" Then binD = binD + 1
+                                            If KpGridW1.Grid.Rows(tmpRowLoopD).Cells(0).Value = "D" Then DebitRowCount = DebitRowCount + 1
                                         Next
                                         ListMaster.ListBox1.Items.Clear()
-                                        If binD = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
-                                        If binD > 1 Then ListMaster.ListLoadType = ListLoadType.Account
+                                        If DebitRowCount = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
+                                        If DebitRowCount > 1 Then ListMaster.ListLoadType = ListLoadType.Account
                                     ElseIf KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(0).Value = "C" Then
-                                        Dim binC As Integer
-                                        binC = 0
+                                        Dim CreditRowCount As Integer
+                                        CreditRowCount = 0
                                         For tmpRowLoopC = 0 To KpGridW1.Grid.RowCount - 1
                                             If Len(KpGridW1.Grid.Rows(tmpRowLoopC).Cells(GrdTag_DC).Value) = 0 Then Exit For
-                                            If KpGridW1.Grid.Rows(tmpRowLoopC).Cells(0).Value = "C" Then binC = binC + 1
+                                            If KpGridW1.Grid.Rows(tmpRowLoopC).Cells(0).Value = "C" Then CreditRowCount = CreditRowCount + 1
                                         Next
                                         ListMaster.ListBox1.Items.Clear()
-                                        If binC = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
-                                        If binC > 1 Then ListMaster.ListLoadType = ListLoadType.Account
+                                        If CreditRowCount = 1 Then ListMaster.ListLoadType = ListLoadType.BankCashVchAcc
+                                        If CreditRowCount > 1 Then ListMaster.ListLoadType = ListLoadType.Account
                                     End If
                                 End If
 
@@ -597,8 +597,8 @@ Partial Public Class FrmAccountingVch
                                     If Vchtype = 19 Then
                                         If tmpGstNature = "Registered Expense(B2B)" And KpGridW1.Grid.CurrentRow.Index > 0 Then
 
-                                            Dim Decctax As Int16 = 1113
-                                            Dim sghctax As Integer = 1112
+                                            Dim CGST_DutyAcccode As Int16 = 1113
+                                            Dim SGST_DutyAcccode As Integer = 1112
 
                                             Dim CTax As Integer = 0
                                             Dim PrCode As Integer = 0
@@ -621,16 +621,16 @@ Partial Public Class FrmAccountingVch
                                                     ' code or neither code. Example: the previous row is
                                                     ' 1113 and this row is 1112, so no partner is added
                                                     ' because the pair is complete.
-                                                    If ((LastCode = LastParentCode) Or (LastCode <> Decctax And LastCode <> sghctax)) And (LastParentCode = Decctax Or LastParentCode = sghctax) Then
+                                                    If ((LastCode = LastParentCode) Or (LastCode <> CGST_DutyAcccode And LastCode <> SGST_DutyAcccode)) And (LastParentCode = CGST_DutyAcccode Or LastParentCode = SGST_DutyAcccode) Then
                                                         NextPrCode = GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Account).Value, 2, 0)
                                                         ' If the next row already holds either code, nothing
                                                         ' is added, so repeating the key does not create a
                                                         ' second partner line.
-                                                        If NextPrCode <> sghctax And NextPrCode <> Decctax Then
-                                                            If LastParentCode = Decctax Then
-                                                                CTax = sghctax
-                                                            ElseIf LastParentCode = sghctax Then
-                                                                CTax = Decctax
+                                                        If NextPrCode <> SGST_DutyAcccode And NextPrCode <> CGST_DutyAcccode Then
+                                                            If LastParentCode = CGST_DutyAcccode Then
+                                                                CTax = SGST_DutyAcccode
+                                                            ElseIf LastParentCode = SGST_DutyAcccode Then
+                                                                CTax = CGST_DutyAcccode
                                                             End If
                                                         End If
                                                     End If

@@ -258,12 +258,12 @@ Partial Public Class frmAccount
         If GRPCode = 111 Or GRPCode = 112 Or GRPCode = 116 Or GRPCode = 117 Or GRPCode = 128 Or GRPCode = 122 Or GRPCode = 123 Or GRPCode = 124 Or GRPCode = 125 Or GRPCode = 126 Or GRPCode = 127 Then
             GetSuGrp = GRPCode
         Else
-            Dim ixcd As Int64 = GRPCode
+            Dim CurGrpCode As Int64 = GRPCode
             ' Caps the climb at 21 levels, so a loop in the parent links ends with 0 rather than
             ' never returning.
             For i = 0 To 20
                 Dim RS As New ADODB.Recordset
-                Dim str As String = "select parentgrp  from master1 where  mastertype=1 and code = " & ixcd & " "
+                Dim str As String = "select parentgrp  from master1 where  mastertype=1 and code = " & CurGrpCode & " "
                 RS = GlobalConstant.C_EQ.RunSqlQueryReturn(str, 1)
                 If RS.RecordCount <> 0 Then
                     RS.MoveFirst()
@@ -276,7 +276,7 @@ Partial Public Class frmAccount
                             ' keeping the first top-level parent found.
                             Exit For
                         End If
-                        ixcd = RS.Fields("parentgrp").Value
+                        CurGrpCode = RS.Fields("parentgrp").Value
                         RS.MoveNext()
                     Loop
                 End If

@@ -189,20 +189,20 @@ Partial Public Class FrmCompactDB
         If KP_Model = Nothing Or KP_Model = "Acc_Model" Then
 
 
-            Dim tass As Object
+            Dim TagParts As Object
             ' This needs a selected row. Tag is split on ";": part 1 is the data set's folder, and
             ' part 2 must be at least 9 characters long.
-            tass = Split(Me.ListView1.SelectedItems(0).Tag, ";")
+            TagParts = Split(Me.ListView1.SelectedItems(0).Tag, ";")
 
-            csingleDBDir = CurrentDir & "\" & tass(1)
+            csingleDBDir = CurrentDir & "\" & TagParts(1)
             csingleDB = csingleDBDir & "\db.dds"
             cTempsingleDB = csingleDBDir & "\Tempdb.dds"
 
 
             ' Characters 7-8 of part 2 are the year, minus one. For example, "25" gives 24 and the
             ' path ...\db2024.dds.
-            cmultiDBDir = csingleDBDir & "\db20" & (CInt(tass(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
-            cTempmultiDB = csingleDBDir & "\Tempdb20" & (CInt(tass(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
+            cmultiDBDir = csingleDBDir & "\db20" & (CInt(TagParts(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
+            cTempmultiDB = csingleDBDir & "\Tempdb20" & (CInt(TagParts(2).Substring(7, 2)) - 1).ToString("00") & ".dds"
 
         End If
 

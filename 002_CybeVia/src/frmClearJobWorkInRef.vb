@@ -223,8 +223,8 @@ Public Class frmClearJobWorkInRef
                 If rsjd.Fields("EnableParaBom").Value <> 0 Then
                     EnablePara = 1
                 End If
-                Dim Creason As String
-                Creason = ""
+                Dim InsertSql As String
+                InsertSql = ""
                 Dim Galaxy As New List(Of NewGlobalConstant.Galaxy)
                 Galaxy.Add(New NewGlobalConstant.Galaxy("[RefCode]", rsjd.Fields("refcode").Value))
                 ' VchCode, VchType and VchNo are the same fixed values on every clearing row.
@@ -281,28 +281,28 @@ Public Class frmClearJobWorkInRef
                 ' The column list and the value list are built from the same list in the same
                 ' order, so position i pairs a name with its value. Add or remove entries only in
                 ' the Galaxy list, never in either loop.
-                Creason = " INSERT INTO VchJobDetails ("
+                InsertSql = " INSERT INTO VchJobDetails ("
                 For Inc = 0 To Galaxy.Count - 1
                     Dim ColItem As NewGlobalConstant.Galaxy = Galaxy(Inc)
                     If Inc > 0 Then
-                        Creason &= ","
+                        InsertSql &= ","
                     Else
                     End If
-                    Creason &= ColItem.ColumnName
+                    InsertSql &= ColItem.ColumnName
                     ColItem = Nothing
                 Next
-                Creason &= ") values ( "
+                InsertSql &= ") values ( "
                 For Inc = 0 To Galaxy.Count - 1
                     Dim ValItem As NewGlobalConstant.Galaxy = Galaxy(Inc)
                     If Inc > 0 Then
-                        Creason &= ","
+                        InsertSql &= ","
                     Else
                     End If
-                    Creason &= ValItem.ColumnValue
+                    InsertSql &= ValItem.ColumnValue
                     ValItem = Nothing
                 Next
-                Creason &= " )"
-                GlobalConstant.C_EQ.RunSqlQueryExecute(Creason, 1, 0, "")
+                InsertSql &= " )"
+                GlobalConstant.C_EQ.RunSqlQueryExecute(InsertSql, 1, 0, "")
                 rsjd.MoveNext()
             End While
         End If

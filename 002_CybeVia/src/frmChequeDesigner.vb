@@ -276,17 +276,17 @@ Partial Public Class frmChequeDesigner
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
             txtImg.TextControl = OpenFileDialog1.FileName
             P_BarLabels(SelectedButn).ImagePath = txtImg.TextControl
-            Dim PicLol As Button
+            Dim LabelButton As Button
             ' The button is found by the name given when it was created. The lookup returns
             ' Nothing if no such button is on the canvas.
-            PicLol = PictureBox4.Controls("StaticButton" & SelectedButn)
+            LabelButton = PictureBox4.Controls("StaticButton" & SelectedButn)
             Dim X As New Bitmap(txtImg.TextControl)
             Dim Y As Bitmap
             ' The picture is resampled to the button's size at that moment, so a later resize does
             ' not rescale it.
-            Y = New Bitmap(X, PicLol.Width, PicLol.Height)
+            Y = New Bitmap(X, LabelButton.Width, LabelButton.Height)
             X.Dispose()
-            PicLol.Image = Y
+            LabelButton.Image = Y
         Else
             Exit Sub
         End If

@@ -88,8 +88,8 @@ Partial Public Class FrmBarCodeDesigner
             ' position, because e.X and e.Y are relative to the button, which has moved. For
             ' example, grabbed at Y 10 with Top 100, a move to Y 15 gives Top 105, and the next
             ' event makes 105 the new base.
-            es = Not es
-            If es = True Then
+            MoveOnThisEvent = Not MoveOnThisEvent
+            If MoveOnThisEvent = True Then
                 CType(sender, Button).Top = m_Top + (e.Y - m_Y)
                 CType(sender, Button).Left = m_Left + (e.X - m_X)
                 ' Clamps the button inside PictureBox4 on every side.

@@ -136,7 +136,7 @@ Partial Public Class FrmBarCodeDesigner
     Dim m_Y As Single
     Dim m_Top As Single
     Dim m_Left As Single
-    Dim es As Boolean ' alternates on each mouse move of a dragged label; only every other move shifts it
+    Dim MoveOnThisEvent As Boolean ' alternates on each mouse move of a dragged label; only every other move shifts it
     Public P_SelectedFormat
     Public P_LblHeight
     Public P_LblWidth

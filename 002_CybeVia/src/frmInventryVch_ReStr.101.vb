@@ -27,10 +27,10 @@ Partial Public Class frmInventryVch_ReStr
         tmpR1 = KpGridW1.Grid.CurrentRow.Index
         tmpC1 = GrdTag_ItmName
         tmpEnterFromListMasters = True
-        ' RunSynchronously runs lb on this thread, so it finishes before the quantities are
+        ' RunSynchronously runs the item entry on this thread, so it finishes before the quantities are
         ' written.
-        Dim Elmelor As New Task(AddressOf lb)
-        Elmelor.RunSynchronously()
+        Dim itemTask As New Task(AddressOf FillItemRow_FromList)
+        itemTask.RunSynchronously()
         Application.DoEvents()
 
         KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value = KPCurrencyFormat(F4MainQty, 2)

@@ -20,12 +20,6 @@ Partial Public Class frmInventryVch_ReStr
         GridColEnter_Item_WithoutEdit_Async()
     End Sub
 
-    Private Sub lb()
-        FillItemRow_FromList()
-    End Sub
-    Private Sub kb()
-        FillItemRow_FromList()
-    End Sub
     Private Sub ListMaster_Select()
         FillItemRow_FromList()
     End Sub

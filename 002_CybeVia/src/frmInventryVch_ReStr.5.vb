@@ -71,7 +71,7 @@ Partial Public Class frmInventryVch_ReStr
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(tmpRow).Cells(GrdTag_ItmName)
 
                     tmpEnterFromListMasters = True
-                    Dim oTask As New System.Threading.Tasks.Task(AddressOf kb)
+                    Dim oTask As New System.Threading.Tasks.Task(AddressOf FillItemRow_FromList)
                     oTask.RunSynchronously()
                     Windows.Forms.Application.DoEvents()
 

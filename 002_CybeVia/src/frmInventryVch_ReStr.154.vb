@@ -27,9 +27,9 @@ Partial Public Class frmInventryVch_ReStr
         tmpC1 = GrdTag_ItmName
         tmpEnterFromListMasters = True
 
-        ' RunSynchronously runs ll on this thread and returns only when it finishes. tmpR1, tmpC1
+        ' RunSynchronously runs the item entry on this thread and returns only when it finishes. tmpR1, tmpC1
         ' and tmpEnterFromListMasters must be set before this call.
-        Dim t1 As New Task(AddressOf ll)
+        Dim t1 As New Task(AddressOf FillItemRow_ConsumedFromList)
         t1.RunSynchronously()
         Application.DoEvents()
 

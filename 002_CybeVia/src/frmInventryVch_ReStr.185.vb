@@ -84,7 +84,7 @@ Partial Public Class frmInventryVch_ReStr
         UpdateRowSetting_Consumed(tmpR1, GrdTag_ItmName)
     End Sub
 
-    Private Sub ll()
+    Private Sub FillItemRow_ConsumedFromList()
         FillItemRow_Consumed(ListMastersConsumed.TextBox1.Text)
     End Sub
     Private Sub loadBatch()
@@ -94,7 +94,7 @@ Partial Public Class frmInventryVch_ReStr
         FillItemRow_Consumed(ListMastersConsumed.TextBox1.Text)
     End Sub
     ' BOM lines: the caller holds the line's item name in tmpProcessItemName for this call.
-    Private Sub kx()
+    Private Sub FillItemRow_ConsumedBomItem()
         FillItemRow_Consumed(tmpProcessItemName)
     End Sub
 

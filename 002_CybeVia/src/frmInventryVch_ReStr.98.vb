@@ -47,10 +47,10 @@ Partial Public Class frmInventryVch_ReStr
             tmpProcessItemName = KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_ItmName).Value
             ListPriceOnConsumed.TextBox1.Text = KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_ItmName).Value
             KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(i + 1).Cells(GrdTag_ItmName)
-            ' RunSynchronously makes kx finish before the quantities below are written.
+            ' RunSynchronously makes the item entry finish before the quantities below are written.
             ' tmpProcessItemName holds the item name only for that call.
-            Dim canl As New System.Threading.Tasks.Task(AddressOf kx)
-            canl.RunSynchronously()
+            Dim itemTask As New System.Threading.Tasks.Task(AddressOf FillItemRow_ConsumedBomItem)
+            itemTask.RunSynchronously()
 
             tmpProcessItemName = ""
 

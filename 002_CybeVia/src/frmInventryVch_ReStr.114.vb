@@ -211,7 +211,7 @@ Partial Public Class frmInventryVch_ReStr
 
             ' RunSynchronously runs this on the calling thread, so it finishes before the charge
             ' is recalculated and GST is checked.
-            Dim t1 As New Task(Sub() HasamAftAmtNewAfterFirst())
+            Dim t1 As New Task(Sub() BSunRow_NameChosen())
             t1.RunSynchronously()
 
             Me.BSundry_EditCalculate(KpGridW2.Grid.CurrentRow.Index, 0, True)

@@ -146,7 +146,7 @@ Partial Public Class frmInventryVch_ReStr
 
     ' A sundry just chosen in the bill-sundry grid takes its master's type, fed-as unit and default value; the
     ' caller recalculates the sundries afterwards.
-    Private Sub HasamAftAmtNewAfterFirst()
+    Private Sub BSunRow_NameChosen()
         UpdateBSunRowSetting(KpGridW2.Grid.CurrentRow.Index, GrdTag_BSName, False, False)
     End Sub
 

@@ -66,7 +66,7 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ItmName).Value = C_MS.MasterCode2Name(Rs2.Fields("MasterCode1").Value)
 
 
-            ' The item name, current cell and tmpR1 are set before LoadItems runs, so they
+            ' The item name, current cell and tmpR1 are set before the item entry runs, so they
             ' already point at this row when it executes.
             ListMasters.TextBox1.Text = KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ItmName).Value
             KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(GridSrNo).Cells(GrdTag_ItmName)

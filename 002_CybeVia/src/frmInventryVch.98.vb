@@ -5,7 +5,7 @@ Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Runs after an item is taken from ListMasters. It fills the row through iv, sets both
+    ''' Runs after an item is taken from ListMasters. It fills the row through ListMasters_ItemToRow, sets both
     ''' quantities to F4MainQty (default 0), recalculates, then moves to the next input cell.
     ''' </summary>
     Private Sub F4Setting(Optional F4MainQty As Double = 0)
@@ -15,7 +15,7 @@ Partial Public Class frmInventryVch
 
         tmpR1 = KpGridW1.Grid.CurrentRow.Index
         tmpC1 = GrdTag_ItmName
-        ' Set before iv runs, so the flag is already true during that call.
+        ' Set before the item entry runs, so the flag is already true during that call.
         tmpEnterFromListMasters = True
         ' RunSynchronously runs the item entry before the quantity lines below, so its row changes are already
         ' in place.

@@ -48,11 +48,11 @@ Partial Public Class frmInventryVch_ReStr
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceSU).Value
         End If
 
-        ' There is one slot per structure row, five slots in all (0 to 4). xyz holds the kind and
-        ' xyz1 the base a percent is taken from. A structure with more than five rows would index
+        ' There is one slot per structure row, five slots in all (0 to 4). CalType holds the kind and
+        ' Basedon the base a percent is taken from. A structure with more than five rows would index
         ' past these arrays and throw.
-        Dim xyz(4) As String
-        Dim xyz1(4) As String
+        Dim CalType(4) As String
+        Dim Basedon(4) As String
         ' With no discount structure, the row is priced straight from its list prices and the
         ' database is not read. Len of an empty or Nothing cell is 0.
         If Len(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisStructure).Value) = 0 Or KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisStructure).Value = vbNullString Then
@@ -106,31 +106,31 @@ Partial Public Class frmInventryVch_ReStr
                 ' is a fixed amount, and 2, 3 and 4 are tied to a quantity. Only Percent with Item
                 ' Price or Item ListPrice, and Amount, change the price in the steps below.
                 If rsTmp.fields("naturedisc").value = 0 Then
-                    xyz(cnt) = "Percent"
+                    CalType(cnt) = "Percent"
                     If rsTmp.fields("ValueCalOn").value = 0 Then
-                        xyz1(cnt) = "Item Price"
+                        Basedon(cnt) = "Item Price"
                     ElseIf rsTmp.fields("ValueCalOn").value = 1 Then
-                        xyz1(cnt) = "Item MRP"
+                        Basedon(cnt) = "Item MRP"
                     ElseIf rsTmp.fields("ValueCalOn").value = 2 Then
-                        xyz1(cnt) = "Item ListPrice"
+                        Basedon(cnt) = "Item ListPrice"
                     End If
                 ElseIf rsTmp.fields("naturedisc").value = 5 Then
-                    xyz(cnt) = "Percent Inc"
+                    CalType(cnt) = "Percent Inc"
                     If rsTmp.fields("ValueCalOn").value = 0 Then
-                        xyz1(cnt) = "Item Price"
+                        Basedon(cnt) = "Item Price"
                     ElseIf rsTmp.fields("ValueCalOn").value = 1 Then
-                        xyz1(cnt) = "Item MRP"
+                        Basedon(cnt) = "Item MRP"
                     ElseIf rsTmp.fields("ValueCalOn").value = 2 Then
-                        xyz1(cnt) = "Item ListPrice"
+                        Basedon(cnt) = "Item ListPrice"
                     End If
                 ElseIf rsTmp.fields("naturedisc").value = 1 Then
-                    xyz(cnt) = "Amount"
+                    CalType(cnt) = "Amount"
                 ElseIf rsTmp.fields("naturedisc").value = 2 Then
-                    xyz(cnt) = "Main Qty"
+                    CalType(cnt) = "Main Qty"
                 ElseIf rsTmp.fields("naturedisc").value = 3 Then
-                    xyz(cnt) = "Alt Qty"
+                    CalType(cnt) = "Alt Qty"
                 ElseIf rsTmp.fields("naturedisc").value = 4 Then
-                    xyz(cnt) = "Sub Qty"
+                    CalType(cnt) = "Sub Qty"
                 End If
                 ' cnt advances for every row, even one whose naturedisc is not listed above, so
                 ' later rows stay lined up with their discount columns. An unlisted value leaves
@@ -178,7 +178,7 @@ Partial Public Class frmInventryVch_ReStr
             ' steps. Example: base 100 with 10% then 10% gives 90, then 81. DisAmt is always Qty ×
             ' the undiscounted base × percent. So with Qty 2 the second step shows 20.00 while the
             ' unit price fell by 9.
-            If xyz(0) = "Percent" And xyz1(0) = "Item Price" Then
+            If CalType(0) = "Percent" And Basedon(0) = "Item Price" Then
                 ' Every step formats to 2 decimal places, not to ItemPriceDecimal, so each step
                 ' works from the already shortened price. Example: 99.99 less 12.5% is 87.49125,
                 ' and 87.49 goes on to the next step.
@@ -186,16 +186,16 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat((mainqty * varMRP * Discount1 / 100), 2)
                 DiscountAmt = varMRP - ListPrice
                 discountAmt1 = discountAmt1 + (ListPrice * Discount1 / 100)
-            ElseIf xyz(0) = "Percent" And xyz1(0) = "Item ListPrice" Then
+            ElseIf CalType(0) = "Percent" And Basedon(0) = "Item ListPrice" Then
                 ' Item ListPrice does not compound: each percent is taken from the undiscounted
                 ' base held in varMRP. Example: base 100 with 10% then 10% gives 90, then 80.
                 ListPrice = KPCurrencyFormat(ListPrice - (varMRP * Discount1 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat((varMRP * Discount1 / 100) * mainqty, 2)
                 discountAmt1 = varMRP - ListPrice
                 discountAmt1 = discountAmt1 + (varMRP * Discount1 / 100)
-            ElseIf xyz(0) = "Percent" And xyz1(0) = "Item MRP" Then
+            ElseIf CalType(0) = "Percent" And Basedon(0) = "Item MRP" Then
 
-            ElseIf xyz(0) = "Amount" Then
+            ElseIf CalType(0) = "Amount" Then
                 ' An Amount discount is a total for the whole line, spread back to a per-unit
                 ' price as ((price × Qty) − discount) / Qty. Example: price 50, Qty 4 and discount
                 ' 20 give (200 − 20) / 4 = 45.00. The DisAmt cell receives this new unit price,
@@ -204,70 +204,70 @@ Partial Public Class frmInventryVch_ReStr
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt1).Value = KPCurrencyFormat(((ListPrice * mainqty) - Discount1) / mainqty, 2)
                 ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt1).Value
             End If
-            If xyz(1) = "Percent" And xyz1(1) = "Item Price" Then
+            If CalType(1) = "Percent" And Basedon(1) = "Item Price" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (ListPrice * Discount2 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat((mainqty * varMRP * Discount2 / 100), 2)
                 DiscountAmt = varMRP - ListPrice
                 discountAmt2 = discountAmt2 + (ListPrice * Discount2 / 100)
-            ElseIf xyz(1) = "Percent" And xyz1(1) = "Item ListPrice" Then
+            ElseIf CalType(1) = "Percent" And Basedon(1) = "Item ListPrice" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (varMRP * Discount2 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat((varMRP * Discount2 / 100) * mainqty, 2)
                 discountAmt2 = varMRP - ListPrice
                 discountAmt2 = discountAmt2 + (varMRP * Discount2 / 100)
-            ElseIf xyz(1) = "Percent" And xyz1(1) = "Item MRP" Then
+            ElseIf CalType(1) = "Percent" And Basedon(1) = "Item MRP" Then
 
-            ElseIf xyz(1) = "Amount" Then
+            ElseIf CalType(1) = "Amount" Then
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt2).Value = KPCurrencyFormat(((ListPrice * mainqty) - Discount2) / mainqty, 2)
                 ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt2).Value
             End If
 
-            If xyz(2) = "Percent" And xyz1(2) = "Item Price" Then
+            If CalType(2) = "Percent" And Basedon(2) = "Item Price" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (ListPrice * Discount3 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat((mainqty * varMRP * Discount3 / 100), 2)
                 DiscountAmt = varMRP - ListPrice
                 discountAmt3 = discountAmt3 + (ListPrice * Discount3 / 100)
-            ElseIf xyz(2) = "Percent" And xyz1(2) = "Item ListPrice" Then
+            ElseIf CalType(2) = "Percent" And Basedon(2) = "Item ListPrice" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (varMRP * Discount3 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat((varMRP * Discount3 / 100) * mainqty, 2)
                 discountAmt3 = varMRP - ListPrice
                 discountAmt3 = discountAmt3 + (varMRP * Discount3 / 100)
-            ElseIf xyz(2) = "Percent" And xyz1(2) = "Item MRP" Then
+            ElseIf CalType(2) = "Percent" And Basedon(2) = "Item MRP" Then
 
-            ElseIf xyz(2) = "Amount" Then
+            ElseIf CalType(2) = "Amount" Then
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt3).Value = KPCurrencyFormat(((ListPrice * mainqty) - Discount3) / mainqty, 2)
                 ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt3).Value
             End If
 
-            If xyz(3) = "Percent" And xyz1(3) = "Item Price" Then
+            If CalType(3) = "Percent" And Basedon(3) = "Item Price" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (ListPrice * Discount4 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat((mainqty * varMRP * Discount4 / 100), 2)
                 DiscountAmt = varMRP - ListPrice
                 discountAmt4 = discountAmt4 + (ListPrice * Discount4 / 100)
-            ElseIf xyz(3) = "Percent" And xyz1(3) = "Item ListPrice" Then
+            ElseIf CalType(3) = "Percent" And Basedon(3) = "Item ListPrice" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (varMRP * Discount4 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat((varMRP * Discount4 / 100) * mainqty, 2)
                 discountAmt4 = varMRP - ListPrice
                 discountAmt4 = discountAmt4 + (varMRP * Discount4 / 100)
-            ElseIf xyz(3) = "Percent" And xyz1(3) = "Item MRP" Then
+            ElseIf CalType(3) = "Percent" And Basedon(3) = "Item MRP" Then
 
-            ElseIf xyz(3) = "Amount" Then
+            ElseIf CalType(3) = "Amount" Then
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value = KPCurrencyFormat(((ListPrice * mainqty) - Discount4) / mainqty, 2)
                 ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value
             End If
 
-            If xyz(4) = "Percent" And xyz1(4) = "Item Price" Then
+            If CalType(4) = "Percent" And Basedon(4) = "Item Price" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (ListPrice * Discount5 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat((mainqty * varMRP * Discount5 / 100), 2)
                 DiscountAmt = varMRP - ListPrice
                 discountAmt5 = discountAmt5 + (ListPrice * Discount5 / 100)
-            ElseIf xyz(4) = "Percent" And xyz1(4) = "Item ListPrice" Then
+            ElseIf CalType(4) = "Percent" And Basedon(4) = "Item ListPrice" Then
                 ListPrice = KPCurrencyFormat(ListPrice - (varMRP * Discount5 / 100), 2)
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat((varMRP * Discount5 / 100) * mainqty, 2)
                 discountAmt5 = varMRP - ListPrice
                 discountAmt5 = discountAmt5 + (varMRP * Discount5 / 100)
-            ElseIf xyz(4) = "Percent" And xyz1(4) = "Item MRP" Then
+            ElseIf CalType(4) = "Percent" And Basedon(4) = "Item MRP" Then
 
-            ElseIf xyz(4) = "Amount" Then
+            ElseIf CalType(4) = "Amount" Then
                 KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value = KPCurrencyFormat(((ListPrice * mainqty) - Discount5) / mainqty, 2)
                 ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value
             End If

@@ -53,12 +53,12 @@ Partial Public Class frmInventryVch
 
             tmpR1 = I1
 
-            Dim xx As New System.Threading.Tasks.Task(AddressOf ListMasters_ItemToRow)
+            Dim itemTask As New System.Threading.Tasks.Task(AddressOf ListMasters_ItemToRow)
 
             ' RunSynchronously runs the task on the calling UI thread and blocks until it
             ' finishes. So grid access stays on that thread, and the lines below see the rows it
             ' added.
-            xx.RunSynchronously()
+            itemTask.RunSynchronously()
 
             KpGridW1.Grid.Rows(I1).Cells(GrdTag_Qty).Value = KPQuantityFormat(RsMain.Fields("mqty").Value, ConfInventoryVij.QtyDecimal)
             KpGridW1.Grid.Rows(I1).Cells(GrdTag_MainQty).Value = KPQuantityFormat(RsMain.Fields("mqty").Value, ConfInventoryVij.QtyDecimal)

@@ -93,12 +93,12 @@ Partial Public Class frmInventryVch_ReStr
             ' several series, the series menu is shown instead.
             SqlStr = " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & VchTypeSales & "    " : WaitQryResponse(Me, RsUserId, SqlStr)
             If RsUserId.RecordCount = 1 Then
-                Dim frmIVmdTM As New frmInventryVch
-                frmIVmdTM.KpBackScreen1.lblTitleSeries.Text = "Series Name : " & RsUserId.Fields("Name").Value
-                frmIVmdTM.tmpSeriesName = RsUserId.Fields("Name").Value
-                frmIVmdTM.KpBackScreen1.lblTitle.Text = "Add Sale Voucher"
+                Dim InvVchForm As New frmInventryVch
+                InvVchForm.KpBackScreen1.lblTitleSeries.Text = "Series Name : " & RsUserId.Fields("Name").Value
+                InvVchForm.tmpSeriesName = RsUserId.Fields("Name").Value
+                InvVchForm.KpBackScreen1.lblTitle.Text = "Add Sale Voucher"
                 ' SelectVchSeriesCode is shared state, and it is set before the new form opens.
-                frmIVmdTM.InventryVchtype = VchTypeSales : SelectVchSeriesCode = RsUserId.Fields("Code").Value : frmIVmdTM.tmpSeriescode = SelectVchSeriesCode : frmIVmdTM.ShowDialog(Me) : frmIVmdTM.Dispose()
+                InvVchForm.InventryVchtype = VchTypeSales : SelectVchSeriesCode = RsUserId.Fields("Code").Value : InvVchForm.tmpSeriescode = SelectVchSeriesCode : InvVchForm.ShowDialog(Me) : InvVchForm.Dispose()
             Else
                 RsUserId.Close() : YesNoClick = 1 : frmSeriesMenu.MasterVchType = VchTypeSales : frmSeriesMenu.SelectedNodeText = "SalesAddTest" : frmSeriesMenu.ShowDialog(Me) : frmSeriesMenu.Dispose()
             End If
@@ -107,11 +107,11 @@ Partial Public Class frmInventryVch_ReStr
             ' is shown.
             SqlStr = " select  [Name],Code  from Master1   where Mastertype  = 21 and  v1 = " & VchTypePurchase & "    " : WaitQryResponse(Me, RsUserId, SqlStr)
             If RsUserId.RecordCount = 1 Then
-                Dim frmIVmdTM As New frmInventryVch
-                frmIVmdTM.KpBackScreen1.lblTitleSeries.Text = "Series Name : " & RsUserId.Fields("Name").Value
-                frmIVmdTM.tmpSeriesName = RsUserId.Fields("Name").Value
-                frmIVmdTM.KpBackScreen1.lblTitle.Text = "Add Purchase Voucher"
-                frmIVmdTM.InventryVchtype = VchTypePurchase : SelectVchSeriesCode = RsUserId.Fields("Code").Value : frmIVmdTM.tmpSeriescode = SelectVchSeriesCode : frmIVmdTM.ShowDialog(Me) : frmIVmdTM.Dispose()
+                Dim InvVchForm As New frmInventryVch
+                InvVchForm.KpBackScreen1.lblTitleSeries.Text = "Series Name : " & RsUserId.Fields("Name").Value
+                InvVchForm.tmpSeriesName = RsUserId.Fields("Name").Value
+                InvVchForm.KpBackScreen1.lblTitle.Text = "Add Purchase Voucher"
+                InvVchForm.InventryVchtype = VchTypePurchase : SelectVchSeriesCode = RsUserId.Fields("Code").Value : InvVchForm.tmpSeriescode = SelectVchSeriesCode : InvVchForm.ShowDialog(Me) : InvVchForm.Dispose()
             Else
                 RsUserId.Close() : YesNoClick = 1 : frmSeriesMenu.MasterVchType = VchTypePurchase : frmSeriesMenu.SelectedNodeText = "PurchaseAddTest" : frmSeriesMenu.ShowDialog(Me) : frmSeriesMenu.Dispose()
             End If

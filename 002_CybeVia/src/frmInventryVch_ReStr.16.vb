@@ -28,8 +28,7 @@ Partial Public Class frmInventryVch_ReStr
                 ' too, so rows after a blank row are left untouched. vchData.GridInfo needs an
                 ' entry for every row before that one.
                 If Len(KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
-                Dim abc As Int64 = vchData.GridInfo(i1).ItemCode
-                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i1).ItemCode, KpGridW1.Grid.Rows(i1).Cells(GrdTag_ItmName).Value)
                 ' tmpItem_Code is a form-level value; after the loops it holds the code of the
                 ' last row processed.
                 tmpItem_Code = Itm.MasterCode
@@ -93,8 +92,7 @@ Partial Public Class frmInventryVch_ReStr
         If STypes.TaxType = 1 And STypes.Region = 1 Then
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
-                Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName
@@ -140,8 +138,7 @@ Partial Public Class frmInventryVch_ReStr
         If STypes.TaxType = 2 And STypes.Region = 1 Then
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
-                Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName
@@ -205,8 +202,7 @@ Partial Public Class frmInventryVch_ReStr
         If STypes.TaxType = 2 And STypes.Region = 0 Then
             For i As Int32 = 0 To KpGridW1.Grid.RowCount - 1
                 If Len(KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value) = 0 Then Exit For
-                Dim abc As Int64 = vchData.GridInfo(i).ItemCode
-                Itm = NewMasterService.LoadItemInfo_Vch(abc, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
+                Itm = NewMasterService.LoadItemInfo_Vch(vchData.GridInfo(i).ItemCode, KpGridW1.Grid.Rows(i).Cells(GrdTag_ItmName).Value)
                 tmpItem_Code = Itm.MasterCode
                 If Itm.SpcSalesAcc = True Then
                     KpGridW1.Grid.Rows(i).Cells(GrdTag_AccountPost).Value = Itm.SalesAccountName

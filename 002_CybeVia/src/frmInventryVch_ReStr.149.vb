@@ -87,38 +87,7 @@ Partial Public Class frmInventryVch_ReStr
                 Dim Tmp_Cel As DataGridViewCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ItmName)
 
                 Dim ss As String = Tmp_Cel.Value
-                Dim fr As Boolean = True
-                ' These locals exist only to be handed to LoadItemInfo_Vch, and their starting
-                ' values are exactly what it receives.
-                Dim AlloAlt As Long = 0
-                Dim Allosub As Long = 9
-                Dim aLLo As Date = Nothing
-                Dim ACount As Integer = 0
-                Dim fsp As Boolean = False
-                Dim klk As Long = 0
-                Dim rfr As Boolean = False
-                Dim tre As Boolean = False
-                Dim ert As Long = 201
-                Dim vbn As String = ""
-                Dim nhg As String = ""
-                Dim cvb As String = ""
-                Dim dfg As Integer = 1
-                Dim CnvProperty As udtMasterItem = LoadItemInfo_Vch(nn, ss,
-                                                                    fr,
-                                                                    AlloAlt,
-                                                                    Allosub,
-                                                                    aLLo,
-                                                                    ACount,
-                                                                    fsp,
-                                                                    klk,
-                                                                    rfr,
-                                                                    tre,
-                                                                    ert,
-                                                                    vbn,
-                                                                    nhg,
-                                                                    cvb,
-                                                                    dfg
-                                                                    )
+                Dim CnvProperty As udtMasterItem = LoadItemInfo_Vch(nn, ss, True, 0, 9, Nothing, 0, False, 0, False, False, 201, "", "", "", 1)
                 ' ss is written back into the item-name cell after the call. Any change
                 ' LoadItemInfo_Vch makes to it through a ByRef parameter shows up in the grid.
                 Tmp_Cel.Value = ss

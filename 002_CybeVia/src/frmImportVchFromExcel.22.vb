@@ -109,8 +109,8 @@ Partial Public Class frmImportVchFromExcel
             vchAcconting_check(i)
         Next
         VchSettlement(b)
-        Dim kk As Integer
-        vchAcconting_check2(kk)
+        Dim AccLineCount As Integer
+        vchAcconting_check2(AccLineCount)
         For i As Integer = 0 To Last - b
             GetBinInfo(i)
             If InventryVchtype = VchType.MaterialReceiveFromParty AndAlso JobID_Field <> "" Then jobWorkSave_MaterialReceipt(i)

@@ -493,7 +493,7 @@ Public Class frmImportExcelItem
         tmpSheetName = 0
         ' The sheet is found by name, not by position. A KpTextBox3 value of 2 gives "Sheet2", so
         ' a workbook whose tabs have been renamed fails at the Worksheets lookup below.
-        tmpSheetName = "Sheet" & CStr(KpTextBox3.TextBox1.Text)
+        tmpSheetName = "Sheet" & KpTextBox3.TextBox1.Text
         ' All six inputs must be non-empty, including parent group and unit even for account and
         ' salesman imports, which never read them. If any one is empty the click does nothing and
         ' shows no message.

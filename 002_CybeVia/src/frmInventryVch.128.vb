@@ -24,7 +24,7 @@ Partial Public Class frmInventryVch
             ' row's ItemSrno cell is visible. Any value other than 1 is refused, and because Val
             ' of empty text is 0, an empty box is refused too.
             If e.KeyCode = Keys.Enter And (InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10) _
-            And 1 <> Val(CStr(txtNumberConsumed.TextBox1.Text)) And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemSrno).Visible = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Then
+            And 1 <> Val(txtNumberConsumed.TextBox1.Text) And KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentCell.RowIndex).Cells(GrdTag_ItemSrno).Visible = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Then
                 YesNoClick = 0
                 frmMsgOk.MsgImg.Image = My.Resources.AutoNo
                 frmMsgOk.lblTitle.Text = "Invalid Data !"
@@ -58,19 +58,19 @@ Partial Public Class frmInventryVch
             ' Val turns empty or non-numeric text into 0, and writing "0.00" keeps the CDbl calls
             ' below from failing on an empty box. Text such as "12abc" gives 12 here and is left
             ' as it is.
-            If Val(CStr(txtNumberConsumed.TextBox1.Text)) = 0 Then txtNumberConsumed.TextBox1.Text = "0.00"
+            If Val(txtNumberConsumed.TextBox1.Text) = 0 Then txtNumberConsumed.TextBox1.Text = "0.00"
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty Or KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_MainQty Then
                 ' The third argument is True when the number typed equals the value already in the
                 ' cell. Qty is also left out of the GridCellEditCalculate_Consumed call below.
-                Update_TagQty_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, CDbl(KpGridConsumed.Grid.CurrentCell.Value) = CDbl(CStr(txtNumberConsumed.TextBox1.Text)))
+                Update_TagQty_Consumed(KpGridConsumed.Grid.CurrentRow.Index, KpGridConsumed.Grid.CurrentCell.ColumnIndex, CDbl(KpGridConsumed.Grid.CurrentCell.Value) = CDbl(txtNumberConsumed.TextBox1.Text))
             ElseIf KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_AltQty Then
                 ' Alternate and sub quantities keep their own decimal settings. The Else below
                 ' formats every other column as currency with 2 decimals.
-                KpGridConsumed.Grid.CurrentCell.Value = KPQuantityFormat(CStr(txtNumberConsumed.TextBox1.Text), GlobalConstant.ConfInventoryVij.AltQtyDecimal)
+                KpGridConsumed.Grid.CurrentCell.Value = KPQuantityFormat(txtNumberConsumed.TextBox1.Text, GlobalConstant.ConfInventoryVij.AltQtyDecimal)
             ElseIf KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_SubQty Then
-                KpGridConsumed.Grid.CurrentCell.Value = KPQuantityFormat(CStr(txtNumberConsumed.TextBox1.Text), GlobalConstant.ConfInventoryVij.SubUnitDecimal)
+                KpGridConsumed.Grid.CurrentCell.Value = KPQuantityFormat(txtNumberConsumed.TextBox1.Text, GlobalConstant.ConfInventoryVij.SubUnitDecimal)
             ElseIf KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_NetPriceAllUnit Then
-                KpGridConsumed.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(CStr(txtNumberConsumed.TextBox1.Text)), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridConsumed.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumberConsumed.TextBox1.Text), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 ' Each of these three lines seeds the list price of the unit matching
                 ' PerUnitSelection from the net price, but only while that list price is zero or
                 ' empty. A list price that is already set is kept.
@@ -78,7 +78,7 @@ Partial Public Class frmInventryVch
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value And Val(CStr(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value)) = 0 Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_PerUnitSelection).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value And Val(CStr(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value)) = 0 Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             Else
-                KpGridConsumed.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(CStr(txtNumberConsumed.TextBox1.Text)), 2)
+                KpGridConsumed.Grid.CurrentCell.Value = KPCurrencyFormat(CDbl(txtNumberConsumed.TextBox1.Text), 2)
             End If
             ' A price typed in List Price All Unit is the row's net price too (as in the item grid), so the amount follows.
             If KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_ListPriceAllUnit Then KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_NetPriceAllUnit).Value = KpGridConsumed.Grid.CurrentCell.Value : GridCellEditCalculate_Consumed(GrdTag_NetPriceAllUnit, 0, False)
@@ -421,13 +421,13 @@ Partial Public Class frmInventryVch
                 ' 5 and raises the negative-stock prompt. If the row's unit matches none of the
                 ' three units, both values stay 0 and this comparison cannot fire.
                 If KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MainUnit).Value Then
-                    tmpGrdStkBalance = CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value)
+                    tmpGrdStkBalance = CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value)
                     tmpDTSStkStkBalance = tmpcurMRPStock.MainStkBalance
                 ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_AltUnit).Value Then
-                    tmpGrdStkBalance = CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeAU).Value)
+                    tmpGrdStkBalance = CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeAU).Value)
                     tmpDTSStkStkBalance = tmpcurMRPStock.AltStkBalance
                 ElseIf KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value Then
-                    tmpGrdStkBalance = CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeSU).Value)
+                    tmpGrdStkBalance = CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeSU).Value)
                     tmpDTSStkStkBalance = tmpcurMRPStock.SubStkBalance
                 End If
                 If GlobalConstant.ConfInventoryVij.MRPWiseDetails = True And C_MS.CheckMRPRowCount(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode, C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), C_MS.MasterMC2BinDefCode(vchData.MatCent), vchData.VchCode, False, tmpCheckEditMRPPrice_Consumed_MRP, tmpCheckEditMRPPrice_Consumed_SalePrice1, tmpCheckEditMRPPrice_Consumed_SalePrice2, tmpCheckEditMRPPrice_Consumed_SalePrice3, tmpCheckEditMRPPrice_Consumed_MRPMainQty) = True Then
@@ -491,7 +491,7 @@ Partial Public Class frmInventryVch
 
                 ' A separate prompt for a negative entry that takes the balance to zero or
                 ' below: a balance of 3 and an entry of -3 or -5 raise it.
-                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance + CDbl(CStr(txtNumberConsumed.TextBox1.Text)) <= Fix(0) And CDbl(CStr(txtNumberConsumed.TextBox1.Text)) < Fix(0) And C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode) = True Then
+                If vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemMaintainStkBalance = True And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance + CDbl(txtNumberConsumed.TextBox1.Text) <= Fix(0) And CDbl(txtNumberConsumed.TextBox1.Text) < Fix(0) And C_MS.ItemMasterMaintainStk(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode) = True Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -531,7 +531,7 @@ Partial Public Class frmInventryVch
                 ' Projected stock is the balance, minus the entry, plus the free main quantity.
                 ' Example: 20 - 15 + 0 = 5 is under a MinQty of 10 and warns. A MinQty of 0 turns
                 ' the check off.
-                If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.MinQty And udtcriticalLevel.MinQty > 0 Then
+                If GlobalConstant.ConfWarningVij.MinimumLevel = 1 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.MinQty And udtcriticalLevel.MinQty > 0 Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -551,7 +551,7 @@ Partial Public Class frmInventryVch
                         txtNumberConsumed.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_Qty).Value
                         Exit Sub
                     End If
-                ElseIf GlobalConstant.ConfWarningVij.MinimumLevel = 2 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) > udtcriticalLevel.MinQty And udtcriticalLevel.MinQty > 0 Then
+                ElseIf GlobalConstant.ConfWarningVij.MinimumLevel = 2 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) > udtcriticalLevel.MinQty And udtcriticalLevel.MinQty > 0 Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -578,7 +578,7 @@ Partial Public Class frmInventryVch
                 ' Applies the same projection against ReOrdQty: 30 - 12 = 18 is under 20 and
                 ' warns. Setting 2 uses the same test with a message that asks no question, and
                 ' still treats a zero YesNoClick as a refusal.
-                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.ReOrdQty And udtcriticalLevel.ReOrdQty > 0 Then
+                If GlobalConstant.ConfWarningVij.ReorderLevel = 1 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.ReOrdQty And udtcriticalLevel.ReOrdQty > 0 Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo
@@ -599,7 +599,7 @@ Partial Public Class frmInventryVch
                         Exit Sub
                     End If
 
-                ElseIf GlobalConstant.ConfWarningVij.ReorderLevel = 2 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(CStr(txtNumberConsumed.TextBox1.Text)) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.ReOrdQty And udtcriticalLevel.ReOrdQty > 0 Then
+                ElseIf GlobalConstant.ConfWarningVij.ReorderLevel = 2 And KpGridConsumed.Grid.CurrentCell.ColumnIndex = GrdTag_Qty And tmpcurMRPStock.StkBalance - CDbl(txtNumberConsumed.TextBox1.Text) + CDbl(KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_FreeMU).Value) < udtcriticalLevel.ReOrdQty And udtcriticalLevel.ReOrdQty > 0 Then
                     YesNoClick = 0
                     frmMsgYesNo.tmpfocusNo = True
                     frmMsgYesNo.MsgImg.Image = My.Resources.AutoNo

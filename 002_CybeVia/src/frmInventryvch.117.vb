@@ -183,7 +183,7 @@ Partial Public Class frmInventryVch
                     lcollist.Add(New Galaxy("AccountPartyPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value))))
                 End If
             ElseIf BSun.SaleAdjustPartyAmt And vchData.VchType = InventryVchtype Then
-                lcollist.Add(New Galaxy("AccountPartyPost", CStr(CStr(0))))
+                lcollist.Add(New Galaxy("AccountPartyPost", CStr(0)))
             End If
         ElseIf InventryVchtype = 2 Or InventryVchtype = 32 Or InventryVchtype = 8 Or InventryVchtype = 6 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 4 Or InventryVchtype = 39 Or InventryVchtype = 13 Or InventryVchtype = 27 Or InventryVchtype = 10 Then
             If (Not BSun.PurAdjustPartyAmt) And vchData.VchType = InventryVchtype Then
@@ -193,7 +193,7 @@ Partial Public Class frmInventryVch
                     lcollist.Add(New Galaxy("AccountPartyPost", CStr(Val(KpGridW2.Grid.Rows(GridRowIndex).Cells(Me.GrdTag_AccountPartyPost).Value))))
                 End If
             ElseIf BSun.PurAdjustPartyAmt And vchData.VchType = InventryVchtype Then
-                lcollist.Add(New Galaxy("AccountPartyPost", CStr(CStr(0))))
+                lcollist.Add(New Galaxy("AccountPartyPost", CStr(0)))
             End If
         End If
 

@@ -53,13 +53,13 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         Dim tmpqry As String = ""
-        Dim med As NewGlobalConstant.Galaxy
+        Dim ColPair As NewGlobalConstant.Galaxy
         tmpqry = tmpqry & "UPDATE tran2 set "
         For i As Integer = 0 To updatearray.Count - 1
-            med = updatearray(i)
+            ColPair = updatearray(i)
             If i > 0 Then tmpqry = tmpqry & ","
-            tmpqry = tmpqry & med.ColumnName & " = " & med.ColumnValue
-            med = Nothing
+            tmpqry = tmpqry & ColPair.ColumnName & " = " & ColPair.ColumnValue
+            ColPair = Nothing
         Next
         tmpqry = tmpqry & " where SrNo = " & tmpR1 & "  and FormID = '" & FormID & "'"
         C_EQ.RunTmpSqlQueryExecute(tmpqry)

@@ -347,12 +347,12 @@ Partial Public Class frmInventryVch_ReStr
             StrQry = ""
             StrQry = StrQry & "UPDATE GSTSummary set "
             For i = 0 To rowInfo.Count - 1
-                Dim sssd = rowInfo.Item(i)
+                Dim ColPair = rowInfo.Item(i)
                 If (i > 0) Then
                     StrQry = StrQry & ","
                 End If
-                StrQry = StrQry & sssd.ColumnName & " = " & sssd.ColumnValue
-                sssd = Nothing
+                StrQry = StrQry & ColPair.ColumnName & " = " & ColPair.ColumnValue
+                ColPair = Nothing
             Next
             StrQry = StrQry & " where SrNo = " & GridRowIndex & "  and FormID = '" & FormID & "'"
             C_EQ.RunTmpSqlQueryExecute(StrQry, 1)

@@ -44,46 +44,46 @@ Partial Public Class frmInventryVch
 
         While Not rs.EOF
 
-            Dim dbd1 As New List(Of Galaxy)
+            Dim RowCols As New List(Of Galaxy)
             Dim tmpQRY1 As String = ""
 
-            dbd1.Add(New Galaxy("FormID", KP_StringValue(FormID)))
+            RowCols.Add(New Galaxy("FormID", KP_StringValue(FormID)))
 
-            dbd1.Add(New Galaxy("RefCode", rs.Fields("RefCode").Value))
-            dbd1.Add(New Galaxy("V6", rs.Fields("V6").Value))
-            dbd1.Add(New Galaxy("tmpprice", rs.Fields("tmpprice").Value))
-            dbd1.Add(New Galaxy("tmpVchode", rs.Fields("tmpVchode").Value))
-            dbd1.Add(New Galaxy("tmpItemsrono", rs.Fields("tmpItemsrono").Value))
-            dbd1.Add(New Galaxy("tmpSrno", rs.Fields("tmpSrno").Value))
+            RowCols.Add(New Galaxy("RefCode", rs.Fields("RefCode").Value))
+            RowCols.Add(New Galaxy("V6", rs.Fields("V6").Value))
+            RowCols.Add(New Galaxy("tmpprice", rs.Fields("tmpprice").Value))
+            RowCols.Add(New Galaxy("tmpVchode", rs.Fields("tmpVchode").Value))
+            RowCols.Add(New Galaxy("tmpItemsrono", rs.Fields("tmpItemsrono").Value))
+            RowCols.Add(New Galaxy("tmpSrno", rs.Fields("tmpSrno").Value))
 
 
-            dbd1.Add(New Galaxy("mqty", rs.Fields("mqty").Value))
-            dbd1.Add(New Galaxy("aqty", rs.Fields("aqty").Value))
-            dbd1.Add(New Galaxy("sqty", rs.Fields("sqty").Value))
-            dbd1.Add(New Galaxy("itemcode", rs.Fields("itemcode").Value))
-            dbd1.Add(New Galaxy("mccode", rs.Fields("mccode").Value))
-            dbd1.Add(New Galaxy("ItemPrice", rs.Fields("ItemPrice").Value))
+            RowCols.Add(New Galaxy("mqty", rs.Fields("mqty").Value))
+            RowCols.Add(New Galaxy("aqty", rs.Fields("aqty").Value))
+            RowCols.Add(New Galaxy("sqty", rs.Fields("sqty").Value))
+            RowCols.Add(New Galaxy("itemcode", rs.Fields("itemcode").Value))
+            RowCols.Add(New Galaxy("mccode", rs.Fields("mccode").Value))
+            RowCols.Add(New Galaxy("ItemPrice", rs.Fields("ItemPrice").Value))
 
             tmpQRY1 = ""
             tmpQRY1 = tmpQRY1 & "Insert into  RefConsolidate ("
 
 
-            For tmpR = 0 To dbd1.Count - 1
+            For tmpR = 0 To RowCols.Count - 1
                 If tmpR > 0 Then
                     tmpQRY1 = tmpQRY1 & ","
                 End If
 
-                tmpQRY1 = tmpQRY1 & dbd1(tmpR).ColumnName
+                tmpQRY1 = tmpQRY1 & RowCols(tmpR).ColumnName
             Next tmpR
 
 
             tmpQRY1 = tmpQRY1 & ") values ("
             tmpR = 0
-            For tmpR = 0 To dbd1.Count - 1
+            For tmpR = 0 To RowCols.Count - 1
                 If tmpR > 0 Then
                     tmpQRY1 = tmpQRY1 & ","
                 End If
-                tmpQRY1 = tmpQRY1 & dbd1(tmpR).ColumnValue
+                tmpQRY1 = tmpQRY1 & RowCols(tmpR).ColumnValue
             Next tmpR
 
             tmpQRY1 = tmpQRY1 & " )"

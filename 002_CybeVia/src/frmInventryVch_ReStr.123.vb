@@ -45,9 +45,9 @@ Partial Public Class frmInventryVch_ReStr
                 Dim tmpKpgridWCell As DataGridViewCell
                 tmpKpgridWCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ItmName)
                 tmpName = tmpKpgridWCell.Value
-                Dim nwM As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(tmpitmcode, tmpName)
+                Dim ItemInfo As NewMasterService.udtMasterItem = NewMasterService.LoadItemInfo_Vch(tmpitmcode, tmpName)
                 tmpKpgridWCell.Value = tmpName
-                With nwM
+                With ItemInfo
                     ' Master prices replace the row's prices only when the item's sale-price
                     ' setting is 3 and the voucher type is one of those listed. Otherwise the row
                     ' keeps its current prices.

@@ -281,7 +281,7 @@ ok:
     Private Sub ListMCConsumed_Text_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles ListMCConsumed.Text_KeyDown
         Dim tmpGridColIndex As Integer
         Dim tmpC1 As Integer
-        Dim sblc As GALRAZO.MasterService.udtStkBalance
+        Dim ItemStk As GALRAZO.MasterService.udtStkBalance
         If e.KeyCode = Keys.Enter Then
             CompInfo.EnterKey_NotValid = True
             CompInfo.EnterKey_GridList = True
@@ -304,12 +304,12 @@ ok:
             txtMatCent.TextBox1.Text = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(GrdTag_MC).Value
             ' This gets the item's stock balance at the chosen material centre as of the voucher
             ' date, passing the code of the voucher being modified.
-            sblc = GlobalConstant.C_MS.GetStk_Balance((vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode), GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), (vchData.VchDate), ModVchCode, 0, 0, False, 0)
+            ItemStk = GlobalConstant.C_MS.GetStk_Balance((vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode), GlobalConstant.C_MS.MasterName2Code(txtMatCent.TextBox1.Text, 11, 0), (vchData.VchDate), ModVchCode, 0, 0, False, 0)
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
                 ' GetGridMRP takes a 1-based row number.
-                lblStk2.Text = sblc.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridConsumed.Grid.CurrentRow.Index + 1)
+                lblStk2.Text = ItemStk.StkBalanceString & "  " & GlobalConstant.GetGridMRP(KpGridConsumed.Grid.CurrentRow.Index + 1)
             Else
-                lblStk2.Text = sblc.StkBalanceString & "  "
+                lblStk2.Text = ItemStk.StkBalanceString & "  "
             End If
             ItemLst(vchData.GridInfoConsumed(KpGridConsumed.Grid.CurrentRow.Index).ItemCode)
 

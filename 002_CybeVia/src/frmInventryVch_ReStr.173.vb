@@ -14,9 +14,9 @@ Partial Public Class frmInventryVch_ReStr
     ''' wins.
     ''' </summary>
     Private Sub LoadNewItem_Grid_E()
-        ' almst is reloaded for each tax head, so it holds whichever master was loaded last. The
+        ' SaleTypeMst is reloaded for each tax head, so it holds whichever master was loaded last. The
         ' cess account cells depend on that: they take the master loaded with the CGST rate.
-        Dim almst As GALRAZO.NewMasterService.udtMasterSaleType
+        Dim SaleTypeMst As GALRAZO.NewMasterService.udtMasterSaleType
 
         '06072015-New Code For Multi Taxation
         If (TaxCat.BasisAmt <= 1000 And TaxCat.TaxChange = True) Then
@@ -41,43 +41,43 @@ Partial Public Class frmInventryVch_ReStr
                 ' The master is keyed by SalePurType and the rate after CLng, which rounds halves
                 ' to even. A rate of 2.5 looks up key 2, 3.5 looks up key 4, and 0.5 looks up key
                 ' 0.
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.stptMultitax(0).IGSTAcc
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.stptMultitax(0).IGSTAcc
                 ' An entry account of 0 means none is set for this rate, so the sale type's
                 ' general IGST account replaces it.
-                If almst.stptMultitax(0).IGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.TaxAccIGST
+                If SaleTypeMst.stptMultitax(0).IGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.TaxAccIGST
 
 
 
             Else
                 ' The item has a special sales account, so the multi-tax entry is skipped and only
                 ' the general IGST account of the master is used.
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.TaxAccIGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.TaxAccIGST
             End If
             If Itm.SpcSalesAcc = False Then
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.stptMultitax(0).CGSTAcc
-                If almst.stptMultitax(0).CGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.TaxAccCGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.stptMultitax(0).CGSTAcc
+                If SaleTypeMst.stptMultitax(0).CGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.TaxAccCGST
             Else
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.TaxAccCGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.TaxAccCGST
 
             End If
 
 
-            ' These cess accounts come from the master loaded with the CGST rate, because almst is
+            ' These cess accounts come from the master loaded with the CGST rate, because SaleTypeMst is
             ' not reloaded until the SGST step below. Moving this pair after the SGST load would
             ' read them from the SGST-rate master instead.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = almst.TaxAccCess
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessAccPost).Value = almst.TaxAccAddcess
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = SaleTypeMst.TaxAccCess
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessAccPost).Value = SaleTypeMst.TaxAccAddcess
             If Itm.SpcSalesAcc = False Then
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.stptMultitax(0).SGSTAcc
-                If almst.stptMultitax(0).SGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.TaxAccSGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.stptMultitax(0).SGSTAcc
+                If SaleTypeMst.stptMultitax(0).SGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.TaxAccSGST
             Else
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.TaxAccSGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.TaxAccSGST
             End If
 
 
@@ -85,33 +85,33 @@ Partial Public Class frmInventryVch_ReStr
             ' The purchase side tests SpcPurcAcc but uses the same LoadSaleTypeMaster lookup keyed
             ' by SalePurType. The multi-tax-then-general fallback is the same as for sales.
             If Itm.SpcPurcAcc = False Then
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.stptMultitax(0).IGSTAcc
-                If almst.stptMultitax(0).IGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.TaxAccIGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.stptMultitax(0).IGSTAcc
+                If SaleTypeMst.stptMultitax(0).IGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.TaxAccIGST
 
             Else
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = almst.TaxAccIGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxIGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_IGST).Value = SaleTypeMst.TaxAccIGST
             End If
             If Itm.SpcPurcAcc = False Then
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.stptMultitax(0).CGSTAcc
-                If almst.stptMultitax(0).CGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.TaxAccCGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.stptMultitax(0).CGSTAcc
+                If SaleTypeMst.stptMultitax(0).CGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.TaxAccCGST
             Else
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = almst.TaxAccCGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxCGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_CGST).Value = SaleTypeMst.TaxAccCGST
             End If
             ' As on the sales side, the cess accounts here reflect the master loaded for the CGST
             ' rate.
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = almst.TaxAccCess
-            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessAccPost).Value = almst.TaxAccAddcess
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_CessAccPost).Value = SaleTypeMst.TaxAccCess
+            KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ACessAccPost).Value = SaleTypeMst.TaxAccAddcess
             If Itm.SpcPurcAcc = False Then
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.stptMultitax(0).SGSTAcc
-                If almst.stptMultitax(0).SGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.TaxAccSGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.stptMultitax(0).SGSTAcc
+                If SaleTypeMst.stptMultitax(0).SGSTAcc = 0 Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.TaxAccSGST
             Else
-                almst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
-                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = almst.TaxAccSGST
+                SaleTypeMst = GlobalConstant.C_NMS.LoadSaleTypeMaster(vchData.SalePurType, CLng(TaxCat.TaxSGST))
+                KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_AccPostTax_SGST).Value = SaleTypeMst.TaxAccSGST
             End If
         End If
 

@@ -786,26 +786,26 @@ Partial Public Class frmInventryVch_ReStr
                         ' BCN is empty and visible, so BCN values join the exclusion lists
                         ' alongside the five parameters.
                         Dim para_Grp_Code As String
-                        Dim pgcs2 As String
-                        Dim pgcs3 As String
-                        Dim pgcs4 As String
-                        Dim pgcs5 As String
+                        Dim para2_Grp_Code As String
+                        Dim para3_Grp_Code As String
+                        Dim para4_Grp_Code As String
+                        Dim para5_Grp_Code As String
                         Dim BCN_Grp_Code As String
                         Dim para_All_Grp_Code As String
 
-                        pgcs2 = "'-99999','-99999'"
-                        pgcs3 = "'-99999','-99999'"
-                        pgcs4 = "'-99999','-99999'"
-                        pgcs5 = "'-99999','-99999'"
+                        para2_Grp_Code = "'-99999','-99999'"
+                        para3_Grp_Code = "'-99999','-99999'"
+                        para4_Grp_Code = "'-99999','-99999'"
+                        para5_Grp_Code = "'-99999','-99999'"
 
                         para_Grp_Code = "(Para1 not in ('-99999','-99999')"
-                        pgcs2 = " or Para2 not in ('-99999','-99999')"
-                        pgcs3 = " or Para3 not in ('-99999','-99999')"
-                        pgcs4 = " or Para4 not in ('-99999','-99999')"
-                        pgcs5 = " or Para5 not in ('-99999','-99999')"
+                        para2_Grp_Code = " or Para2 not in ('-99999','-99999')"
+                        para3_Grp_Code = " or Para3 not in ('-99999','-99999')"
+                        para4_Grp_Code = " or Para4 not in ('-99999','-99999')"
+                        para5_Grp_Code = " or Para5 not in ('-99999','-99999')"
                         BCN_Grp_Code = " or BCN not in ('-99999','-99999'))"
 
-                        para_All_Grp_Code = para_Grp_Code & pgcs2 & pgcs3 & pgcs4 & pgcs5 & BCN_Grp_Code
+                        para_All_Grp_Code = para_Grp_Code & para2_Grp_Code & para3_Grp_Code & para4_Grp_Code & para5_Grp_Code & BCN_Grp_Code
 
                         para_All_Grp_Code = "( " & para_All_Grp_Code & " )"
 
@@ -816,10 +816,10 @@ Partial Public Class frmInventryVch_ReStr
                             Else
 
                                 para_Grp_Code = "(Para1 not in ('"
-                                pgcs2 = " or Para2 not in ('"
-                                pgcs3 = " or Para3 not in ('"
-                                pgcs4 = " or Para4 not in ('"
-                                pgcs5 = " or Para5 not in ('"
+                                para2_Grp_Code = " or Para2 not in ('"
+                                para3_Grp_Code = " or Para3 not in ('"
+                                para4_Grp_Code = " or Para4 not in ('"
+                                para5_Grp_Code = " or Para5 not in ('"
                                 BCN_Grp_Code = " or BCN not in ('"
 
                                 tmptestItmGrp = C_MS.MasterCode2ParGrpCode(vchData.GridInfo(KpGridW1.Grid.CurrentRow.Index).ItemCode)
@@ -834,52 +834,52 @@ Partial Public Class frmInventryVch_ReStr
                                         para_Grp_Code = para_Grp_Code & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para1).Value, 1, , tmptestItmGrp) & "'"
                                         para_Grp_Code = "(Para1 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para1).Value, 1, , tmptestItmGrp) & "'"
                                     ElseIf pIintCounter = 1 AndAlso ConfigParam.Predefine2 = 1 Then
-                                        pgcs2 = pgcs2 & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value, 2, , tmptestItmGrp) & "'"
-                                        pgcs2 = " or Para2 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value, 2, , tmptestItmGrp) & "'"
+                                        para2_Grp_Code = para2_Grp_Code & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value, 2, , tmptestItmGrp) & "'"
+                                        para2_Grp_Code = " or Para2 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value, 2, , tmptestItmGrp) & "'"
                                     ElseIf pIintCounter = 2 AndAlso ConfigParam.Predefine3 = 1 Then
-                                        pgcs3 = pgcs3 & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value, 3, , tmptestItmGrp) & "'"
-                                        pgcs3 = " or Para3 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value, 3, , tmptestItmGrp) & "'"
+                                        para3_Grp_Code = para3_Grp_Code & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value, 3, , tmptestItmGrp) & "'"
+                                        para3_Grp_Code = " or Para3 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value, 3, , tmptestItmGrp) & "'"
                                     ElseIf pIintCounter = 3 AndAlso ConfigParam.Predefine4 = 1 Then
-                                        pgcs4 = pgcs4 & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value, 4, , tmptestItmGrp) & "'"
-                                        pgcs4 = " or Para4 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value, 4, , tmptestItmGrp) & "'"
+                                        para4_Grp_Code = para4_Grp_Code & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value, 4, , tmptestItmGrp) & "'"
+                                        para4_Grp_Code = " or Para4 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value, 4, , tmptestItmGrp) & "'"
                                     ElseIf pIintCounter = 4 AndAlso ConfigParam.Predefine5 = 1 Then
-                                        pgcs5 = pgcs5 & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value, 5, , tmptestItmGrp) & "'"
-                                        pgcs5 = " or Para5 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value, 5, , tmptestItmGrp) & "'"
+                                        para5_Grp_Code = para5_Grp_Code & ",'@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value, 5, , tmptestItmGrp) & "'"
+                                        para5_Grp_Code = " or Para5 not in ('@#@#@#" & C_MS.MasterParaName2Code(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value, 5, , tmptestItmGrp) & "'"
 
                                     ElseIf pIintCounter = 0 Then
                                         para_Grp_Code = para_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para1).Value & "", "'", "''") & "'"
                                         para_Grp_Code = "(Para1 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para1).Value & "", "'", "''") & "'"
                                     ElseIf pIintCounter = 1 Then
-                                        pgcs2 = pgcs2 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "'"
-                                        pgcs2 = " or Para2 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "'"
+                                        para2_Grp_Code = para2_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "'"
+                                        para2_Grp_Code = " or Para2 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "'"
                                     ElseIf pIintCounter = 2 Then
-                                        pgcs3 = pgcs3 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "'"
-                                        pgcs3 = " or Para3 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "'"
+                                        para3_Grp_Code = para3_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "'"
+                                        para3_Grp_Code = " or Para3 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "'"
                                     ElseIf pIintCounter = 3 Then
-                                        pgcs4 = pgcs4 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "'"
-                                        pgcs4 = " or Para4 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "'"
+                                        para4_Grp_Code = para4_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "'"
+                                        para4_Grp_Code = " or Para4 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "'"
                                     ElseIf pIintCounter = 4 Then
-                                        pgcs5 = pgcs5 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "'"
-                                        pgcs5 = " or Para5 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "'"
+                                        para5_Grp_Code = para5_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "'"
+                                        para5_Grp_Code = " or Para5 not in ('" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "'"
                                     End If
                                 Next
                                 para_Grp_Code = para_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para1).Value & "", "'", "''") & "',''"
-                                pgcs2 = pgcs2 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "',''"
-                                pgcs3 = pgcs3 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "',''"
-                                pgcs4 = pgcs4 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "',''"
-                                pgcs5 = pgcs5 & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "',''"
+                                para2_Grp_Code = para2_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para2).Value & "", "'", "''") & "',''"
+                                para3_Grp_Code = para3_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para3).Value & "", "'", "''") & "',''"
+                                para4_Grp_Code = para4_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para4).Value & "", "'", "''") & "',''"
+                                para5_Grp_Code = para5_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_Para5).Value & "", "'", "''") & "',''"
                                 BCN_Grp_Code = BCN_Grp_Code & ",'" & Replace(KpGridW1.Grid.Rows(RowGrp_Code.Index).Cells(GrdTag_BCN).Value & "", "'", "''") & "',''"
 
-                                para_All_Grp_Code = para_Grp_Code & " And " & pgcs2 & ",'')" & pgcs3 & ",'')" & pgcs4 & ",'')" & pgcs5 & ",'')" & BCN_Grp_Code & ",'')" & ",'')"
+                                para_All_Grp_Code = para_Grp_Code & " And " & para2_Grp_Code & ",'')" & para3_Grp_Code & ",'')" & para4_Grp_Code & ",'')" & para5_Grp_Code & ",'')" & BCN_Grp_Code & ",'')" & ",'')"
 
 
                             End If
                         Next
-                        para_All_Grp_Code = para_Grp_Code & " And " & pgcs2 & ",'')" & pgcs3 & ",'')" & pgcs4 & ",'')" & pgcs5 & ",'')" & BCN_Grp_Code & ",'')" & ",'')"
+                        para_All_Grp_Code = para_Grp_Code & " And " & para2_Grp_Code & ",'')" & para3_Grp_Code & ",'')" & para4_Grp_Code & ",'')" & para5_Grp_Code & ",'')" & BCN_Grp_Code & ",'')" & ",'')"
 
                         para_All_Grp_Code = "( " & para_All_Grp_Code & " )"
 
-                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, para_All_Grp_Code, pgcs2, pgcs3, pgcs4, pgcs5, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
+                        LoadAdjustParameter(RefListParaAdjust, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).ItemCode, ConfInventoryVij.udtInvParameterDet.NumberofParameter, ModVchCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MainUnitName, para_All_Grp_Code, para2_Grp_Code, para3_Grp_Code, para4_Grp_Code, para5_Grp_Code, vchData.VchDate, , vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).MatCentCode, vchData.GridInfo(Me.KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin, KpGridW1.Grid.CurrentCell.RowIndex + 1)
 
                         txtParaAdjust.Text = ""
                         txtParaAdjust.SelectionStart = 1

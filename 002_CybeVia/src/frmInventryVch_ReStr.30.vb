@@ -42,7 +42,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' Fills the voucher from pending source vouchers. PendingVchCode is a comma-separated list of
     ''' source voucher codes. For the rectype branches below whose pending option is off,
     ''' PendingRefCode is overwritten with the refcodes this method finds. Otherwise the caller's
-    ''' value is passed through. One loader call fills pvt, which then drives the item grid, the
+    ''' value is passed through. One loader call fills PendingVchData, which then drives the item grid, the
     ''' bill sundry grid, the tran2 and VchBinItem temp rows and the total labels.
     ''' </summary>
     Private Sub LoadPendingVchData_Others(ByRef PendingVchCode As String, Optional ByRef PendingRefCode As String = "", Optional ByRef PendingItemSrno As String = "", Optional ByRef ParaSrno As String = "")
@@ -51,7 +51,7 @@ Partial Public Class frmInventryVch_ReStr
         Dim rs As Recordset
         Dim i As Integer
         Dim strAllVchCode() As String
-        Dim pvt As TranSaleVchHeaderDetails
+        Dim PendingVchData As TranSaleVchHeaderDetails
         Dim ptd As TranSaleVchHeaderDetails
         strAllVchCode = Split(PendingVchCode, ",")
         ' Only whole-number tokens reach the SQL IN lists below, so the text from PendingVchCode
@@ -94,16 +94,16 @@ Partial Public Class frmInventryVch_ReStr
                     rs.MoveNext()
                 Loop
                 ' The loader receives the freshly built refcode list through PendingRefCode.
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' With the pending option on, PendingRefCode is passed through exactly as the caller
             ' gave it.
             ElseIf .RectypeAdjustID = 16 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ' Rectype 17 is loaded only when the purchase quotation pending option is on. With the
-            ' option off, no branch here sets pvt for 17.
+            ' option off, no branch here sets PendingVchData for 17.
             ElseIf .RectypeAdjustID = 17 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Rectype 21 uses the same shape of query as rectype 16. Here the outer rows are
             ' limited to rectype 21 and method = 1, so the sums cover only those rows.
@@ -124,14 +124,14 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf .RectypeAdjustID = 16 And ConfInventoryVij.udtInvPurchaseQuotationDet.EnablePendingPurchQuotation = True Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Rectype 29 goes through the finished-goods loader, which takes no FormID argument.
             If .RectypeAdjustID = 29 Then
-                pvt = LoadPendingSaleInvVch_ref_TrackFinishGoods_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno)
+                PendingVchData = LoadPendingSaleInvVch_ref_TrackFinishGoods_DLL(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno)
             End If
             ' Sale challan (8) with the pending option off builds its own refcode list, like the
             ' quotation branches.
@@ -153,10 +153,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf .RectypeAdjustID = 8 And ConfInventoryVij.udtInvSaleChalanDet.EnablePendingSaleChallan = True Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
 
             'Here We are Getting Pending & its Reffere Voucher Code 
@@ -179,12 +179,12 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' With pending sale quotations on, PendingRefCode from the caller is used unchanged.
             ElseIf .RectypeAdjustID = 1 And ConfInventoryVij.udtInvSaleQuotationDet.EnablePendingSaleQuotation = True Then
 
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Purchase order (18). Only refcodes that appear on rectype 18 rows with method other
             ' than 3 in the chosen vouchers are picked. The sums still take every row of those
@@ -206,10 +206,10 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvPurchaseOrderDet.EnablePendingPurchOrder = True And .RectypeAdjustID = 18 Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' This Rectype = 34 test must stay ahead of the plain RectypeAdjustID = 3 test below,
             ' because that ElseIf would also match. Here the outer rows carry no rectype filter.
@@ -231,7 +231,7 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = False And .RectypeAdjustID = 3 Then
 
@@ -253,16 +253,16 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ' Rectypes 37, 38 and 39 always reach these ElseIfs, since the branches above them
             ' require RectypeAdjustID = 3.
             ElseIf .RectypeAdjustID = 38 Or .RectypeAdjustID = 37 Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ElseIf .RectypeAdjustID = 39 Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             ElseIf ConfInventoryVij.udtInvSaleOrderDet.EnablePendingSaleOrder = True And .RectypeAdjustID = 3 Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
             End If
             ' Purchase challan (25) limits the summed rows to rectype 25.
             If ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = False And .RectypeAdjustID = 25 Then
@@ -283,17 +283,17 @@ Partial Public Class frmInventryVch_ReStr
                     PendingRefCode = PendingRefCode & "," & rs.Fields("refcode").Value
                     rs.MoveNext()
                 Loop
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             ElseIf ConfInventoryVij.udtInvPurchaseChalanDet.EnablePendingPurchChallan = True And .RectypeAdjustID = 25 Then
-                pvt = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
+                PendingVchData = MasterStuctures.LoadPendingSaleInvVch_ref_Others(PendingVchCode, InventryVchtype, ModVchCode, .RectypeAdjustID, PendingItemSrno, PendingRefCode, ParaSrno, FormID)
 
             End If
             ' Grid data comes from whichever loader branch ran. If RectypeAdjustID matched none of
-            ' them, pvt keeps its default value.
-            .GridInfo = pvt.GridInfo
+            ' them, PendingVchData keeps its default value.
+            .GridInfo = PendingVchData.GridInfo
             .GridInfoConsumed = ptd.GridInfoConsumed
-            .GridBSInfo = pvt.GridBSInfo
+            .GridBSInfo = PendingVchData.GridBSInfo
             'Bug FCNo. 0791   
             .udtSalesman.SpecifySalesman1 = udtVchSalemanDetail.SpecifySalesman1
             .udtSalesman.SalesmanName1 = udtVchSalemanDetail.SalesmanName1
@@ -316,7 +316,7 @@ Partial Public Class frmInventryVch_ReStr
             '----------------------------------
 
 
-            .SalePurType = pvt.SalePurType
+            .SalePurType = PendingVchData.SalePurType
             ' The sale type code from the source voucher is shown by name, and STypes is reloaded
             ' so later calculations use that sale type's settings.
             txtSaleType.TextBox1.Text = C_MS.MasterCode2Name(.SalePurType)
@@ -325,22 +325,22 @@ Partial Public Class frmInventryVch_ReStr
 
             ' The material centre comes from the source voucher. The text box shows its name while
             ' vchData keeps the code.
-            .MatCent = pvt.MatCent
-            txtMatCent.TextBox1.Text = C_MS.MasterCode2Name(pvt.MatCent)
+            .MatCent = PendingVchData.MatCent
+            txtMatCent.TextBox1.Text = C_MS.MasterCode2Name(PendingVchData.MatCent)
             ' Party billing details are taken over from the source voucher field by field.
-            .udtBillingDetail.AadharNo = pvt.udtBillingDetail.AadharNo
-            .udtBillingDetail.Add1 = pvt.udtBillingDetail.Add1
-            .udtBillingDetail.Add2 = pvt.udtBillingDetail.Add2
-            .udtBillingDetail.Add3 = pvt.udtBillingDetail.Add3
-            .udtBillingDetail.Add4 = pvt.udtBillingDetail.Add4
-            .udtBillingDetail.EmailName = pvt.udtBillingDetail.EmailName
-            .udtBillingDetail.GSTReportBasis = pvt.udtBillingDetail.GSTReportBasis
-            .udtBillingDetail.GSTTin = pvt.udtBillingDetail.GSTTin
-            .udtBillingDetail.ITPan = pvt.udtBillingDetail.ITPan
-            .udtBillingDetail.MobileNo = pvt.udtBillingDetail.MobileNo
-            .udtBillingDetail.PartyName = pvt.udtBillingDetail.PartyName
-            .udtBillingDetail.StateName = pvt.udtBillingDetail.StateName
-            .udtBillingDetail.TypeDealer = pvt.udtBillingDetail.TypeDealer
+            .udtBillingDetail.AadharNo = PendingVchData.udtBillingDetail.AadharNo
+            .udtBillingDetail.Add1 = PendingVchData.udtBillingDetail.Add1
+            .udtBillingDetail.Add2 = PendingVchData.udtBillingDetail.Add2
+            .udtBillingDetail.Add3 = PendingVchData.udtBillingDetail.Add3
+            .udtBillingDetail.Add4 = PendingVchData.udtBillingDetail.Add4
+            .udtBillingDetail.EmailName = PendingVchData.udtBillingDetail.EmailName
+            .udtBillingDetail.GSTReportBasis = PendingVchData.udtBillingDetail.GSTReportBasis
+            .udtBillingDetail.GSTTin = PendingVchData.udtBillingDetail.GSTTin
+            .udtBillingDetail.ITPan = PendingVchData.udtBillingDetail.ITPan
+            .udtBillingDetail.MobileNo = PendingVchData.udtBillingDetail.MobileNo
+            .udtBillingDetail.PartyName = PendingVchData.udtBillingDetail.PartyName
+            .udtBillingDetail.StateName = PendingVchData.udtBillingDetail.StateName
+            .udtBillingDetail.TypeDealer = PendingVchData.udtBillingDetail.TypeDealer
 
             ' The same billing details are mirrored into udtVchGSTReportDetail. This must run
             ' after the copy above, because it reads from vchData.udtBillingDetail.

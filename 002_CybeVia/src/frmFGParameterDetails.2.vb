@@ -26,7 +26,7 @@ Partial Public Class frmFGParameterDetails
         Dim fontName As String = "BOLD"
         Dim FirsrEnablecolumn As Integer
         Dim GridWid As Integer
-        Dim Cntj11 As Integer
+        Dim ParaIdx As Integer
         Dim c As Integer
 
         'FOR GRID PROPERTY SETTING
@@ -107,10 +107,10 @@ Partial Public Class frmFGParameterDetails
         ' Parameter columns are assumed to sit at consecutive indexes starting at GrdTag_Param1.
         ' Their visibility and their configured widths must already be set before this point,
         ' because only hidden columns are summed.
-        For Cntj11 = 0 To ConfigNoOfParaDefine - 1
-            If KpGridW1.Grid.Columns(GrdTag_Param1 + Cntj11).Visible = False Then
-                If FirsrEnablecolumn = 0 Then FirsrEnablecolumn = Cntj11
-                GridWid = GridWid + KpGridW1.Grid.Columns(GrdTag_Param1 + Cntj11).Width
+        For ParaIdx = 0 To ConfigNoOfParaDefine - 1
+            If KpGridW1.Grid.Columns(GrdTag_Param1 + ParaIdx).Visible = False Then
+                If FirsrEnablecolumn = 0 Then FirsrEnablecolumn = ParaIdx
+                GridWid = GridWid + KpGridW1.Grid.Columns(GrdTag_Param1 + ParaIdx).Width
             End If
         Next
 

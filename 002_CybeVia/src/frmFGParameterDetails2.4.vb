@@ -312,15 +312,15 @@ Partial Public Class FrmFGParameterDetails2
     End Sub
 
     Private Sub txtNumber_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNumber.Text_KeyDown
-        Dim CfntK As Integer
+        Dim ColIdx As Integer
         ' Escape returns before anything else, so the cell keeps its previous value.
         If e.KeyCode = Keys.Escape Then Exit Sub
         ' StartGridcol becomes the next visible column to the right in the current row. If there
-        ' is none, it stays at the current column. CfntK is reused when moving below.
+        ' is none, it stays at the current column. ColIdx is reused when moving below.
         Dim StartGridcol As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
-        For CfntK = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
-            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CfntK).Visible = True Then
-                StartGridcol = CfntK
+        For ColIdx = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColIdx).Visible = True Then
+                StartGridcol = ColIdx
                 Exit For
             End If
         Next
@@ -360,7 +360,7 @@ Partial Public Class FrmFGParameterDetails2
             e.SuppressKeyPress = True
             EnterKey_NotValid = True
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> StartGridcol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or StartGridcol > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CfntK)
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(ColIdx)
                 KpGridW1.Focus()
             Else
                 ' This branch moves to the Param 1 cell of the following row.

@@ -14,7 +14,7 @@ Partial Public Class frmInventryVch_ReStr
 
         Dim od As NewMasterService.udtMasterItem
 
-        Dim aqz As Integer
+        Dim ColIdx As Integer
 
         Dim strtemp6_ As NewGlobalConstant.Galaxy
         Dim lstGalaxy As List(Of NewGlobalConstant.Galaxy)
@@ -264,21 +264,21 @@ Partial Public Class frmInventryVch_ReStr
         strInsertQuery = ""
         strInsertQuery = strInsertQuery & "Insert into  tran2 ("
 
-        For aqz = 0 To lstGalaxy.Count - 1
-            strtemp6_ = lstGalaxy.Item(aqz)
-            If aqz > 0 Then strInsertQuery = strInsertQuery & ","
+        For ColIdx = 0 To lstGalaxy.Count - 1
+            strtemp6_ = lstGalaxy.Item(ColIdx)
+            If ColIdx > 0 Then strInsertQuery = strInsertQuery & ","
             strInsertQuery = strInsertQuery & strtemp6_.ColumnName
             strtemp6_ = Nothing
-        Next aqz
+        Next ColIdx
 
         strInsertQuery = strInsertQuery & ") values ("
-        aqz = 0
-        For aqz = 0 To lstGalaxy.Count - 1
-            strtemp6_ = lstGalaxy.Item(aqz)
-            If aqz > 0 Then strInsertQuery = strInsertQuery & ","
+        ColIdx = 0
+        For ColIdx = 0 To lstGalaxy.Count - 1
+            strtemp6_ = lstGalaxy.Item(ColIdx)
+            If ColIdx > 0 Then strInsertQuery = strInsertQuery & ","
             strInsertQuery = strInsertQuery & strtemp6_.ColumnValue
             strtemp6_ = Nothing
-        Next aqz
+        Next ColIdx
 
         strInsertQuery = strInsertQuery & " )"
         C_EQ.RunTmpSqlQueryExecute(strInsertQuery, 1)

@@ -344,7 +344,7 @@ Partial Public Class frmItem
     ''' mapped.
     ''' </summary>
     Private Sub LoadOptionalText()
-        Dim Ire As Integer
+        Dim FldIdx As Integer
         Dim I0 As Integer
         Dim J1 As Integer
         Dim I1 As Integer
@@ -465,65 +465,65 @@ Partial Public Class frmItem
             ' group.
             Call LoadConfigMastOptFld(GlobalConstant.C_MS.MasterName2Code(txtGrpName.TextBox1.Text, ClsSrvType.mtAccGRP, 0))
             If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld > 0 Then
-                For Ire = 0 To GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1
-                    LB(Ire).Text = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Name
-                    LB(Ire).Visible = True
-                    TB(Ire).Visible = True
-                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).MaitainData = "Yes" Then
-                        If Ire = 0 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF1
-                        If Ire = 1 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF2
-                        If Ire = 2 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF3
-                        If Ire = 3 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF4
-                        If Ire = 4 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF5
-                        If Ire = 5 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF6
-                        If Ire = 6 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF7
-                        If Ire = 7 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF8
-                        If Ire = 8 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF9
-                        If Ire = 9 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF10
-                        If Ire = 10 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF11
-                        If Ire = 11 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF12
-                        If Ire = 12 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF13
-                        If Ire = 13 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF14
-                        If Ire = 14 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF15
-                        If Ire = 15 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF16
-                        If Ire = 16 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF17
-                        If Ire = 17 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF18
-                        If Ire = 18 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF19
-                        If Ire = 19 Then LM(Ire).ListLoadType = ListLoadType.Itm_OF20
-                        LM(Ire).Name = "LM(" & Ire & ")"
-                        LM(Ire).Visible = True
-                        LM(Ire).TabIndex = TB(Ire).TabIndex
-                        LM(Ire).BringToFront()
-                        RemoveHandler LM(Ire).Text_KeyDown, AddressOf Text_KeyDown
-                        AddHandler LM(Ire).Text_KeyDown, AddressOf Text_KeyDown
-                        LM(Ire).Width = 305
-                        LM(Ire).Top = TB(Ire).Top
-                        LM(Ire).Left = TB(Ire).Left
-                        TB(Ire).Visible = False
+                For FldIdx = 0 To GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(0).NoofOptFld - 1
+                    LB(FldIdx).Text = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Name
+                    LB(FldIdx).Visible = True
+                    TB(FldIdx).Visible = True
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).MaitainData = "Yes" Then
+                        If FldIdx = 0 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF1
+                        If FldIdx = 1 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF2
+                        If FldIdx = 2 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF3
+                        If FldIdx = 3 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF4
+                        If FldIdx = 4 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF5
+                        If FldIdx = 5 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF6
+                        If FldIdx = 6 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF7
+                        If FldIdx = 7 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF8
+                        If FldIdx = 8 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF9
+                        If FldIdx = 9 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF10
+                        If FldIdx = 10 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF11
+                        If FldIdx = 11 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF12
+                        If FldIdx = 12 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF13
+                        If FldIdx = 13 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF14
+                        If FldIdx = 14 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF15
+                        If FldIdx = 15 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF16
+                        If FldIdx = 16 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF17
+                        If FldIdx = 17 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF18
+                        If FldIdx = 18 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF19
+                        If FldIdx = 19 Then LM(FldIdx).ListLoadType = ListLoadType.Itm_OF20
+                        LM(FldIdx).Name = "LM(" & FldIdx & ")"
+                        LM(FldIdx).Visible = True
+                        LM(FldIdx).TabIndex = TB(FldIdx).TabIndex
+                        LM(FldIdx).BringToFront()
+                        RemoveHandler LM(FldIdx).Text_KeyDown, AddressOf Text_KeyDown
+                        AddHandler LM(FldIdx).Text_KeyDown, AddressOf Text_KeyDown
+                        LM(FldIdx).Width = 305
+                        LM(FldIdx).Top = TB(FldIdx).Top
+                        LM(FldIdx).Left = TB(FldIdx).Left
+                        TB(FldIdx).Visible = False
                         Application.DoEvents()
                     Else
-                        If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Text" Then
-                            TB(Ire).TextLoadType = TextLoadType.ProperCase
-                            TB(Ire).Width = 305
+                        If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Type = "Text" Then
+                            TB(FldIdx).TextLoadType = TextLoadType.ProperCase
+                            TB(FldIdx).Width = 305
                         End If
                     End If
-                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Numeric" Then
-                        TB(Ire).TextLoadType = TextLoadType.NumbericDeci
-                        TB(Ire).TextDecimalLen = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Deci
-                        TB(Ire).Width = 125
-                        If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = "0.00"
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Type = "Numeric" Then
+                        TB(FldIdx).TextLoadType = TextLoadType.NumbericDeci
+                        TB(FldIdx).TextDecimalLen = GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Deci
+                        TB(FldIdx).Width = 125
+                        If TB(FldIdx).TextBox1.Text = "" Then TB(FldIdx).TextBox1.Text = "0.00"
                     End If
-                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Yes/No" Then
-                        TB(Ire).TextLoadType = TextLoadType.YesNo
-                        TB(Ire).Width = 22
-                        If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = "N"
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Type = "Yes/No" Then
+                        TB(FldIdx).TextLoadType = TextLoadType.YesNo
+                        TB(FldIdx).Width = 22
+                        If TB(FldIdx).TextBox1.Text = "" Then TB(FldIdx).TextBox1.Text = "N"
                     End If
-                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(Ire).Type = "Date" Then
-                        TB(Ire).TextLoadType = TextLoadType.DateText
-                        TB(Ire).Width = 125
-                        If TB(Ire).TextBox1.Text = "" Then TB(Ire).TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
+                    If GlobalConstant.ConfItmMasterOpnFldVij.udtMasterOpFldConfigItem(FldIdx).Type = "Date" Then
+                        TB(FldIdx).TextLoadType = TextLoadType.DateText
+                        TB(FldIdx).Width = 125
+                        If TB(FldIdx).TextBox1.Text = "" Then TB(FldIdx).TextBox1.Text = Format(CompanyInfoIxdatix.FYBegin, "dd-MM-yyyy")
                     End If
-                Next Ire
+                Next FldIdx
             End If
         End If
     End Sub

@@ -21,85 +21,85 @@ Partial Public Class frmInventryVch
             RecJD = C_EQ.RunTmpSqlQueryExecute(strQ, 1)
         End If
 
-        Dim GG As List(Of Galaxy) = New List(Of Galaxy)
-        GG.Add(New Galaxy("VchCode", KP_LongValue(ModVchCode)))
-        GG.Add(New Galaxy("VchType", InventryVchtype))
-        GG.Add(New Galaxy("VchNo", KP_StringValue(vchData.Vchno)))
-        GG.Add(New Galaxy("MasterCode", vchData.GridInfo(ItemSrno).ItemCode))
-        GG.Add(New Galaxy("ItemSrNo", ItemSrno + 1))
-        GG.Add(New Galaxy("JobID", KP_StringValue(txtJobID.TextBox1.Text)))
-        GG.Add(New Galaxy("SrNo", 1))
-        GG.Add(New Galaxy("Method", 1))
-        GG.Add(New Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
-        GG.Add(New Galaxy("ProcessID", C_MS.MasterName2Code(txtJobProcess.TextBox1.Text, 206, 0)))
-        GG.Add(New Galaxy("RefCode", KP_LongValue(0)))
-        GG.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
-        GG.Add(New Galaxy("MasterCode2", vchData.Party))
-        GG.Add(New Galaxy("MasterCode3", 0))
+        Dim RowCols As List(Of Galaxy) = New List(Of Galaxy)
+        RowCols.Add(New Galaxy("VchCode", KP_LongValue(ModVchCode)))
+        RowCols.Add(New Galaxy("VchType", InventryVchtype))
+        RowCols.Add(New Galaxy("VchNo", KP_StringValue(vchData.Vchno)))
+        RowCols.Add(New Galaxy("MasterCode", vchData.GridInfo(ItemSrno).ItemCode))
+        RowCols.Add(New Galaxy("ItemSrNo", ItemSrno + 1))
+        RowCols.Add(New Galaxy("JobID", KP_StringValue(txtJobID.TextBox1.Text)))
+        RowCols.Add(New Galaxy("SrNo", 1))
+        RowCols.Add(New Galaxy("Method", 1))
+        RowCols.Add(New Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
+        RowCols.Add(New Galaxy("ProcessID", C_MS.MasterName2Code(txtJobProcess.TextBox1.Text, 206, 0)))
+        RowCols.Add(New Galaxy("RefCode", KP_LongValue(0)))
+        RowCols.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
+        RowCols.Add(New Galaxy("MasterCode2", vchData.Party))
+        RowCols.Add(New Galaxy("MasterCode3", 0))
         If vchData.GridInfo(ItemSrno).MainQty < 0 Then
-            GG.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))
-            GG.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU * -1))
+            RowCols.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))
+            RowCols.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU * -1))
         Else
-            GG.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty))
-            GG.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU))
+            RowCols.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty))
+            RowCols.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU))
         End If
 
-        GG.Add(New Galaxy("v2", vchData.GridInfo(ItemSrno).MainUnit))
+        RowCols.Add(New Galaxy("v2", vchData.GridInfo(ItemSrno).MainUnit))
         If vchData.GridInfo(ItemSrno).MainQty < 0 Then
-            GG.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty * -1))
+            RowCols.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty * -1))
         Else
-            GG.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty))
+            RowCols.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty))
         End If
 
-        GG.Add(New Galaxy("v4", vchData.GridInfo(ItemSrno).MainUnit))
-        GG.Add(New Galaxy("v5", vchData.GridInfo(ItemSrno).ListPriceMU))
-        GG.Add(New Galaxy("v6", vchData.GridInfo(ItemSrno).ConFAU))
-        GG.Add(New Galaxy("v7", vchData.GridInfo(ItemSrno).ConFTypeAU))
+        RowCols.Add(New Galaxy("v4", vchData.GridInfo(ItemSrno).MainUnit))
+        RowCols.Add(New Galaxy("v5", vchData.GridInfo(ItemSrno).ListPriceMU))
+        RowCols.Add(New Galaxy("v6", vchData.GridInfo(ItemSrno).ConFAU))
+        RowCols.Add(New Galaxy("v7", vchData.GridInfo(ItemSrno).ConFTypeAU))
         If vchData.GridInfo(ItemSrno).AltQty < 0 Then
-            GG.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty * -1))
+            RowCols.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty * -1))
         Else
-            GG.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty))
+            RowCols.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty))
         End If
 
-        GG.Add(New Galaxy("v9", vchData.GridInfo(ItemSrno).AltUnit))
-        GG.Add(New Galaxy("v10", vchData.GridInfo(ItemSrno).ListPriceAU))
-        GG.Add(New Galaxy("v11", vchData.GridInfo(ItemSrno).ConFSU))
-        GG.Add(New Galaxy("v12", vchData.GridInfo(ItemSrno).ConFTypeSU))
+        RowCols.Add(New Galaxy("v9", vchData.GridInfo(ItemSrno).AltUnit))
+        RowCols.Add(New Galaxy("v10", vchData.GridInfo(ItemSrno).ListPriceAU))
+        RowCols.Add(New Galaxy("v11", vchData.GridInfo(ItemSrno).ConFSU))
+        RowCols.Add(New Galaxy("v12", vchData.GridInfo(ItemSrno).ConFTypeSU))
         If vchData.GridInfo(ItemSrno).SubQty < 0 Then
-            GG.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty * -1))
+            RowCols.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty * -1))
         Else
-            GG.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty))
+            RowCols.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty))
         End If
 
-        GG.Add(New Galaxy("v14", vchData.GridInfo(ItemSrno).SubUnit))
-        GG.Add(New Galaxy("v16", 0))
-        GG.Add(New Galaxy("v17", 0))
-        GG.Add(New Galaxy("v18", 0))
-        GG.Add(New Galaxy("v19", vchData.GridInfo(ItemSrno).ListPriceSU))
-        GG.Add(New Galaxy("v20", 0))
-        GG.Add(New Galaxy("Remarks", KP_StringValue("")))
-        GG.Add(New Galaxy("RecType", 803))
+        RowCols.Add(New Galaxy("v14", vchData.GridInfo(ItemSrno).SubUnit))
+        RowCols.Add(New Galaxy("v16", 0))
+        RowCols.Add(New Galaxy("v17", 0))
+        RowCols.Add(New Galaxy("v18", 0))
+        RowCols.Add(New Galaxy("v19", vchData.GridInfo(ItemSrno).ListPriceSU))
+        RowCols.Add(New Galaxy("v20", 0))
+        RowCols.Add(New Galaxy("Remarks", KP_StringValue("")))
+        RowCols.Add(New Galaxy("RecType", 803))
 
 
         strQ = "Select * from VchItemParameterDetails where  FormID = '" & FormID & "' and   ItemSrNo = " & ItemSrno + 1 & ""
         RecPara = C_EQ.RunTmpSqlQueryReturn(strQ, 1)
         If RecPara.RecordCount = 0 Then
-            GG.Add(New Galaxy("Para1", KP_StringValue("")))
-            GG.Add(New Galaxy("Para2", KP_StringValue("")))
-            GG.Add(New Galaxy("Para3", KP_StringValue("")))
-            GG.Add(New Galaxy("Para4", KP_StringValue("")))
-            GG.Add(New Galaxy("Para5", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para1", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para2", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para3", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para4", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para5", KP_StringValue("")))
         Else
-            GG.Add(New Galaxy("Para1", KP_StringValue(RecPara.Fields("Para1").Value)))
-            GG.Add(New Galaxy("Para2", KP_StringValue(RecPara.Fields("Para2").Value)))
-            GG.Add(New Galaxy("Para3", KP_StringValue(RecPara.Fields("Para3").Value)))
-            GG.Add(New Galaxy("Para4", KP_StringValue(RecPara.Fields("Para4").Value)))
-            GG.Add(New Galaxy("Para5", KP_StringValue(RecPara.Fields("Para5").Value)))
+            RowCols.Add(New Galaxy("Para1", KP_StringValue(RecPara.Fields("Para1").Value)))
+            RowCols.Add(New Galaxy("Para2", KP_StringValue(RecPara.Fields("Para2").Value)))
+            RowCols.Add(New Galaxy("Para3", KP_StringValue(RecPara.Fields("Para3").Value)))
+            RowCols.Add(New Galaxy("Para4", KP_StringValue(RecPara.Fields("Para4").Value)))
+            RowCols.Add(New Galaxy("Para5", KP_StringValue(RecPara.Fields("Para5").Value)))
         End If
         strQ = ""
         strQ = strQ + "UPDATE VchJobDetails set "
-        For I As Integer = 0 To GG.Count - 1
-            With GG(I)
+        For I As Integer = 0 To RowCols.Count - 1
+            With RowCols(I)
                 If I > 0 Then strQ = strQ + ","
                 strQ = strQ & .ColumnName & " = " & .ColumnValue & ""
             End With
@@ -126,85 +126,85 @@ Partial Public Class frmInventryVch
             RecJD = C_EQ.RunTmpSqlQueryExecute(strQ, 1)
         End If
 
-        Dim GG As List(Of Galaxy) = New List(Of Galaxy)
-        GG.Add(New Galaxy("VchCode", KP_LongValue(ModVchCode)))
-        GG.Add(New Galaxy("VchType", InventryVchtype))
-        GG.Add(New Galaxy("VchNo", KP_StringValue(vchData.Vchno)))
-        GG.Add(New Galaxy("MasterCode", vchData.GridInfo(ItemSrno).ItemCode))
-        GG.Add(New Galaxy("ItemSrNo", ItemSrno + 1))
-        GG.Add(New Galaxy("JobID", KP_StringValue(txtJobID.TextBox1.Text)))
-        GG.Add(New Galaxy("SrNo", 1))
-        GG.Add(New Galaxy("Method", 1))
-        GG.Add(New Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
-        GG.Add(New Galaxy("ProcessID", 1443))
-        GG.Add(New Galaxy("RefCode", KP_LongValue(0)))
-        GG.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
-        GG.Add(New Galaxy("MasterCode2", vchData.Party2))
-        GG.Add(New Galaxy("MasterCode3", 0))
+        Dim RowCols As List(Of Galaxy) = New List(Of Galaxy)
+        RowCols.Add(New Galaxy("VchCode", KP_LongValue(ModVchCode)))
+        RowCols.Add(New Galaxy("VchType", InventryVchtype))
+        RowCols.Add(New Galaxy("VchNo", KP_StringValue(vchData.Vchno)))
+        RowCols.Add(New Galaxy("MasterCode", vchData.GridInfo(ItemSrno).ItemCode))
+        RowCols.Add(New Galaxy("ItemSrNo", ItemSrno + 1))
+        RowCols.Add(New Galaxy("JobID", KP_StringValue(txtJobID.TextBox1.Text)))
+        RowCols.Add(New Galaxy("SrNo", 1))
+        RowCols.Add(New Galaxy("Method", 1))
+        RowCols.Add(New Galaxy("DueDated", "#" & Format(txtJobDueDate2.TextDateBefore, "dd-MMM-yyyy") & "#"))
+        RowCols.Add(New Galaxy("ProcessID", 1443))
+        RowCols.Add(New Galaxy("RefCode", KP_LongValue(0)))
+        RowCols.Add(New Galaxy("MasterCode1", vchData.GridInfo(ItemSrno).ItemCode))
+        RowCols.Add(New Galaxy("MasterCode2", vchData.Party2))
+        RowCols.Add(New Galaxy("MasterCode3", 0))
         If vchData.GridInfo(ItemSrno).MainQty < 0 Then
-            GG.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))
+            RowCols.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty * -1))
         Else
-            GG.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty))
+            RowCols.Add(New Galaxy("v1", vchData.GridInfo(ItemSrno).MainQty))
         End If
 
-        GG.Add(New Galaxy("v2", vchData.GridInfo(ItemSrno).MainUnit))
+        RowCols.Add(New Galaxy("v2", vchData.GridInfo(ItemSrno).MainUnit))
         If vchData.GridInfo(ItemSrno).MainQty < 0 Then
-            GG.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty * -1))
-            GG.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU * -1))
+            RowCols.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty * -1))
+            RowCols.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU * -1))
         Else
-            GG.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty))
-            GG.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU))
+            RowCols.Add(New Galaxy("v3", vchData.GridInfo(ItemSrno).MainQty))
+            RowCols.Add(New Galaxy("v15", vchData.GridInfo(ItemSrno).MainQty * vchData.GridInfo(ItemSrno).ListPriceMU))
         End If
 
-        GG.Add(New Galaxy("v4", vchData.GridInfo(ItemSrno).MainUnit))
-        GG.Add(New Galaxy("v5", vchData.GridInfo(ItemSrno).ListPriceMU))
-        GG.Add(New Galaxy("v6", vchData.GridInfo(ItemSrno).ConFAU))
-        GG.Add(New Galaxy("v7", vchData.GridInfo(ItemSrno).ConFTypeAU))
+        RowCols.Add(New Galaxy("v4", vchData.GridInfo(ItemSrno).MainUnit))
+        RowCols.Add(New Galaxy("v5", vchData.GridInfo(ItemSrno).ListPriceMU))
+        RowCols.Add(New Galaxy("v6", vchData.GridInfo(ItemSrno).ConFAU))
+        RowCols.Add(New Galaxy("v7", vchData.GridInfo(ItemSrno).ConFTypeAU))
         If vchData.GridInfo(ItemSrno).AltQty < 0 Then
-            GG.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty * -1))
+            RowCols.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty * -1))
         Else
-            GG.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty))
+            RowCols.Add(New Galaxy("v8", vchData.GridInfo(ItemSrno).AltQty))
         End If
 
-        GG.Add(New Galaxy("v9", vchData.GridInfo(ItemSrno).AltUnit))
-        GG.Add(New Galaxy("v10", vchData.GridInfo(ItemSrno).ListPriceAU))
-        GG.Add(New Galaxy("v11", vchData.GridInfo(ItemSrno).ConFSU))
-        GG.Add(New Galaxy("v12", vchData.GridInfo(ItemSrno).ConFTypeSU))
+        RowCols.Add(New Galaxy("v9", vchData.GridInfo(ItemSrno).AltUnit))
+        RowCols.Add(New Galaxy("v10", vchData.GridInfo(ItemSrno).ListPriceAU))
+        RowCols.Add(New Galaxy("v11", vchData.GridInfo(ItemSrno).ConFSU))
+        RowCols.Add(New Galaxy("v12", vchData.GridInfo(ItemSrno).ConFTypeSU))
         If vchData.GridInfo(ItemSrno).SubQty < 0 Then
-            GG.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty * -1))
+            RowCols.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty * -1))
         Else
-            GG.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty))
+            RowCols.Add(New Galaxy("v13", vchData.GridInfo(ItemSrno).SubQty))
         End If
 
-        GG.Add(New Galaxy("v14", vchData.GridInfo(ItemSrno).SubUnit))
-        GG.Add(New Galaxy("v16", 0))
-        GG.Add(New Galaxy("v17", 0))
-        GG.Add(New Galaxy("v18", 0))
-        GG.Add(New Galaxy("v19", vchData.GridInfo(ItemSrno).ListPriceSU))
-        GG.Add(New Galaxy("v20", 0))
-        GG.Add(New Galaxy("Remarks", KP_StringValue("")))
-        GG.Add(New Galaxy("RecType", 801))
+        RowCols.Add(New Galaxy("v14", vchData.GridInfo(ItemSrno).SubUnit))
+        RowCols.Add(New Galaxy("v16", 0))
+        RowCols.Add(New Galaxy("v17", 0))
+        RowCols.Add(New Galaxy("v18", 0))
+        RowCols.Add(New Galaxy("v19", vchData.GridInfo(ItemSrno).ListPriceSU))
+        RowCols.Add(New Galaxy("v20", 0))
+        RowCols.Add(New Galaxy("Remarks", KP_StringValue("")))
+        RowCols.Add(New Galaxy("RecType", 801))
 
 
         strQ = "Select * from VchItemParameterDetails where  FormID = '" & FormID & "' and   ItemSrNo = " & ItemSrno + 1 & ""
         RecPara = C_EQ.RunTmpSqlQueryReturn(strQ, 1)
         If RecPara.RecordCount = 0 Then
-            GG.Add(New Galaxy("Para1", KP_StringValue("")))
-            GG.Add(New Galaxy("Para2", KP_StringValue("")))
-            GG.Add(New Galaxy("Para3", KP_StringValue("")))
-            GG.Add(New Galaxy("Para4", KP_StringValue("")))
-            GG.Add(New Galaxy("Para5", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para1", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para2", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para3", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para4", KP_StringValue("")))
+            RowCols.Add(New Galaxy("Para5", KP_StringValue("")))
         Else
-            GG.Add(New Galaxy("Para1", KP_StringValue(RecPara.Fields("Para1").Value)))
-            GG.Add(New Galaxy("Para2", KP_StringValue(RecPara.Fields("Para2").Value)))
-            GG.Add(New Galaxy("Para3", KP_StringValue(RecPara.Fields("Para3").Value)))
-            GG.Add(New Galaxy("Para4", KP_StringValue(RecPara.Fields("Para4").Value)))
-            GG.Add(New Galaxy("Para5", KP_StringValue(RecPara.Fields("Para5").Value)))
+            RowCols.Add(New Galaxy("Para1", KP_StringValue(RecPara.Fields("Para1").Value)))
+            RowCols.Add(New Galaxy("Para2", KP_StringValue(RecPara.Fields("Para2").Value)))
+            RowCols.Add(New Galaxy("Para3", KP_StringValue(RecPara.Fields("Para3").Value)))
+            RowCols.Add(New Galaxy("Para4", KP_StringValue(RecPara.Fields("Para4").Value)))
+            RowCols.Add(New Galaxy("Para5", KP_StringValue(RecPara.Fields("Para5").Value)))
         End If
         strQ = ""
         strQ = strQ + "UPDATE VchJobDetails set "
-        For I As Integer = 0 To GG.Count - 1
-            With GG(I)
+        For I As Integer = 0 To RowCols.Count - 1
+            With RowCols(I)
                 If I > 0 Then strQ = strQ + ","
                 strQ = strQ & .ColumnName & " = " & .ColumnValue & ""
             End With

@@ -143,19 +143,19 @@ Partial Public Class frmInventryVch_ReStr
 
                     cmdStr = " INSERT INTO TrackFinishGoods ("
                     For cnt As Integer = 0 To tmpList.Count - 1
-                        Dim co As Galaxy = tmpList(cnt)
+                        Dim ColPair As Galaxy = tmpList(cnt)
                         If (cnt > 0) Then
                             cmdStr = cmdStr & ","
                         End If
-                        cmdStr = cmdStr & co.ColumnName
+                        cmdStr = cmdStr & ColPair.ColumnName
                     Next
                     cmdStr = cmdStr & ") values ( "
                     For cnt As Integer = 0 To tmpList.Count - 1
-                        Dim co As Galaxy = tmpList(cnt)
+                        Dim ColPair As Galaxy = tmpList(cnt)
                         If (cnt > 0) Then
                             cmdStr = cmdStr & ","
                         End If
-                        cmdStr = cmdStr & co.ColumnValue
+                        cmdStr = cmdStr & ColPair.ColumnValue
                     Next
                     cmdStr = cmdStr & " )"
 
@@ -169,19 +169,19 @@ Partial Public Class frmInventryVch_ReStr
 
                     cmdStr = " INSERT INTO TrackFinishGoods2 ("
                     For cnt As Integer = 0 To tmpList.Count - 1
-                        Dim co As Galaxy = tmpList(cnt)
+                        Dim ColPair As Galaxy = tmpList(cnt)
                         If (cnt > 0) Then
                             cmdStr = cmdStr & ","
                         End If
-                        cmdStr = cmdStr & co.ColumnName
+                        cmdStr = cmdStr & ColPair.ColumnName
                     Next
                     cmdStr = cmdStr & ") values ( "
                     For cnt As Integer = 0 To tmpList.Count - 1
-                        Dim co As Galaxy = tmpList(cnt)
+                        Dim ColPair As Galaxy = tmpList(cnt)
                         If (cnt > 0) Then
                             cmdStr = cmdStr & ","
                         End If
-                        cmdStr = cmdStr & co.ColumnValue
+                        cmdStr = cmdStr & ColPair.ColumnValue
                     Next
                     cmdStr = cmdStr & " )"
 
@@ -279,20 +279,20 @@ Partial Public Class frmInventryVch_ReStr
                         cmdStr += "Insert into  VchItemParameterDetails ("
                         Dim cnt As Integer
                         For cnt = 0 To tmpList.Count - 1
-                            Dim co As Galaxy = tmpList(cnt)
+                            Dim ColPair As Galaxy = tmpList(cnt)
                             If (cnt > 0) Then
                                 cmdStr = cmdStr & ","
                             End If
-                            cmdStr = cmdStr & co.ColumnName
+                            cmdStr = cmdStr & ColPair.ColumnName
                         Next
                         cmdStr = cmdStr & ") values ("
                         cnt = 0
                         For cnt = 0 To tmpList.Count - 1
-                            Dim co As Galaxy = tmpList(cnt)
+                            Dim ColPair As Galaxy = tmpList(cnt)
                             If (cnt > 0) Then
                                 cmdStr = cmdStr & ","
                             End If
-                            cmdStr = cmdStr & co.ColumnValue
+                            cmdStr = cmdStr & ColPair.ColumnValue
                         Next
                         cmdStr = cmdStr & " )"
 

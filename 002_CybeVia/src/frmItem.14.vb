@@ -308,9 +308,9 @@ Partial Public Class frmItem
             Msg = "You are not authorized to Modify this master."
         ElseIf Len(Trim(txtName.TextBox1.Text)) = 0 Then
             Msg = "Master Name is Blank. "
-        ElseIf C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 6, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), 6, 0) Then
+        ElseIf C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItem, 0) > 0 And ModMasterCode <> C_MS.MasterName2Code(txtName.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItem, 0) Then
             Msg = "Master Name Already Exists."
-        ElseIf C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0) = 0 Then
+        ElseIf C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItemGrp, 0) = 0 Then
             Msg = "Invalid Item Group."
         ElseIf C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0) = 0 Then
             Msg = "Invalid Unit."
@@ -332,7 +332,7 @@ Partial Public Class frmItem
         udtItem.Name = txtName.TextBox1.Text
         udtItem.AliasName = txtAlias.TextBox1.Text
         udtItem.PrintName = txtPrintName.TextBox1.Text
-        udtItem.UnderGrp = C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), 5, 0)
+        udtItem.UnderGrp = C_MS.MasterName2Code(txtGrpName.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterItemGrp, 0)
         udtItem.MainUnit = C_MS.MasterName2Code(txtUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
         udtItem.AltUnit = C_MS.MasterName2Code(txtAltUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
         udtItem.SubUnit = C_MS.MasterName2Code(txtSubUnit.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterUnit, 0)
@@ -374,16 +374,16 @@ Partial Public Class frmItem
         udtItem.ExpiryDays = Val(txtBatchDayExpiry.TextBox1.Text)
         udtItem.StkValueMethod = Math.Max(txtStkValuation.ListBox1.SelectedIndex, 0) : udtItem.SpcStkValueMethod = MasterYesNo2TrueFalse(txtStkValMethod.TextBox1.Text)
         udtItem.SpcSalesAcc = MasterYesNo2TrueFalse(txtSpcSaleAcc.TextBox1.Text)
-        udtItem.SalesAccName = C_MS.MasterName2Code(txtSaleAcc.TextBox1.Text.Replace("'", "''"), 2, 0)
+        udtItem.SalesAccName = C_MS.MasterName2Code(txtSaleAcc.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterAcc, 0)
         udtItem.SpcPurcAcc = MasterYesNo2TrueFalse(txtSpcPurAcc.TextBox1.Text)
-        udtItem.PurAccName = C_MS.MasterName2Code(txtPurAccount.TextBox1.Text.Replace("'", "''"), 2, 0)
+        udtItem.PurAccName = C_MS.MasterName2Code(txtPurAccount.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterAcc, 0)
         udtItem.SpcSalesAccYesNo = MasterYesNo2TrueFalse(txtSaleAccYesNo.TextBox1.Text)
         udtItem.SpcPurcAccYesNo = MasterYesNo2TrueFalse(txtPurAccYesNo.TextBox1.Text)
         udtItem.SpcDefMC = MasterYesNo2TrueFalse(txtSpcMC.TextBox1.Text)
-        udtItem.MCName = C_MS.MasterName2Code(txtMC.TextBox1.Text.Replace("'", "''"), 11, 0)
+        udtItem.MCName = C_MS.MasterName2Code(txtMC.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterMC, 0)
         udtItem.FreezeMC = MasterYesNo2TrueFalse(txtFrzMC.TextBox1.Text)
         udtItem.SpcDefVender = MasterYesNo2TrueFalse(txtVenderAccYesNo.TextBox1.Text)
-        udtItem.DefVender = C_MS.MasterName2Code(txtVender.TextBox1.Text.Replace("'", "''"), 2, 0)
+        udtItem.DefVender = C_MS.MasterName2Code(txtVender.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterAcc, 0)
         udtItem.SpcSalesDisStru = MasterYesNo2TrueFalse(txtSaleDisStructure.TextBox1.Text)
         udtItem.SaleSpcDiscount = C_MS.MasterName2Code(txtSaleSpcDiscount.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstDisStructure, 0)
         udtItem.SaleCompDis = txtSaleDisComp.TextBox1.Text
@@ -404,7 +404,7 @@ Partial Public Class frmItem
         udtItem.DefaultPurchaseMultiPriceList = Math.Max(txtDefaultPurchasePrice.ListBox1.SelectedIndex, 0)
         udtItem.EnableSPCalConfig = MasterYesNo2TrueFalse(txtSpCalConfig.TextBox1.Text)
         udtItem.EnableTagBomProcessBOM = MasterYesNo2TrueFalse(txtEnableTagProcessBom.TextBox1.Text)
-        udtItem.TagBomProcessBOM = C_MS.MasterName2Code(txtTagProccessBom.TextBox1.Text.Replace("'", "''"), 15, 0)
+        udtItem.TagBomProcessBOM = C_MS.MasterName2Code(txtTagProccessBom.TextBox1.Text.Replace("'", "''"), GlobalConstant.ConstMasterBOM, 0)
         udtItem.EnableSalemanCommision = MasterYesNo2TrueFalse(txtSpcSalesman.TextBox1.Text)
         ' The serial-number and batch structure settings chosen in their dialogs.
         GetItemSrnoDetails(udtSrNo)
@@ -413,7 +413,7 @@ Partial Public Class frmItem
         ' The Multiple Alias grid's rows, up to the first without an alias, are the item's other
         ' aliases (barcodes) in MasterMultiAlias: alias, quantity, unit, sale and purchase price, MRP
         ' and minimum sale price, numbered from 1. An added item's rows are cleared for the next one.
-        Dim ItemCode As Long = C_MS.MasterName2Code(udtItem.Name.Replace("'", "''"), 6, 0)
+        Dim ItemCode As Long = C_MS.MasterName2Code(udtItem.Name.Replace("'", "''"), GlobalConstant.ConstMasterItem, 0)
         GlobalConstant.KP_Query("Delete From MasterMultiAlias where MasterCode = ?", 1, ItemCode)
         For Each R As DataGridViewRow In KpGridMultiAlias.Grid.Rows
             If Len(R.Cells(0).Value & "") = 0 Then Exit For

@@ -15,7 +15,7 @@ Partial Public Class frmItemSaleParameter
     ''' the full-match query's result.
     ''' </summary>
     Private Sub ConfigSettingParameterPriceList(ByVal rowIndex As Integer, ByVal Par1 As String, ByVal Par2 As String, ByVal Par3 As String, ByVal Par4 As String, ByVal Par5 As String, ByRef LastParty As Long, ByRef Master_Code As Long, ByRef VchDated As DateTime, Optional ByRef ParaColIndex As Integer = 0)
-        Dim GatePassChecked As Boolean
+        Dim PriceFound As Boolean
 
         ' Turns missing values into empty strings so that the Replace calls below never run on
         ' Nothing. An empty parameter then matches only rows stored with an empty parameter.
@@ -41,15 +41,15 @@ Partial Public Class frmItemSaleParameter
 
         ClsRs = New ADODB.Recordset
         ClsRs.CursorLocation = CursorLocationEnum.adUseClient
-        ' GatePassChecked starts False, so this first stage always runs: party-specific rows (Type
+        ' PriceFound starts False, so this first stage always runs: party-specific rows (Type
         ' 5) that match all five parameters.
-        If GatePassChecked = False Then
+        If PriceFound = False Then
             ' Dated <= voucher date keeps out price entries that take effect after the voucher.
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
 
             If ClsRs.RecordCount > 0 Then
-                GatePassChecked = True
+                PriceFound = True
                 ' One SalePrice fills all three sale price columns and the list price, at two
                 ' decimals. Discount and markup use the configured item discount decimals.
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
@@ -65,7 +65,7 @@ Partial Public Class frmItemSaleParameter
         End If
         ' Stage 2, still by party and Type 5. When a parameter column was edited, only that
         ' parameter must match and the other four are ignored.
-        If GatePassChecked = False Then
+        If PriceFound = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 5 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
 
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
@@ -103,7 +103,7 @@ Partial Public Class frmItemSaleParameter
             ' Only the current record's fields are read. If several rows qualify, the latest-dated
             ' one comes first and is used.
             If ClsRs.RecordCount > 0 Then
-                GatePassChecked = True
+                PriceFound = True
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
@@ -119,7 +119,7 @@ Partial Public Class frmItemSaleParameter
 
         ' Stage 3 falls back from the party to the party's group, using Type 6 rows that match all
         ' five parameters.
-        If GatePassChecked = False Then
+        If PriceFound = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
 
             SqlStr_ParGrp = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyGrp = " & C_MS.MasterCode2ParGrpCode(LastParty) & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
@@ -128,7 +128,7 @@ Partial Public Class frmItemSaleParameter
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr_ParGrp & " ORDER BY Dated DESC ", 0)
 
             If ClsRs.RecordCount > 0 Then
-                GatePassChecked = True
+                PriceFound = True
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
@@ -142,7 +142,7 @@ Partial Public Class frmItemSaleParameter
         End If
         ' Stage 4 uses Type 6 rows. The single-parameter queries match on the party group, while
         ' the full-match query just below matches on the party code.
-        If GatePassChecked = False Then
+        If PriceFound = False Then
             SqlStr = "SELECT *  FROM PartyPriceStracture where Dated <= " & C_MS.getLongDate(VchDated) & " and ItemCode = " & Master_Code & "  and PartyCode = " & LastParty & " and VchType = " & Vchtype & " and Type = 6 and Parameter1 = '" & Par1 & "'  and Parameter2 = '" & Par2 & "'  and Parameter3 = '" & Par3 & "'  and Parameter4 = '" & Par4 & "'  and Parameter5 = '" & Par5 & "' "
             ClsRs = C_EQ.RunSqlQueryReturn(SqlStr & " ORDER BY Dated DESC ", 0)
 
@@ -176,7 +176,7 @@ Partial Public Class frmItemSaleParameter
             End If
 
             If ClsRs.RecordCount > 0 Then
-                GatePassChecked = True
+                PriceFound = True
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice1).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice2).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)
                 KpGridW1.Grid.Rows.Item(rowIndex).Cells(GrdTag_SalePrice3).Value = KPCurrencyFormat(ClsRs.Fields("SalePrice").Value, 2)

@@ -11,7 +11,7 @@ Partial Public Class frmItemPurchaseParameter2
     ''' price cells keep their existing values.
     ''' </summary>
     Private Sub ConfigSettingParameterPriceList(ByRef rowIndex As Integer, ByRef Par1 As String, ByRef Par2 As String, ByRef Par3 As String, ByRef Par4 As String, ByRef Par5 As String, ByRef LastParty As Long, ByRef Master_Code As Long, ByRef VchDated As Date, Optional ByRef ParaColIndex As Integer = 0)
-        Dim Row_Selected As Boolean
+        Dim PriceFound As Boolean
         Dim rsTemp11 As New Recordset
         Dim Query As String
         Dim Query2 As String
@@ -25,11 +25,11 @@ Partial Public Class frmItemPurchaseParameter2
         Dim SqlPar4 As String = Replace(Par4, "'", "''")
         Dim SqlPar5 As String = Replace(Par5, "'", "''")
         rsTemp11.CursorLocation = CursorLocationEnum.adUseClient
-        ' Row_Selected is set only when a lookup returns rows. Each later stage runs only while it
+        ' PriceFound is set only when a lookup returns rows. Each later stage runs only while it
         ' is still False, so a more specific match always wins over a broader one.
-        Row_Selected = False
+        PriceFound = False
 
-        If Row_Selected = False Then
+        If PriceFound = False Then
             Query = "SELECT *  FROM PartyPriceStracture" _
                     & " where Dated <= " & C_MS.getLongDate(VchDated) _
                     & " and ItemCode = " & Master_Code _
@@ -53,7 +53,7 @@ Partial Public Class frmItemPurchaseParameter2
                     & " and Parameter4 = '" & SqlPar4 & "' " _
                     & " and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             If rsTemp11.RecordCount > 0 Then
-                Row_Selected = True
+                PriceFound = True
                 ' All three sale prices and the list price get the same SalePrice value. They are
                 ' formatted as currency with 2 decimals.
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -72,7 +72,7 @@ Partial Public Class frmItemPurchaseParameter2
             rsTemp11 = Nothing
         End If
 
-        If Row_Selected = False Then
+        If PriceFound = False Then
             Query2 = "SELECT *  FROM PartyPriceStracture" _
                     & " where Dated <= " & C_MS.getLongDate(VchDated) _
                     & " and ItemCode = " & Master_Code _
@@ -127,7 +127,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and Type = 5 and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             End If
             If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
-                Row_Selected = True
+                PriceFound = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -142,7 +142,7 @@ Partial Public Class frmItemPurchaseParameter2
 
         ' The group is derived from the supplier code through C_MS.MasterCode2ParGrpCode.
         ' Group-level settings are stored as Type 6 and are matched on PartyGrp, not PartyCode.
-        If Row_Selected = False Then
+        If PriceFound = False Then
             Query3 = "SELECT *  FROM PartyPriceStracture" _
                      & " where Dated <= " & C_MS.getLongDate(VchDated) _
                      & " and ItemCode = " & Master_Code _
@@ -164,7 +164,7 @@ Partial Public Class frmItemPurchaseParameter2
                      & " and Parameter4 = '" & SqlPar4 & "' " _
                      & " and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             If rsTemp11.RecordCount > 0 Then
-                Row_Selected = True
+                PriceFound = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
@@ -177,7 +177,7 @@ Partial Public Class frmItemPurchaseParameter2
             rsTemp11 = Nothing
         End If
 
-        If Row_Selected = False Then
+        If PriceFound = False Then
             Query4 = "SELECT *  FROM PartyPriceStracture" _
                     & " where Dated <= " & C_MS.getLongDate(VchDated) _
                     & " and ItemCode = " & Master_Code _
@@ -231,7 +231,7 @@ Partial Public Class frmItemPurchaseParameter2
                         & " and Type = 6 and Parameter5 = '" & SqlPar5 & "' ORDER BY Dated DESC ")
             End If
             If rsTemp11 IsNot Nothing AndAlso rsTemp11.RecordCount > 0 Then
-                Row_Selected = True
+                PriceFound = True
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice1).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice2).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)
                 KpGridW1.Grid.Rows(rowIndex).Cells(GrdTag_SalePrice3).Value = GlobalConstant.KPCurrencyFormat((rsTemp11.Fields("SalePrice").Value), 2)

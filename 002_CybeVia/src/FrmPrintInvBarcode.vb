@@ -61,13 +61,13 @@ Public Class FrmPrintInvBarcode
         ' Element 0 is whatever precedes the first "<#Row$>" marker; the loop below starts at 1,
         ' so it is never drawn.
         Dim P_TmpStr As Object = Split(P_BarString, "<#Row$>")
-        Dim Llp As Object : Dim NewRow As Object
+        Dim LabelNo As Object : Dim NewRow As Object
         Dim FNT_Color, currentcolor, fntbold As Object
         Dim Col As Object
         Dim ICol As Object
         ' udtBarCodeToPrint must hold an entry for every index from P_StartRow to P_TotalCount.
-        For Llp = P_StartRow To P_TotalCount Step 1
-            Label5.Text = "Page " & Llp & " of " & P_TotalCount
+        For LabelNo = P_StartRow To P_TotalCount Step 1
+            Label5.Text = "Page " & LabelNo & " of " & P_TotalCount
             For ICol = 1 To UBound(P_TmpStr) Step 1
                 NewRow = Split(P_TmpStr(ICol), "<#Col$>")
                 ' Field 12 (left) and field 11 (top) are relative to the label, so the cell origin
@@ -78,7 +78,7 @@ Public Class FrmPrintInvBarcode
                 Dim DF_YN As Object = NewRow(26)
                 Dim fieldval1 As String = ""
                 If NewRow(3).ToString.Length > 0 Then
-                    fieldval1 = GetDataFromSQLQuery(NewRow(3).ToString, udtBarCodeToPrint(Llp).MasterCode, udtBarCodeToPrint(Llp).ItemRow, udtBarCodeToPrint(Llp).ParamRow, udtBarCodeToPrint(Llp).BarCode)
+                    fieldval1 = GetDataFromSQLQuery(NewRow(3).ToString, udtBarCodeToPrint(LabelNo).MasterCode, udtBarCodeToPrint(LabelNo).ItemRow, udtBarCodeToPrint(LabelNo).ParamRow, udtBarCodeToPrint(LabelNo).BarCode)
                 End If
                 Dim BarEncrptYN As String = ""
                 Dim BarEncrptkey As Long = 0
@@ -157,7 +157,7 @@ Public Class FrmPrintInvBarcode
 
                         If NewRow(28) = "Composite" Then
                             Dim strr As String = ""
-                            strr = CompositeBarCodeStr(Llp, NewRow(29), udtBarCodeToPrint(Llp).MasterCode, udtBarCodeToPrint(Llp).ItemRow, udtBarCodeToPrint(Llp).ParamRow)
+                            strr = CompositeBarCodeStr(LabelNo, NewRow(29), udtBarCodeToPrint(LabelNo).MasterCode, udtBarCodeToPrint(LabelNo).ItemRow, udtBarCodeToPrint(LabelNo).ParamRow)
                             fieldval1 = strr
                             If fieldval1 = "" Then : fieldval1 = "Blank" : End If
                         End If
@@ -181,7 +181,7 @@ Public Class FrmPrintInvBarcode
                 ElseIf NewRow(2) = "Bar-Code" And DF_YN = "N" Then
                     If NewRow(28) = "Composite" Then
                         Dim strr As String = ""
-                        strr = CompositeBarCodeStr(Llp, NewRow(29), udtBarCodeToPrint(Llp).MasterCode, udtBarCodeToPrint(Llp).ItemRow, udtBarCodeToPrint(Llp).ParamRow)
+                        strr = CompositeBarCodeStr(LabelNo, NewRow(29), udtBarCodeToPrint(LabelNo).MasterCode, udtBarCodeToPrint(LabelNo).ItemRow, udtBarCodeToPrint(LabelNo).ParamRow)
                         fieldval1 = strr
                     End If
                     ' Replacing an empty value keeps the encoder from ever getting an empty
@@ -234,12 +234,12 @@ Public Class FrmPrintInvBarcode
                 P_BarRow = P_BarRow + 1
                 ' A new page starts only when the rows are full and labels remain, so no empty
                 ' page follows the last label.
-                If (P_BarRow > P_PerRow) And (Llp <> P_TotalCount) Then
+                If (P_BarRow > P_PerRow) And (LabelNo <> P_TotalCount) Then
                     i = P_LblFixedTop
                     P_BarRow = 1 : P_BarCol = 1 : JJ = 0 : i = 0
                     P_CurrentPage = P_CurrentPage + 1
                     ' The next PrintPage call resumes at the label after the last one drawn.
-                    P_StartRow = Llp + 1
+                    P_StartRow = LabelNo + 1
                     ' HasMorePages makes the framework raise PrintPage again for the next page.
                     e.HasMorePages = True : Exit Sub
                 End If

@@ -158,7 +158,7 @@ Partial Public Class frmItemParameter
         Next
 
 
-        Dim han As Integer
+        Dim ParamIdx As Integer
         Dim handleName As Integer
 
         ' The group master is loaded with the real group code before ItemGrpCode may be replaced
@@ -197,32 +197,32 @@ Partial Public Class frmItemParameter
 
         End If
 
-        ' The loop reveals GrdTag_Param1 + han, which relies on Param1 to Param5 having
-        ' consecutive indices. Only han 0 to 4 receive a caption and a setting.
-        For han = 0 To ConfigParam.SrNo - 1
-            KpGridW1.Grid.Columns(GrdTag_Param1 + han).Visible = True
-            If han = 0 Then
-                KpGridW1.Grid.Columns(GrdTag_Param1 + han).Name = ConfigParam.ParaCaption1
+        ' The loop reveals GrdTag_Param1 + ParamIdx, which relies on Param1 to Param5 having
+        ' consecutive indices. Only ParamIdx 0 to 4 receive a caption and a setting.
+        For ParamIdx = 0 To ConfigParam.SrNo - 1
+            KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Visible = True
+            If ParamIdx = 0 Then
+                KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Name = ConfigParam.ParaCaption1
                 ' Each setting is stored as max characters, five @ signs, then the predefine
                 ' value. For example, ParaMaxChr1 = 20 gives "20@@@@@" followed by Predefine1. A
                 ' reader splits on the five-@ separator, so neither part may contain it.
-                tmpParaSetting(han) = ConfigParam.ParaMaxChr1 & "@@@@@" & ConfigParam.Predefine1
+                tmpParaSetting(ParamIdx) = ConfigParam.ParaMaxChr1 & "@@@@@" & ConfigParam.Predefine1
             End If
-            If han = 1 Then
-                KpGridW1.Grid.Columns(GrdTag_Param1 + han).Name = ConfigParam.ParaCaption2
-                tmpParaSetting(han) = ConfigParam.ParaMaxChr2 & "@@@@@" & ConfigParam.Predefine2
+            If ParamIdx = 1 Then
+                KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Name = ConfigParam.ParaCaption2
+                tmpParaSetting(ParamIdx) = ConfigParam.ParaMaxChr2 & "@@@@@" & ConfigParam.Predefine2
             End If
-            If han = 2 Then
-                KpGridW1.Grid.Columns(GrdTag_Param1 + han).Name = ConfigParam.ParaCaption3
-                tmpParaSetting(han) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine3
+            If ParamIdx = 2 Then
+                KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Name = ConfigParam.ParaCaption3
+                tmpParaSetting(ParamIdx) = ConfigParam.ParaMaxChr3 & "@@@@@" & ConfigParam.Predefine3
             End If
-            If han = 3 Then
-                KpGridW1.Grid.Columns(GrdTag_Param1 + han).Name = ConfigParam.ParaCaption4
-                tmpParaSetting(han) = ConfigParam.ParaMaxChr4 & "@@@@@" & ConfigParam.Predefine4
+            If ParamIdx = 3 Then
+                KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Name = ConfigParam.ParaCaption4
+                tmpParaSetting(ParamIdx) = ConfigParam.ParaMaxChr4 & "@@@@@" & ConfigParam.Predefine4
             End If
-            If han = 4 Then
-                KpGridW1.Grid.Columns(GrdTag_Param1 + han).Name = ConfigParam.ParaCaption5
-                tmpParaSetting(han) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
+            If ParamIdx = 4 Then
+                KpGridW1.Grid.Columns(GrdTag_Param1 + ParamIdx).Name = ConfigParam.ParaCaption5
+                tmpParaSetting(ParamIdx) = ConfigParam.ParaMaxChr5 & "@@@@@" & ConfigParam.Predefine5
             End If
         Next
 
@@ -481,9 +481,9 @@ Partial Public Class frmItemParameter
 
         ' Finds the first visible column of row 0 for the starting cell, because DataGridView
         ' rejects a hidden cell as CurrentCell. If no column is visible, handleName stays 0.
-        For han = 0 To KpGridW1.Grid.ColumnCount - 1
-            If KpGridW1.Grid.Rows(0).Cells(han).Visible = True Then
-                handleName = han
+        For ParamIdx = 0 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(0).Cells(ParamIdx).Visible = True Then
+                handleName = ParamIdx
                 Exit For
             End If
         Next

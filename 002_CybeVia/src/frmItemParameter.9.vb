@@ -612,26 +612,26 @@ Partial Public Class frmItemParameter
                 Exit Sub
             End If
         End If
-        Dim Ics As Integer
-        Dim Nce As Integer
-        Nce = KpGridW1.Grid.CurrentCell.ColumnIndex
-        nColumn = Nce
+        Dim ScanCol As Integer
+        Dim NextVisibleCol As Integer
+        NextVisibleCol = KpGridW1.Grid.CurrentCell.ColumnIndex
+        nColumn = NextVisibleCol
         ' Searches to the right of the current column for the first visible cell. If one is found,
-        ' Ics and Nce both hold its index. If none is found, Nce stays at the current column and
-        ' Ics ends at ColumnCount.
-        For Ics = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
-            If KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(Ics).Visible = True Then
-                Nce = Ics
+        ' ScanCol and NextVisibleCol both hold its index. If none is found, NextVisibleCol stays at the current column and
+        ' ScanCol ends at ColumnCount.
+        For ScanCol = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(ScanCol).Visible = True Then
+                NextVisibleCol = ScanCol
                 Exit For
             End If
         Next
         If e.KeyCode = Keys.Enter Then
             ' And binds tighter than Or, so this reads as (a later visible column exists And the
-            ' current column is not 75) Or Nce is past 75. The move uses Ics, which equals Nce
+            ' current column is not 75) Or NextVisibleCol is past 75. The move uses ScanCol, which equals NextVisibleCol
             ' whenever the search found a column. Every other case makes Enter wrap to the next
             ' row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> Nce And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or Nce > 75 Then
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(Ics)
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> NextVisibleCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or NextVisibleCol > 75 Then
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(ScanCol)
             Else
                 ' The wrap target on the next row is the first match in this order: column 0 when
                 ' BCN_Manual is shown, then Batch_Manual, ManufDate, ExpDate, and otherwise

@@ -3,12 +3,12 @@ Partial Public Class frmJobCardCreation
     Inherits System.Windows.Forms.Form
 
     Private Sub InsertRefFrom_Order(ByRef RefcodePending As String)
-        Dim Locarc As ADODB.Recordset, SrNo As Integer, SqlStr As String, LocGalaxy As List(Of Galaxy)
+        Dim RefRs As ADODB.Recordset, SrNo As Integer, SqlStr As String, LocGalaxy As List(Of Galaxy)
         Dim GrpData As MasterStuctures.udtMasterItemGrp
         Dim LPara1 As String, LPara2 As String, LPara3 As String, LPara4 As String, LPara5 As String, I As Integer, ParGrp As Long
         Dim Locarc1 As ADODB.Recordset, LocRs As ADODB.Recordset
         Try
-            Locarc = New ADODB.Recordset
+            RefRs = New ADODB.Recordset
             Locarc1 = New ADODB.Recordset
             LocRs = New ADODB.Recordset
             vchData.VchDate = txtDateNepali.TextDateBefore
@@ -22,20 +22,20 @@ Partial Public Class frmJobCardCreation
             SqlStr = SqlStr & " (select RefNo from VchItemRef  as vr where vr.RefCode = v.refcode and method = 1) as RefNo , "
             SqlStr = SqlStr & " sum(mainQty) as mQty ,sum(altqty) as aQty,sum(subqty) as sQty"
             SqlStr = SqlStr & " from VchItemRef   as v where method <> 3 and  refcode in (" & RefcodePending & ")  group by refcode,ItemCode,Para1,Para2,Para3,Para4,Para5"
-            Locarc = C_EQ.RunSqlQueryReturn(SqlStr, 1)
-            While Not Locarc.EOF
-                txtParty.TextBox1.Text = C_MS.MasterCode2Name(Locarc.Fields("partycode").Value)
+            RefRs = C_EQ.RunSqlQueryReturn(SqlStr, 1)
+            While Not RefRs.EOF
+                txtParty.TextBox1.Text = C_MS.MasterCode2Name(RefRs.Fields("partycode").Value)
                 SqlStr = "Insert into  VchItemRef (FormID,SrNo,ItemCode,Method) VALUES "
-                SqlStr = SqlStr & " (" & "'" & FormID & "'" & "," & SrNo + 1 & "," & Locarc.Fields("ItemCode").Value & ",3  )"
+                SqlStr = SqlStr & " (" & "'" & FormID & "'" & "," & SrNo + 1 & "," & RefRs.Fields("ItemCode").Value & ",3  )"
                 Locarc1 = C_EQ.RunTmpSqlQueryExecute(SqlStr)
 
 
                 LocGalaxy = New List(Of Galaxy)
                 LocGalaxy.Add(New Galaxy("Vchcode", CStr(ModVchCode)))
                 LocGalaxy.Add(New Galaxy("SrNo", CStr(KP_LongValue(SrNo + 1))))
-                LocGalaxy.Add(New Galaxy("RefNo", KP_StringValue(CStr(Locarc.Fields("RefNo").Value)))) '-- Item Detailed Ref No
+                LocGalaxy.Add(New Galaxy("RefNo", KP_StringValue(CStr(RefRs.Fields("RefNo").Value)))) '-- Item Detailed Ref No
                 LocGalaxy.Add(New Galaxy("ItemSrNo", CStr(1)))
-                LocGalaxy.Add(New Galaxy("RefCode", CStr(KP_LongValue(Locarc.Fields("RefCode").Value))))
+                LocGalaxy.Add(New Galaxy("RefCode", CStr(KP_LongValue(RefRs.Fields("RefCode").Value))))
                 LocGalaxy.Add(New Galaxy("Method", CStr(3)))
                 LocGalaxy.Add(New Galaxy("RecType", CStr(53)))
                 If txtType2.TextBox1.Text = "Against Order" Then
@@ -45,22 +45,22 @@ Partial Public Class frmJobCardCreation
                 End If
                 LocGalaxy.Add(New Galaxy("VchType", CStr(InventryVchtype)))
                 LocGalaxy.Add(New Galaxy("PartyCode", CStr(vchData.Party)))
-                LocGalaxy.Add(New Galaxy("ItemCode", CStr(Locarc.Fields("ItemCode").Value)))
+                LocGalaxy.Add(New Galaxy("ItemCode", CStr(RefRs.Fields("ItemCode").Value)))
                 LocGalaxy.Add(New Galaxy("MCCode", CStr(vchData.MatCent)))
                 LocGalaxy.Add(New Galaxy("BinCode", CStr(1395)))
                 LocGalaxy.Add(New Galaxy("RefGrp", CStr(0)))
-                LocGalaxy.Add(New Galaxy("MainQty", CStr(KP_DoubleValue(CStr(Locarc.Fields("MQty").Value), 0))))
-                LocGalaxy.Add(New Galaxy("AltQty", CStr(KP_DoubleValue(CStr(Locarc.Fields("AQty").Value), 0))))
-                LocGalaxy.Add(New Galaxy("SubQty", CStr(KP_DoubleValue(CStr(Locarc.Fields("SQty").Value), 0))))
+                LocGalaxy.Add(New Galaxy("MainQty", CStr(KP_DoubleValue(CStr(RefRs.Fields("MQty").Value), 0))))
+                LocGalaxy.Add(New Galaxy("AltQty", CStr(KP_DoubleValue(CStr(RefRs.Fields("AQty").Value), 0))))
+                LocGalaxy.Add(New Galaxy("SubQty", CStr(KP_DoubleValue(CStr(RefRs.Fields("SQty").Value), 0))))
                 LocGalaxy.Add(New Galaxy("Amount", CStr(KP_DoubleValue(CStr(0), 0))))
 
-                LPara1 = Locarc.Fields("Para1").Value
-                LPara2 = Locarc.Fields("Para2").Value
-                LPara3 = Locarc.Fields("Para3").Value
-                LPara4 = Locarc.Fields("Para4").Value
-                LPara5 = Locarc.Fields("Para5").Value
+                LPara1 = RefRs.Fields("Para1").Value
+                LPara2 = RefRs.Fields("Para2").Value
+                LPara3 = RefRs.Fields("Para3").Value
+                LPara4 = RefRs.Fields("Para4").Value
+                LPara5 = RefRs.Fields("Para5").Value
 
-                ParGrp = C_MS.MasterCode2ParGrpCode(Locarc.Fields("ItemCode").Value)
+                ParGrp = C_MS.MasterCode2ParGrpCode(RefRs.Fields("ItemCode").Value)
                 GrpData = LoadItemGrpMaster(ParGrp)
                 ConfigParam = C_Config.LoadConfigParameter(ParGrp)
                 If GrpData.ParameterConfigType = MasterStuctures.ConfigDefinedType.NoConfig Then ParGrp = -1
@@ -108,16 +108,16 @@ Partial Public Class frmJobCardCreation
                         SqlStr = SqlStr & .ColumnName & " = " & .ColumnValue
                     End With
                 Next
-                SqlStr = SqlStr & " where SrNo = " & SrNo + 1 & " and ItemCode =  " & Locarc.Fields("ItemCode").Value & " and Method = 3  and FormID = '" & FormID & "'"
+                SqlStr = SqlStr & " where SrNo = " & SrNo + 1 & " and ItemCode =  " & RefRs.Fields("ItemCode").Value & " and Method = 3  and FormID = '" & FormID & "'"
 
-                InsertRefParameter(Locarc.Fields("ItemSrNo").Value, Locarc.Fields("ParaItemSrno").Value, Locarc.Fields("Vchcode").Value, Locarc.Fields("MQty").Value, Locarc.Fields("AQty").Value, Locarc.Fields("SQty").Value)
+                InsertRefParameter(RefRs.Fields("ItemSrNo").Value, RefRs.Fields("ParaItemSrno").Value, RefRs.Fields("Vchcode").Value, RefRs.Fields("MQty").Value, RefRs.Fields("AQty").Value, RefRs.Fields("SQty").Value)
 
                 Application.DoEvents()
 
                 C_EQ.RunTmpSqlQueryExecute(SqlStr, 1)
 
                 SrNo = SrNo + 1
-                Locarc.MoveNext()
+                RefRs.MoveNext()
             End While
         Catch ex As Exception
             MsgBox(ex.Message)

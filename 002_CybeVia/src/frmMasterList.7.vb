@@ -10,7 +10,7 @@ Partial Public Class frmMasterList
         Dim Mritem As ListViewItem
         Dim Fldvalue(3) As String
         Dim Mrs As ADODB.Recordset
-        Dim xgp As Point
+        Dim tPoint As Point
         Dim tempTooltip As New ToolTip()
         Dim strSql As String
 
@@ -29,11 +29,11 @@ Partial Public Class frmMasterList
         MastList.FullRowSelect = True
 
         Cursor.Current = Cursors.WaitCursor
-        xgp = Cursor.Position
+        tPoint = Cursor.Position
         ' Moves the tooltip one cursor height down so it sits below the pointer rather than under
         ' it.
-        xgp.Y = xgp.Y + Me.Cursor.Size.Height
-        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(xgp))
+        tPoint.Y = tPoint.Y + Me.Cursor.Size.Height
+        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(tPoint))
 
         Mrs = New ADODB.Recordset
         strSql = " select  code,name,alias,printname  from master1 where mastertype=8 order by name "
@@ -76,7 +76,7 @@ Partial Public Class frmMasterList
         Dim Mritem As ListViewItem
         Dim Fldvalue(5) As String
         Dim Mrs As ADODB.Recordset
-        Dim xgp As Point
+        Dim tPoint As Point
         Dim tempTooltip As New ToolTip()
         Dim i As Integer
         Dim strSql As String
@@ -99,9 +99,9 @@ Partial Public Class frmMasterList
         ' Lets the cleared list and its new columns repaint before the blocking query runs.
         Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
-        xgp = Cursor.Position
-        xgp.Y = xgp.Y + Me.Cursor.Size.Height
-        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(xgp))
+        tPoint = Cursor.Position
+        tPoint.Y = tPoint.Y + Me.Cursor.Size.Height
+        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(tPoint))
         Mrs = New ADODB.Recordset
         ' Top 1 returns a single parent name even if several mastertype 3 rows share the code.
         ' When there is no match the column is NULL and shows blank.
@@ -240,7 +240,7 @@ Partial Public Class frmMasterList
         Dim Mritem As ListViewItem
         Dim Fldvalue(5) As String
         Dim Mrs As ADODB.Recordset
-        Dim xgp As Point
+        Dim tPoint As Point
         Dim tempTooltip As New ToolTip()
         Dim i As Integer
         Dim strSql As String
@@ -261,9 +261,9 @@ Partial Public Class frmMasterList
         MastList.FullRowSelect = True
         Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
-        xgp = Cursor.Position
-        xgp.Y = xgp.Y + Me.Cursor.Size.Height
-        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(xgp))
+        tPoint = Cursor.Position
+        tPoint.Y = tPoint.Y + Me.Cursor.Size.Height
+        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(tPoint))
 
         Mrs = New ADODB.Recordset
 
@@ -345,7 +345,7 @@ Partial Public Class frmMasterList
         ' no column to show in.
         Dim Fldvalue(7) As String
         Dim Mrs As ADODB.Recordset
-        Dim xgp As Point
+        Dim tPoint As Point
         Dim tempTooltip As New ToolTip()
         Dim strSql As String
         KpBackScreen1.lblTitle.Text = "List Of Process Master"
@@ -365,9 +365,9 @@ Partial Public Class frmMasterList
         MastList.FullRowSelect = True
 
         Cursor.Current = Cursors.WaitCursor
-        xgp = Cursor.Position
-        xgp.Y = xgp.Y + Me.Cursor.Size.Height
-        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(xgp))
+        tPoint = Cursor.Position
+        tPoint.Y = tPoint.Y + Me.Cursor.Size.Height
+        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(tPoint))
         ' Rows are ordered by v1, which is shown as Seq. No., rather than by name.
         strSql = " select code,v1,V2,name,alias,parentgrp,(select m1.name from master1 as m1 where m1.code = master1.parentgrp) as parentgrpname "
         strSql = strSql & " ,(select m1.name from master1 as m1 where m1.code = master1.V3) as MCName from master1 where mastertype=206 order by v1 "
@@ -426,7 +426,7 @@ Partial Public Class frmMasterList
         Dim Mritem As ListViewItem
         Dim Fldvalue(7) As String
         Dim Mrs As ADODB.Recordset
-        Dim xgp As Point
+        Dim tPoint As Point
         Dim tempTooltip As New ToolTip()
 
         KpBackScreen1.lblTitle.Text = "List Of Process Category"
@@ -444,9 +444,9 @@ Partial Public Class frmMasterList
         MastList.FullRowSelect = True
 
         Cursor.Current = Cursors.WaitCursor
-        xgp = Cursor.Position
-        xgp.Y = xgp.Y + Me.Cursor.Size.Height
-        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(xgp))
+        tPoint = Cursor.Position
+        tPoint.Y = tPoint.Y + Me.Cursor.Size.Height
+        tempTooltip.Show("Processing......... , Please Wait...", Me, Me.PointToClient(tPoint))
         Dim StrSql As String
         Mrs = New ADODB.Recordset
         ' This parentgrp is the parent's name from the subquery, not the code column of the same

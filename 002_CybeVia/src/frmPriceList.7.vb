@@ -40,21 +40,21 @@ Partial Public Class frmPriceList
         If LstItemRange1.TextBox1.Text = "All" Then
             ' The grid is cleared first, so an empty result leaves no rows from an earlier load.
             GridItemWise.Grid.RowCount = 0
-            Dim sidsdo As String : Dim rsprsdo As ADODB.Recordset
-            sidsdo = "select code,name,parentgrp from master1 where  mastertype=6 order by name"
-            rsprsdo = New ADODB.Recordset
+            Dim ItemSql As String : Dim ItemRs As ADODB.Recordset
+            ItemSql = "select code,name,parentgrp from master1 where  mastertype=6 order by name"
+            ItemRs = New ADODB.Recordset
             Dim rssdo As ADODB.Recordset
             rssdo = New ADODB.Recordset
-            rsprsdo = C_EQ.RunSqlQueryReturn(sidsdo, 1)
-            If rsprsdo.RecordCount > 0 Then
+            ItemRs = C_EQ.RunSqlQueryReturn(ItemSql, 1)
+            If ItemRs.RecordCount > 0 Then
                 ' The grid is sized from RecordCount before the loop, so Rows(i) exists for each
                 ' record read. The loop depends on that count matching the number of records.
-                GridItemWise.Grid.RowCount = rsprsdo.RecordCount
+                GridItemWise.Grid.RowCount = ItemRs.RecordCount
                 Dim i As Integer = 0
-                Do While Not rsprsdo.EOF
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = rsprsdo.Fields("name").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = rsprsdo.Fields("code").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = rsprsdo.Fields("parentgrp").Value
+                Do While Not ItemRs.EOF
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = ItemRs.Fields("name").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = ItemRs.Fields("code").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = ItemRs.Fields("parentgrp").Value
 
                     ' One query runs per item. Dated, VchType and PriceListType must all match,
                     ' and VchType and PriceListType are the list positions, not their text, so
@@ -90,7 +90,7 @@ Partial Public Class frmPriceList
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_NotionalField).Value = KPCurrencyFormat(0, 2)
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_Commission).Value = "0+0+0"
                     End If
-                    rsprsdo.MoveNext()
+                    ItemRs.MoveNext()
                     i = i + 1
                 Loop
                 Dim dr As DataGridViewRow
@@ -101,21 +101,21 @@ Partial Public Class frmPriceList
             End If
         ElseIf LstItemRange1.TextBox1.Text = "One" Then
             GridItemWise.Grid.RowCount = 0
-            Dim sidsdo As String : Dim rsprsdo As ADODB.Recordset
+            Dim ItemSql As String : Dim ItemRs As ADODB.Recordset
             ' Apostrophes in the item name are doubled so the name stays inside the SQL string
             ' literal. The match is on the exact name, so items sharing that name each get a row.
-            sidsdo = "select code,parentgrp,name from master1 where  mastertype=6 and name='" & Replace(txtTab1Item.TextBox1.Text, "'", "''") & "'   order by name"
-            rsprsdo = New ADODB.Recordset
+            ItemSql = "select code,parentgrp,name from master1 where  mastertype=6 and name='" & Replace(txtTab1Item.TextBox1.Text, "'", "''") & "'   order by name"
+            ItemRs = New ADODB.Recordset
             Dim rssdo As ADODB.Recordset
             rssdo = New ADODB.Recordset
-            rsprsdo = C_EQ.RunSqlQueryReturn(sidsdo, 1)
-            If rsprsdo.RecordCount > 0 Then
-                GridItemWise.Grid.RowCount = rsprsdo.RecordCount
+            ItemRs = C_EQ.RunSqlQueryReturn(ItemSql, 1)
+            If ItemRs.RecordCount > 0 Then
+                GridItemWise.Grid.RowCount = ItemRs.RecordCount
                 Dim i As Integer = 0
-                Do While Not rsprsdo.EOF
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = rsprsdo.Fields("name").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = rsprsdo.Fields("code").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = rsprsdo.Fields("parentgrp").Value
+                Do While Not ItemRs.EOF
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = ItemRs.Fields("name").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = ItemRs.Fields("code").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = ItemRs.Fields("parentgrp").Value
 
                     rssdo = C_EQ.RunSqlQueryReturn("SELECT *  FROM DateWisePriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtDate1.TextBox1.Text, False)) & " and ItemCode = " & _
                                                GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value & "  and Type =1 and [VchType]  = " & LstPriceType1.ListBox1.SelectedIndex & "  and [PriceListType] = " & LstPriceList1.ListBox1.SelectedIndex & "", 0)
@@ -140,7 +140,7 @@ Partial Public Class frmPriceList
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_NotionalField).Value = KPCurrencyFormat(0, 2)
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_Commission).Value = "0+0+0"
                     End If
-                    rsprsdo.MoveNext()
+                    ItemRs.MoveNext()
                     i = i + 1
                 Loop
                 Dim dr As DataGridViewRow
@@ -150,22 +150,22 @@ Partial Public Class frmPriceList
             End If
         ElseIf LstItemRange1.TextBox1.Text = "Group" Then
             GridItemWise.Grid.RowCount = 0
-            Dim sidsdo As String : Dim rsprsdo As ADODB.Recordset
+            Dim ItemSql As String : Dim ItemRs As ADODB.Recordset
             ' The group's name is turned into its code, and items are matched on parentgrp against
             ' that code.
-            sidsdo = "select code,parentgrp,name from master1 where  mastertype=6 and parentgrp=" & C_MS.MasterName2Code(LstItemGrp1.TextBox1.Text, 5, 0) & "  order by name"
-            rsprsdo = New ADODB.Recordset
-            rsprsdo = C_EQ.RunSqlQueryReturn(sidsdo, 1)
+            ItemSql = "select code,parentgrp,name from master1 where  mastertype=6 and parentgrp=" & C_MS.MasterName2Code(LstItemGrp1.TextBox1.Text, 5, 0) & "  order by name"
+            ItemRs = New ADODB.Recordset
+            ItemRs = C_EQ.RunSqlQueryReturn(ItemSql, 1)
             Dim rssdo As ADODB.Recordset
             rssdo = New ADODB.Recordset
 
-            If rsprsdo.RecordCount > 0 Then
-                GridItemWise.Grid.RowCount = rsprsdo.RecordCount
+            If ItemRs.RecordCount > 0 Then
+                GridItemWise.Grid.RowCount = ItemRs.RecordCount
                 Dim i As Integer = 0
-                Do While Not rsprsdo.EOF
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = rsprsdo.Fields("name").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = rsprsdo.Fields("code").Value
-                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = rsprsdo.Fields("parentgrp").Value
+                Do While Not ItemRs.EOF
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemName).Value = ItemRs.Fields("name").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value = ItemRs.Fields("code").Value
+                    GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemGrp).Value = ItemRs.Fields("parentgrp").Value
 
                     rssdo = C_EQ.RunSqlQueryReturn("SELECT *  FROM DateWisePriceStracture where Dated = " & C_MS.getLongDate(SetDateString_2_DateDDMM(txtDate1.TextBox1.Text, False)) & " and ItemCode = " & _
                                                GridItemWise.Grid.Rows(i).Cells(GrdTag_I_ItemCode).Value & "  and Type =1 and [VchType]  = " & LstPriceType1.ListBox1.SelectedIndex & "  and [PriceListType] = " & LstPriceList1.ListBox1.SelectedIndex & "", 0)
@@ -190,7 +190,7 @@ Partial Public Class frmPriceList
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_NotionalField).Value = KPCurrencyFormat(0, 2)
                         GridItemWise.Grid.Rows(i).Cells(GrdTag_I_Commission).Value = "0+0+0"
                     End If
-                    rsprsdo.MoveNext()
+                    ItemRs.MoveNext()
                     i = i + 1
                 Loop
                 Dim dr As DataGridViewRow

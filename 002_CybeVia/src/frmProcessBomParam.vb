@@ -226,10 +226,10 @@ Public Class frmProcessBomParam
         ' ParameterConfigType is 0, so validation uses the same configuration the grid was built
         ' from.
         ConfigParam = C_Config.LoadConfigParameter(ItemGrpCode)
-        Dim REK As Integer
+        Dim RowIdx As Integer
 
-        For REK = 0 To Me.KpGridW1.Grid.Rows.Count - 1
-            If KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param1).Value = Nothing Then
+        For RowIdx = 0 To Me.KpGridW1.Grid.Rows.Count - 1
+            If KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param1).Value = Nothing Then
                 Exit For
             Else
                 Dim J As Integer
@@ -239,64 +239,64 @@ Public Class frmProcessBomParam
                 For J = 0 To ConfigParam.SrNo - 1
 
                     If J = 0 And ConfigParam.Predefine1 = 1 Then
-                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param1).Value, 1, 0, ItemGrpCode) = 0 Then
+                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param1).Value, 1, 0, ItemGrpCode) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
-                            frmMsgOk.lblMsg.Text = "Invalid Paramater1 in Row No " & REK + 1 & "."
+                            frmMsgOk.lblMsg.Text = "Invalid Paramater1 in Row No " & RowIdx + 1 & "."
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
                             ' The current cell moves to the failing parameter's column before
                             ' returning, so the user lands on the value to correct.
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(REK).Cells(0)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIdx).Cells(0)
                             KpGridW1.Focus()
                             Exit Sub
                         End If
                     ElseIf J = 1 And ConfigParam.Predefine2 = 1 Then
-                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param2).Value, 2, 0, ItemGrpCode) = 0 Then
+                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param2).Value, 2, 0, ItemGrpCode) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
-                            frmMsgOk.lblMsg.Text = "Invalid Paramater2 in Row No " & REK + 1 & "."
+                            frmMsgOk.lblMsg.Text = "Invalid Paramater2 in Row No " & RowIdx + 1 & "."
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(REK).Cells(1)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIdx).Cells(1)
                             KpGridW1.Focus()
                             Exit Sub
                         End If
                     ElseIf J = 2 And ConfigParam.Predefine3 = 1 Then
-                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param3).Value, 3, 0, ItemGrpCode) = 0 Then
+                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param3).Value, 3, 0, ItemGrpCode) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
-                            frmMsgOk.lblMsg.Text = "Invalid Paramater3 in Row No " & REK + 1 & "."
+                            frmMsgOk.lblMsg.Text = "Invalid Paramater3 in Row No " & RowIdx + 1 & "."
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(REK).Cells(2)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIdx).Cells(2)
                             KpGridW1.Focus()
                             Exit Sub
                         End If
                     ElseIf J = 3 And ConfigParam.Predefine4 = 1 Then
-                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param4).Value, 4, 0, ItemGrpCode) = 0 Then
+                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param4).Value, 4, 0, ItemGrpCode) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
-                            frmMsgOk.lblMsg.Text = "Invalid Paramater4 in Row No " & REK + 1 & "."
+                            frmMsgOk.lblMsg.Text = "Invalid Paramater4 in Row No " & RowIdx + 1 & "."
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(REK).Cells(3)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIdx).Cells(3)
                             KpGridW1.Focus()
                             Exit Sub
                         End If
                     ElseIf J = 4 And ConfigParam.Predefine5 = 1 Then
-                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(REK).Cells(GrdTag_Param5).Value, 5, 0, ItemGrpCode) = 0 Then
+                        If C_MS.MasterParaName2Code(Me.KpGridW1.Grid.Rows(RowIdx).Cells(GrdTag_Param5).Value, 5, 0, ItemGrpCode) = 0 Then
                             YesNoClick = 0
                             frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
                             frmMsgOk.lblTitle.Text = "Invalid Data !"
-                            frmMsgOk.lblMsg.Text = "Invalid Paramater5 in Row No " & REK + 1 & "."
+                            frmMsgOk.lblMsg.Text = "Invalid Paramater5 in Row No " & RowIdx + 1 & "."
                             frmMsgOk.ShowDialog(Me)
                             frmMsgOk.Dispose()
-                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(REK).Cells(4)
+                            KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(RowIdx).Cells(4)
                             KpGridW1.Focus()
                             Exit Sub
                         End If

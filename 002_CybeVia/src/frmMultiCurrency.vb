@@ -139,8 +139,7 @@ Public Class frmMultiCurrency
                     udtRefresh.udtRefreshMasterMultiCurrOp(I) = udtRefresh.udtRefreshMasterMultiCurrOp(I + 1)
                 Next
                 ReDim Preserve udtRefresh.udtRefreshMasterMultiCurrOp(UBound(udtRefresh.udtRefreshMasterMultiCurrOp) - 1)
-                Dim tmpDelRow As Integer = KpGridW1.Grid.CurrentCell.RowIndex
-                KpGridW1.Grid.Rows.RemoveAt(tmpDelRow)
+                KpGridW1.Grid.Rows.RemoveAt(KpGridW1.Grid.CurrentCell.RowIndex)
                 KpGridW1.Grid.Rows.Add()
                 For Each row As DataGridViewRow In KpGridW1.Grid.Rows
                     row.HeaderCell.Value = String.Format("{0}", row.Index + 1)

@@ -421,8 +421,7 @@ Partial Public Class frmItemPurchaseParameter2
                 ParaList(k) = KpGridW1.Grid.Rows(xRow).Cells(ParaCols(k)).Value
             End If
         Next
-        Dim m As GALRAZO.MasterService.udtParameterStkBalance = C_MS.GetParameterStk_Balance(ItemCode, MCCode, BinCode, Dated, ParaList(0), ParaList(1), ParaList(2), ParaList(3), ParaList(4), "", "", Vchcode, "")
-        lblStk.Text = m.StkBalanceString
+        lblStk.Text = C_MS.GetParameterStk_Balance(ItemCode, MCCode, BinCode, Dated, ParaList(0), ParaList(1), ParaList(2), ParaList(3), ParaList(4), "", "", Vchcode, "").StkBalanceString
         lblStk.Visible = True
     End Sub
 

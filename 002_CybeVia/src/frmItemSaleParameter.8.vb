@@ -452,14 +452,14 @@ Partial Public Class frmItemSaleParameter
         ' Rows are loaded only after every column's visibility and caption is final.
         LoadGridModify(MCSrno)
 
-        Dim abc As Integer = 0
+        Dim ColIdx As Integer = 0
         Dim k1 As Integer
 
         ' k1 is the first visible column in row 0, and it becomes the starting cell. If no column
         ' were visible, k1 would stay 0.
-        For abc = 0 To KpGridW1.Grid.ColumnCount - 1
-            If KpGridW1.Grid.Rows(0).Cells(abc).Visible = True Then
-                k1 = abc
+        For ColIdx = 0 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Rows(0).Cells(ColIdx).Visible = True Then
+                k1 = ColIdx
                 Exit For
             End If
         Next
@@ -467,10 +467,10 @@ Partial Public Class frmItemSaleParameter
         GridColumnSetting()
 
         Dim wid As Long = 0
-        Dim ptt As Integer = 0
-        For ptt = 0 To KpGridW1.Grid.ColumnCount - 1
-            If KpGridW1.Grid.Columns(ptt).Visible = True Then
-                wid = wid + KpGridW1.Grid.Columns(ptt).Width
+        Dim ColNo As Integer = 0
+        For ColNo = 0 To KpGridW1.Grid.ColumnCount - 1
+            If KpGridW1.Grid.Columns(ColNo).Visible = True Then
+                wid = wid + KpGridW1.Grid.Columns(ColNo).Width
             End If
         Next
         cmdSave.Left = KpGridW1.Width - 135

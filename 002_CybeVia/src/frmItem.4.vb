@@ -14,7 +14,7 @@ Partial Public Class frmItem
         Dim PriceCaption As Integer
         Dim C_rs As ADODB.Recordset
         Dim C_Str As String
-        Dim EntOn As String
+        Dim LookupSql As String
         Dim i As Integer
         Dim L_rsSaleMultiPicList As ADODB.Recordset
         Dim EntOn1 As String
@@ -105,8 +105,8 @@ Partial Public Class frmItem
 
         If GlobalConstant.ConfInventoryVij.udtInvPriceModeConfigDet.SalePriceMode_MultiPriceOption = 1 Then
 
-            EntOn = "select v2 from Configuration2 where Mastercode = 6 and mastertype = 5"
-            L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+            LookupSql = "select v2 from Configuration2 where Mastercode = 6 and mastertype = 5"
+            L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
 
             ' When several rows match, the last row's v2 wins; with no rows PriceCaption stays 0
             ' and no caption is loaded.
@@ -161,8 +161,8 @@ Partial Public Class frmItem
 
             ' PriceCaption is not reset before this query, so when it returns no rows the count
             ' read for sale prices drives the purchase captions.
-            EntOn = "select v4 from Configuration2 where Mastercode = 6 and mastertype = 5"
-            L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+            LookupSql = "select v4 from Configuration2 where Mastercode = 6 and mastertype = 5"
+            L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
 
             If L_rsPriceconfig.RecordCount > 0 Then
                 Do While Not L_rsPriceconfig.EOF
@@ -884,8 +884,8 @@ Partial Public Class frmItem
         ' rows it can be changed.
         If ModMasterCode > 0 Then
             If GlobalConstant.ConfInventoryVij.ParameterDetails Then
-                EntOn = "select vchcode from ItemParameterDetails  where ItemCode =" & ModMasterCode & ""
-                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+                LookupSql = "select vchcode from ItemParameterDetails  where ItemCode =" & ModMasterCode & ""
+                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
                 If L_rsPriceconfig.RecordCount > 0 Then
                     txtParameter.TextLocked = TextLocked.LockTrue
                 Else
@@ -898,8 +898,8 @@ Partial Public Class frmItem
             End If
 
             If GlobalConstant.ConfInventoryVij.MRPWiseDetails Then
-                EntOn = "select vchcode from ItemMRPWiseDetails  where ItemCode =" & ModMasterCode & ""
-                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+                LookupSql = "select vchcode from ItemMRPWiseDetails  where ItemCode =" & ModMasterCode & ""
+                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
                 If L_rsPriceconfig.RecordCount > 0 Then
                     txtMRPWise.TextLocked = TextLocked.LockTrue
                 Else
@@ -913,8 +913,8 @@ Partial Public Class frmItem
             End If
 
             If GlobalConstant.ConfInventoryVij.SerialNoWiseDetails Then
-                EntOn = "select vchcode from ItemSerialNumer  where ItemCode =" & ModMasterCode & ""
-                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+                LookupSql = "select vchcode from ItemSerialNumer  where ItemCode =" & ModMasterCode & ""
+                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
                 If L_rsPriceconfig.RecordCount > 0 Then
                     txtSerialWise.TextLocked = TextLocked.LockTrue
                 Else
@@ -927,8 +927,8 @@ Partial Public Class frmItem
             End If
 
             If GlobalConstant.ConfInventoryVij.EnableBatch Then
-                EntOn = "select vchcode from BatchDetails  where MasterCode1 =" & ModMasterCode & ""
-                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(EntOn)
+                LookupSql = "select vchcode from BatchDetails  where MasterCode1 =" & ModMasterCode & ""
+                L_rsPriceconfig = C_EQ.RunSqlQueryReturn(LookupSql)
                 If L_rsPriceconfig.RecordCount > 0 Then
                     txtBatchDetails.TextLocked = TextLocked.LockTrue
                 Else

@@ -104,15 +104,15 @@ Partial Public Class FrmPrintingPreview
                         PRINT_XXXXX_PREVIEW = False
 
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         PRINT_TMPSRNO = Val(tmpDesLins(1))
                         If Val(tmpDesLins(5)) > 0 Then
                             ' Field 0 is called late-bound as a method of PrintFuntions, so it
                             ' must match a public method name and take these arguments.
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method)
                         End If
 
                     End If
@@ -120,16 +120,16 @@ Partial Public Class FrmPrintingPreview
                     ' position earlier than literal text codes.
                     If UCase(tmpDesLins(2)) = "L" Then
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         ' The amount in words on two lines (TempChar): line 1 is cut at its width, line 2 goes on from there.
                         If cstr_formulaname Like "*_In_Words_Line1" Then WordsCut = Val(tmpDesLins(1))
                         If cstr_formulaname Like "*_In_Words_Line#" Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO, WordsCut)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO, WordsCut)
                         ElseIf Val(tmpDesLins(5)) > 0 Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         End If
                         ' In preview, an empty result is filled with X so the column shows. LSet
                         ' then cuts it down to the width.
@@ -141,12 +141,12 @@ Partial Public Class FrmPrintingPreview
 
                     If UCase(tmpDesLins(2)) = "T" Then
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         If Val(tmpDesLins(5)) > 0 Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         End If
                         If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(200, "X")
 
@@ -157,12 +157,12 @@ Partial Public Class FrmPrintingPreview
                     ''''''''''''''''''''' Center Field Print
                     If UCase(tmpDesLins(2)) = "C" Then
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         If Val(tmpDesLins(5)) > 0 Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         End If
                         ' The placeholder is exactly the column width, so the centring offset
                         ' below becomes 0.
@@ -182,12 +182,12 @@ Partial Public Class FrmPrintingPreview
                     ' Unlike the other alignments, "CC" is compared case-sensitively.
                     If tmpDesLins(2) = "CC" Then
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         If Val(tmpDesLins(5)) > 0 Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         End If
                         If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(200, "X")
 
@@ -202,12 +202,12 @@ Partial Public Class FrmPrintingPreview
                     ''''''''''''''''''''' Right Function Call Printing
                     If UCase(tmpDesLins(2)) = "R" Then
                         Dim cstr_formulaname As String
-                        Dim fdc111 As New GALRAZO.PrintFuntions
+                        Dim objPrfn As New GALRAZO.PrintFuntions
                         cstr_formulaname = tmpDesLins(0)
                         If Val(tmpDesLins(5)) > 0 Then
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         Else
-                            cstr_formulaname = CallByName(fdc111, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
+                            cstr_formulaname = CallByName(objPrfn, cstr_formulaname, CallType.Method, PRINT_TMPVCHCODE, PRINT_TMPSRNO)
                         End If
                         If PRINT_XXXXX_PREVIEW = True And cstr_formulaname = "" Then cstr_formulaname = StrDup(200, "X")
 

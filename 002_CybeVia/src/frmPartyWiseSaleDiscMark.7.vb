@@ -7,7 +7,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Dim Code_Item As Long
         Dim Code_ItemGrp As Long
         Dim Code_Party1 As Long
-        Dim DDRR As String
+        Dim _Discount As String
         Dim mark As String
         Dim Code_Mrp As Double
         Dim Code_Salep As Double
@@ -29,7 +29,7 @@ Partial Public Class frmPartyWiseSaleDiscMark
         Code_Altp = txtTab3AltPrice.TextBox1.Text
         Code_SubP = txtTab3SubPrice.TextBox1.Text
         Notional = txtTab3Notional.TextBox1.Text
-        DDRR = Replace(txtTab3Discount.TextBox1.Text, "'", "''")
+        _Discount = Replace(txtTab3Discount.TextBox1.Text, "'", "''")
 
         mark = Replace(txtTab3Markup.TextBox1.Text, "'", "''")
         lblLastSave3.Text = "Last Save (Party Group : " & txtTab3Party.TextBox1.Text & "  Item : " & txtTab3Items.TextBox1.Text & ")"
@@ -52,14 +52,14 @@ Partial Public Class frmPartyWiseSaleDiscMark
             InsertString = InsertString & " ,[ItemCode] = " & Code_Item & ",[ItemGrp] = " & Code_ItemGrp & " "
             InsertString = InsertString & " ,[Dated] = " & KP_DateQry(idate, 0) & " "
             InsertString = InsertString & " ,[MRP]=" & SqlNum(Code_Mrp) & ",[SalePrice] = " & SqlNum(Code_Salep) & ",[AltPrice] = " & SqlNum(Code_Altp) & ""
-            InsertString = InsertString & " ,[SubPrice] = " & SqlNum(Code_SubP) & ",[CompDiscount] = '" & DDRR & "',[CompMarkup] = '" & mark & "' "
+            InsertString = InsertString & " ,[SubPrice] = " & SqlNum(Code_SubP) & ",[CompDiscount] = '" & _Discount & "',[CompMarkup] = '" & mark & "' "
             InsertString = InsertString & " ,[Notional]  = " & SqlNum(Notional) & ""
             InsertString = InsertString & " where Dated = " & KP_DateQry(idate, 0) & " and ItemCode = " & Code_Item & "  and PartyGrp = " & Code_Party & " and VchType = " & tmpVchtype & " and Type =" & Newtype & "  "
             C_EQ.RunSqlQueryExecute(InsertString, 0, 0, "")
         Else ''insert 
             InsertString = "Insert into PartyPriceStracture  ([VchType] ,[Type] ,[PartyCode] ,[PartyGrp] ,[ItemCode] ,[ItemGrp] ,[Dated] ,[MRP] ,[SalePrice] ,[AltPrice] , [SubPrice],[CompDiscount] ,[CompMarkup] ,[Notional] ) "
             InsertString = InsertString & " values ("
-            InsertString = InsertString & tmpVchtype & ", " & Newtype & "," & Code_Party1 & "," & Code_Party & "," & Code_Item & "," & Code_ItemGrp & "," & KP_DateQry(idate, 0) & "," & SqlNum(Code_Mrp) & "," & SqlNum(Code_Salep) & "," & SqlNum(Code_Altp) & "," & SqlNum(Code_SubP) & ",'" & DDRR & "','" & mark & "'," & SqlNum(Notional) & ""
+            InsertString = InsertString & tmpVchtype & ", " & Newtype & "," & Code_Party1 & "," & Code_Party & "," & Code_Item & "," & Code_ItemGrp & "," & KP_DateQry(idate, 0) & "," & SqlNum(Code_Mrp) & "," & SqlNum(Code_Salep) & "," & SqlNum(Code_Altp) & "," & SqlNum(Code_SubP) & ",'" & _Discount & "','" & mark & "'," & SqlNum(Notional) & ""
             InsertString = InsertString & ")"
             rsadd = C_EQ.RunSqlQueryExecute(InsertString, 0, 0, "")
 

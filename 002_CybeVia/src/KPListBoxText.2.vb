@@ -99,7 +99,7 @@ Partial Public Class KPListBoxText
             ' zero-length string.
             If Len(TextBox1.Text) = 0 Then
                 ' For AccountSearchKey and ContactSearchKey, an empty box does not show LBI or
-                ' call bbbb and aa. It still falls through to the Select below, so the list is
+                ' call SetListWidths and FillMasterInfo. It still falls through to the Select below, so the list is
                 ' filled but left hidden.
                 If myListLoadType <> ListLoadType.AccountSearchKey And myListLoadType <> ListLoadType.ContactSearchKey Then
 
@@ -107,8 +107,8 @@ Partial Public Class KPListBoxText
                     LBI.Visible = True
                     ' These run after LBI is made visible and before the list is filled for the
                     ' current kind.
-                    bbbb()
-                    aa()
+                    SetListWidths()
+                    FillMasterInfo()
                 End If
 
             Else

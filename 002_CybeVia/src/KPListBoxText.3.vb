@@ -9,7 +9,7 @@ Partial Public Class KPListBoxText
 
         Dim TT1 As String
         ' Exit when the panel is already showing, so its width and text are worked out only once
-        ' per showing; this sub is the only caller of aa, which fills the text.
+        ' per showing; this sub is the only caller of FillMasterInfo, which fills the text.
         If LBA.Visible = True Then Exit Sub
         Dim TT As Integer = 0
         Dim TT3 As Integer = 0
@@ -53,10 +53,10 @@ Partial Public Class KPListBoxText
 
         ' The panel is never narrower than LBI's current width.
         If LBI.Width > LBA.lblMasterInfo.Width Then LBA.lblMasterInfo.Width = LBI.Width
-        aa()
+        FillMasterInfo()
         LBA.Visible = True
     End Sub
-    Private Sub bbbb()
+    Private Sub SetListWidths()
         Dim TT As Integer
         If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccEnableBottomDetail = True And Me.ListLoadType = CybeVia.ListLoadType.AccountSalePurchase Then
             lblWidth()
@@ -89,7 +89,7 @@ Partial Public Class KPListBoxText
 
         End If
     End Sub
-    Private Sub aa()
+    Private Sub FillMasterInfo()
         ' The text is rebuilt from scratch; each row ends with a CRLF, including the last.
         LBA.lblMasterInfo.Text = ""
         Dim TT As String
@@ -158,7 +158,7 @@ Partial Public Class KPListBoxText
                 I = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & e.KeyChar)
                 If I >= 0 Then LBI.ListBox1.SelectedIndex = I Else e.Handled = PickOnly And LBI.ListBox1.Items.Count > 0 And e.KeyChar <> " "c
             End If
-            If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : bbbb()
+            If (PickOnly Or I >= 0) And Not LBI.Visible Then LBI.Visible = True : SetListWidths()
             If e.KeyChar = ChrW(8) And TextBox1.SelectionStart > 0 Then I = LBI.ListBox1.FindString(Mid(TextBox1.Text, 1, TextBox1.SelectionStart - 1)) : If I >= 0 Then LBI.ListBox1.SelectedIndex = I
         End If
     End Sub

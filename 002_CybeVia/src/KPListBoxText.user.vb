@@ -853,7 +853,7 @@ Partial Public Class KPListBoxText
 
     ' The bottom details of the list's current selection, rebuilt after the selection moves.
     Private Sub ProcCalculate()
-        aa()
+        FillMasterInfo()
         RaiseEvent Text_BottomInfo()
     End Sub
 End Class

@@ -185,7 +185,7 @@ Partial Public Class frmVchPackingList2
         End If
     End Sub
     ' As frmVchPackingList's save: the lines from the working tran2 rows, the status picked in
-    ' frmVchPackStatus, and the voucher saved by el.frw off the UI thread with the progress bar.
+    ' frmVchPackStatus, and the voucher saved by VoucherSaver.Save off the UI thread with the progress bar.
     Private Async Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         SetEditTypeTemp = True
         CvsetLoadDataFromInsertGrid()
@@ -215,8 +215,8 @@ Partial Public Class frmVchPackingList2
         vchData.ExternalVchCode = PenVchcode
         vchData.PackStatus = frmVchPackStatus.PackingStatus
         vchData.UserName = CurrentUser
-        Dim Saver As New el With {.frv = Me, .fru = New Progress(Of Integer)(Sub(x) KpBackScreen1.ProgBar.Value = x)}
-        Await Task.Run(AddressOf Saver.frw)
+        Dim Saver As New VoucherSaver With {.Owner = Me, .Reporter = New Progress(Of Integer)(Sub(x) KpBackScreen1.ProgBar.Value = x)}
+        Await Task.Run(AddressOf Saver.Save)
         cmdSave.Enabled = True
         If ModVchCode > 0 Then
             Me.Close()

@@ -4,7 +4,7 @@
 Partial Module GlobalVariables
     Public Enum VchTypeE
         Purchase = GlobalConstant.PURCHASE : Sales = GlobalConstant.SALE : SalesReturn = GlobalConstant.SALE_RETURN
-        PurchaseReturn = GlobalConstant.PURCHASE_RETURN : DeliveryChallan = GlobalConstant.MATERIAL_ISSUE : SalesChallan = 11
+        PurchaseReturn = GlobalConstant.PURCHASE_RETURN : DeliveryChallan = GlobalConstant.MATERIAL_ISSUE : SalesChallan = GlobalConstant.MATERIAL_ISSUE
         SalesChallanReturn = 12 : JobWorkOutward = 5 : IOP = 31 : JobReceiveVch = 31 : POP = 13 : ProvisionalBillInward = 26
         JournalChallan = 101 : JournalChallanReturn = 102 : JournalChallanReturnInward = 103 : JobWorkInward = 104
         JobIssueVch = 105 : ProvisionalBillOutward = 106
@@ -64,8 +64,8 @@ Partial Module GlobalVariables
     ' handler (frmInventryVch_ReStr) compares and hands to frmPendingVch in the same places.
     Public Class VchSearchSetting
         Public Enum Inventory
-            Purchase_Order = 13 : Purchase_Requisition = 32 : Material_Indent = 3 : GoodsRcpt_Purchase = 4 : DeliveryNote_Sales = 11
-            Sales_Order = 39 : GoodsRcpt_Challan = 6 : Sales_Return = GlobalConstant.SALE_RETURN : Stock_Journal = 8
+            Purchase_Order = GlobalConstant.PURCHASE_ORDER : Purchase_Requisition = GlobalConstant.PURCHASE_REQUISITION : Material_Indent = 3 : GoodsRcpt_Purchase = GlobalConstant.MATERIAL_RECEIPT : DeliveryNote_Sales = GlobalConstant.MATERIAL_ISSUE
+            Sales_Order = 39 : GoodsRcpt_Challan = 6 : Sales_Return = GlobalConstant.SALE_RETURN : Stock_Journal = GlobalConstant.STOCK_JOURNAL
             Production_Order = 8 : GatePass_Inwards = 31 : Material_Issue = 8
         End Enum
         Public Enum OrderQuotChallan : DeliveryChallanOrder = 4 : End Enum

@@ -9,7 +9,7 @@ Partial Public Class frmVchQC
         Dim rsFromVch As ADODB.Recordset
         Dim rsFromVch_Pka As New ADODB.Recordset
         Dim rsFromVchSpec As New ADODB.Recordset
-        Dim klj As String
+        Dim VchKind As String
         Dim Mydata As ADODB.Recordset
         rsFromVch_Pka.CursorLocation = ADODB.CursorLocationEnum.adUseClient
         rsFromVchSpec.CursorLocation = ADODB.CursorLocationEnum.adUseClient
@@ -147,16 +147,16 @@ Partial Public Class frmVchQC
             Do While Not rsFromVch.EOF
 
                 If rsFromVch.Fields("Vchtype").Value = 11 Then
-                    klj = "Delivery Note"
+                    VchKind = "Delivery Note"
                 ElseIf rsFromVch.Fields("Vchtype").Value = 5 Then
-                    klj = "Stock Transfer"
+                    VchKind = "Stock Transfer"
                 End If
 
                 If rsFromVch.Fields("QCType").Value = 1 Then
-                    lblShortVch.Text = "Shortage Vch : (" & klj & "; Series - " & C_MS.MasterCode2Name(rsFromVch.Fields("SeriesCode").Value) & " ; Vch No - " & Trim(rsFromVch.Fields("VchNo").Value) & " ; Dated - " & Format(rsFromVch.Fields("Dated").Value, "dd-MMM-yyyy") & " )"
+                    lblShortVch.Text = "Shortage Vch : (" & VchKind & "; Series - " & C_MS.MasterCode2Name(rsFromVch.Fields("SeriesCode").Value) & " ; Vch No - " & Trim(rsFromVch.Fields("VchNo").Value) & " ; Dated - " & Format(rsFromVch.Fields("Dated").Value, "dd-MMM-yyyy") & " )"
                     lblShortVch.Visible = True
                 ElseIf rsFromVch.Fields("QCType").Value = 2 Then
-                    lblRejectVch.Text = "Rejection Vch : (" & klj & "; Series - " & C_MS.MasterCode2Name(rsFromVch.Fields("SeriesCode").Value) & " ; Vch No - " & Trim(rsFromVch.Fields("VchNo").Value) & " ; Dated - " & Format(rsFromVch.Fields("Dated").Value, "dd-MMM-yyyy") & " )"
+                    lblRejectVch.Text = "Rejection Vch : (" & VchKind & "; Series - " & C_MS.MasterCode2Name(rsFromVch.Fields("SeriesCode").Value) & " ; Vch No - " & Trim(rsFromVch.Fields("VchNo").Value) & " ; Dated - " & Format(rsFromVch.Fields("Dated").Value, "dd-MMM-yyyy") & " )"
                     lblRejectVch.Visible = True
                 End If
                 rsFromVch.MoveNext()

@@ -1,14 +1,14 @@
 ' Shared state of the forms that is read and written by more than one form or dialog.
 Partial Module GlobalVariables
     ' Voucher types of the voucher caption rows (VchMasterCaption.Vchtype, as the new company gets them).
-    Public Const Vch_Purchase As Integer = 2, Vch_Sales_Return As Integer = 3, Vch_MaterialReceipt As Integer = 4, Vch_Stock_Transfer As Integer = 5
-    Public Const Vch_Production As Integer = 6, Vch_Unassemble As Integer = 7, Vch_StockJournal As Integer = 8, Vch_Sales As Integer = 9
-    Public Const Vch_PurchasesReturn As Integer = 10, Vch_DeliveryNote As Integer = 11, Vch_Receipt As Integer = 14, Vch_Contra As Integer = 15
-    Public Const Vch_Journal As Integer = 16, Vch_DebitNote As Integer = 17, Vch_CreditNote As Integer = 18, Vch_Payment As Integer = 19
-    Public Const Vch_SaleQuotation As Integer = 26, Vch_PurchaseQuotation As Integer = 27, Vch_GatePassIn As Integer = 28, Vch_GatePassOut As Integer = 29
-    Public Const Vch_WorkOrder As Integer = 30, Vch_Indent As Integer = 31, Vch_Requisition As Integer = 32, Vch_InstrumentMaterialIn As Integer = 33
-    Public Const Vch_InstrumentMaterialOut As Integer = 34, Vch_PackingList As Integer = 35, Vch_PhysicalStock As Integer = 36, Vch_JobWork_Transfer As Integer = 39
-    Public Const Vch_JobWork_Verification As Integer = 40, Vch_JobWork_Weaving As Integer = 41, Vch_JobCard As Integer = 42
+    Public Const Vch_Purchase As Integer = GlobalConstant.PURCHASE, Vch_Sales_Return As Integer = GlobalConstant.SALE_RETURN, Vch_MaterialReceipt As Integer = GlobalConstant.MATERIAL_RECEIPT, Vch_Stock_Transfer As Integer = GlobalConstant.STOCK_TRANSFER
+    Public Const Vch_Production As Integer = GlobalConstant.PRODUCTION, Vch_Unassemble As Integer = GlobalConstant.UNASSEMBLE, Vch_StockJournal As Integer = GlobalConstant.STOCK_JOURNAL, Vch_Sales As Integer = GlobalConstant.SALE
+    Public Const Vch_PurchasesReturn As Integer = GlobalConstant.PURCHASE_RETURN, Vch_DeliveryNote As Integer = GlobalConstant.MATERIAL_ISSUE, Vch_Receipt As Integer = GlobalConstant.RECEIPT, Vch_Contra As Integer = GlobalConstant.CONTRA
+    Public Const Vch_Journal As Integer = GlobalConstant.JOURNAL, Vch_DebitNote As Integer = GlobalConstant.DR_NOTE, Vch_CreditNote As Integer = GlobalConstant.CR_NOTE, Vch_Payment As Integer = GlobalConstant.PAYMENT
+    Public Const Vch_SaleQuotation As Integer = GlobalConstant.SALE_QUOTATION, Vch_PurchaseQuotation As Integer = GlobalConstant.PURCHASE_QUOTATION, Vch_GatePassIn As Integer = GlobalConstant.GATE_PASS_IN, Vch_GatePassOut As Integer = GlobalConstant.GATE_PASS_OUT
+    Public Const Vch_WorkOrder As Integer = GlobalConstant.WORK_ORDER, Vch_Indent As Integer = GlobalConstant.INDENT, Vch_Requisition As Integer = GlobalConstant.PURCHASE_REQUISITION, Vch_InstrumentMaterialIn As Integer = GlobalConstant.QCMATERIAL_IN
+    Public Const Vch_InstrumentMaterialOut As Integer = GlobalConstant.QCMATERIAL_OUT, Vch_PackingList As Integer = GlobalConstant.PACKING_LIST, Vch_PhysicalStock As Integer = GlobalConstant.PSTK_VERIFICATION, Vch_JobWork_Transfer As Integer = GlobalConstant.JOB_WORK_TRANSFER
+    Public Const Vch_JobWork_Verification As Integer = GlobalConstant.INTERNAL_CHALLAN_OUT, Vch_JobWork_Weaving As Integer = GlobalConstant.INTERNAL_CHALLAN_IN, Vch_JobCard As Integer = GlobalConstant.Job_Card_No
     ' Settlement of the voucher in hand and the salesmen of the item master being edited.
     Public udtVchSettlementDetail As InventryVoucherUDT.udtVchSettlement
     Public udtItemSalemanDetail As InventryVoucherUDT.udtVchSaleman

@@ -23,8 +23,8 @@ Partial Public Class frmReportLst
 
         ' True when the target file already exists. That file is removed so the export starts from
         ' an empty file.
-        Dim FileNotExit As Boolean = System.IO.File.Exists(DataPath)
-        If FileNotExit = True Then
+        Dim FileExists As Boolean = System.IO.File.Exists(DataPath)
+        If FileExists = True Then
             System.IO.File.Delete(DataPath)
         End If
 

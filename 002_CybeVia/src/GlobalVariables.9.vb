@@ -92,7 +92,7 @@ Partial Module GlobalVariables
         MatCent = ConstMasters.Location
     End Enum
     Public Enum MasterDataTypes
-        MaterialCentre = ConstMasters.Location : ManufactureBOM = 15
+        MaterialCentre = ConstMasters.Location : ManufactureBOM = ConstMasters.BillOfMaterail
     End Enum
     Public Enum Master1Type
         ITEM_ALL = ConstMasters.Item
@@ -101,7 +101,7 @@ Partial Module GlobalVariables
         ItemCode = ConstMasters.Item
     End Enum
     Public Enum ledger_Code
-        State = 56
+        State = ConstMasters.State
     End Enum
     ' Item group ParameterConfigType codes.
     Public Enum ConfigParType

@@ -102,11 +102,11 @@ Public Class frmSelectMultipleMaster
         If ListBox1.SelectedItem = Nothing Then
             Exit Sub
         End If
-        Dim aa As Int32
-        aa = ListBox1.SelectedIndex
+        Dim SelectedRow As Int32
+        SelectedRow = ListBox1.SelectedIndex
         ' ListBox3 holds the TagName for each ListBox1 row at the same index; selecting it first
         ' makes the tag move with the name.
-        ListBox3.SelectedIndex = aa
+        ListBox3.SelectedIndex = SelectedRow
         ListBox2.Items.Add(ListBox1.SelectedItem)
         ListBox4.Items.Add(ListBox3.SelectedItem)
         ListBox3.Items.Remove(ListBox3.SelectedItem)
@@ -135,10 +135,10 @@ Public Class frmSelectMultipleMaster
         If ListBox2.SelectedItem = Nothing Then
             Exit Sub
         End If
-        Dim aa As Int32
-        aa = ListBox2.SelectedIndex
+        Dim SelectedRow As Int32
+        SelectedRow = ListBox2.SelectedIndex
         ' Same pairing for the selected side: ListBox4 row i is the tag of ListBox2 row i.
-        ListBox4.SelectedIndex = aa
+        ListBox4.SelectedIndex = SelectedRow
         ListBox1.Items.Add(ListBox2.SelectedItem)
         ListBox3.Items.Add(ListBox4.SelectedItem)
         ListBox2.Items.Remove(ListBox2.SelectedItem)
@@ -203,7 +203,7 @@ Public Class frmSelectMultipleMaster
 
     End Sub
     Private Sub txtSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearch.KeyDown
-        Dim aa As Int32
+        Dim SelectedRow As Int32
         ' Up and Down move the ListBox1 selection while focus stays in the search box; with
         ' ListBox1 hidden they move focus instead.
         If e.KeyCode = Keys.Up And ListBox1.Visible = True Then
@@ -227,8 +227,8 @@ Public Class frmSelectMultipleMaster
             If ListBox1.SelectedItem = Nothing Then
                 Exit Sub
             End If
-            aa = ListBox1.SelectedIndex
-            ListBox3.SelectedIndex = aa
+            SelectedRow = ListBox1.SelectedIndex
+            ListBox3.SelectedIndex = SelectedRow
             ListBox2.Items.Add(ListBox1.SelectedItem)
             ListBox4.Items.Add(ListBox3.SelectedItem)
             ListBox3.Items.Remove(ListBox3.SelectedItem)

@@ -29,61 +29,61 @@ Module UserControlInfo
     Function ListView_Info(ByRef MasterCode As Long, ByRef MasterType As Long) As String
 
         ListView_Info = ""
-        Dim strSqlQuery As String
+        Dim InfoText As String
         Dim Height As Integer
         Dim Height1 As Integer
-        strSqlQuery = ""
-        ' Despite its name, strSqlQuery here collects display text, not SQL.
+        InfoText = ""
+        ' InfoText collects the display text of the configured details.
         If ConfAccMasterOpnFldVij.ConfigMasterAccEnableAdditionField = True And MasterType = 2 Then
             Height = 50
             If ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
 
             End If
             If ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then
 
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
                 ' Each detail arrives already padded, so one space between them keeps the columns
                 ' aligned. With widths 10 and 8, "Delhi" and "ABC" give "Delhi     " & " " & "ABC
                 ' ", 19 characters. A detail that comes back as Nothing is joined as an empty
                 ' string, so its space stays but its padding is lost and later columns shift left.
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField2, ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField2, ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
 
 
             End If
             If ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then
 
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField2, ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField3, ConfAccMasterOpnFldVij.ConfigMasterAccField3Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField1, ConfAccMasterOpnFldVij.ConfigMasterAccField1Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField2, ConfAccMasterOpnFldVij.ConfigMasterAccField2Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfAccMasterOpnFldVij.ConfigMasterAccField3, ConfAccMasterOpnFldVij.ConfigMasterAccField3Width)
 
             End If
         End If
-        ' The account and item blocks both assign strSqlQuery, but a single MasterType can satisfy
+        ' The account and item blocks both assign InfoText, but a single MasterType can satisfy
         ' at most one of them.
         If ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = True And MasterType = 6 Then
             Height1 = 50
             If ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 1 Then
 
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
 
             End If
             If ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 2 Then
 
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField2, ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField2, ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
 
 
             End If
             If ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 3 Then
 
-                strSqlQuery = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField2, ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
-                strSqlQuery = strSqlQuery + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField3, ConfItmMasterOpnFldVij.ConfigMasterItmField3Width)
+                InfoText = ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField1, ConfItmMasterOpnFldVij.ConfigMasterItmField1Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField2, ConfItmMasterOpnFldVij.ConfigMasterItmField2Width)
+                InfoText = InfoText + " " + ListView_Info_InfoDetails(MasterCode, MasterType, ConfItmMasterOpnFldVij.ConfigMasterItmField3, ConfItmMasterOpnFldVij.ConfigMasterItmField3Width)
             End If
         End If
 
-        ListView_Info = strSqlQuery
+        ListView_Info = InfoText
     End Function
     ''' <summary>
     ''' Looks up one labelled detail of the record with the given code and pads it to

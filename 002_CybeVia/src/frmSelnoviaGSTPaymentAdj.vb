@@ -210,7 +210,7 @@ Public Class frmSelnoviaGSTPaymentAdj
 
             Dim dqty As Double
             Dim dRate As Double
-            Dim TaxRate As Double
+            Dim TaxAmt As Double
 
             'TaxRate
             dRate = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_TaxRate).Value
@@ -218,18 +218,18 @@ Public Class frmSelnoviaGSTPaymentAdj
             ' into the split.
             dqty = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentCell.RowIndex).Cells(GrdTag_Amount).Value
 
-            ' TaxRate holds the tax inside a tax-inclusive amount, not a rate. For example, 1180
+            ' TaxAmt holds the tax inside a tax-inclusive amount. For example, 1180
             ' at 18 gives 1180*18/118 = 180, which leaves a taxable value of 1000.
-            TaxRate = (dqty * dRate) / (dRate + 100)
+            TaxAmt = (dqty * dRate) / (dRate + 100)
 
             Dim IGSTAMT, CGSTAMT, SGSTAMT As Double
 
-            IGSTAMT = KPCurrencyFormat(TaxRate, 2)
-            ' Each half is formatted from TaxRate/2 on its own, so CGST+SGST need not equal the
+            IGSTAMT = KPCurrencyFormat(TaxAmt, 2)
+            ' Each half is formatted from TaxAmt/2 on its own, so CGST+SGST need not equal the
             ' IGST figure. At 101 and 5, the tax is 4.8095: IGST shows 4.81, but each half shows
             ' 2.40, summing to 4.80.
-            CGSTAMT = KPCurrencyFormat(TaxRate / 2, 2)
-            SGSTAMT = KPCurrencyFormat(TaxRate / 2, 2)
+            CGSTAMT = KPCurrencyFormat(TaxAmt / 2, 2)
+            SGSTAMT = KPCurrencyFormat(TaxAmt / 2, 2)
 
 
             ' Inter-state accounts take the whole tax as IGST and zero the central and state

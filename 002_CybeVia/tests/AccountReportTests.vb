@@ -55,7 +55,6 @@ Public Class AccountReportTests
     Public Sub SalesmanWiseCommission_SumsTheSalesmans_Lines()
         GALRAZO.Tests.TestCompany.Open()
         Dim Party As Long = Account("AR Commission Party", "Sundry Debtors")
-        Dim z As Long
         Dim Saleman As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "AR Salesman", .PrintName = "AR Salesman", .AliasName = ""}, 19)
         Sale(Party, 2, Saleman, 10) : Sale(Party, 1, Saleman, 5)
         Assert.Equal({"AR Salesman", "300.00", "15.00"}, Report("SalemanVoucherWise").First(Function(r) r(0) = "AR Salesman"))

@@ -17,8 +17,8 @@ Public Class AccountReportTests
     End Function
 
     Private Shared Function Account(ByVal Name As String, ByVal Grp As String, Optional ByVal Opening As Double = 0, Optional ByVal DepRate As Double = 0) As Long
-        Dim z As Long
-        Dim MD As New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, z), .V1 = Opening, .V6 = 1, .V26 = DepRate, .V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, z)}
+        Dim SubType As Long
+        Dim MD As New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, SubType), .V1 = Opening, .V6 = 1, .V26 = DepRate, .V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, SubType)}
         Return MasterStuctures.SaveAllMaster(MD, 2)
     End Function
 

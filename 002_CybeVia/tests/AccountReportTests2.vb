@@ -10,8 +10,8 @@ Public Class AccountReportTests2
     <Fact>
     Public Sub PDCReport_ListsThePostDatedReceiptByItsChequeDate()
         GALRAZO.Tests.TestCompany.Open()
-        Dim z As Long
-        Dim Acc As Func(Of String, String, Long) = Function(Name, Grp) MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, z), .V6 = 1}, 2)
+        Dim SubType As Long
+        Dim Acc As Func(Of String, String, Long) = Function(Name, Grp) MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, SubType), .V6 = 1}, 2)
         Dim Bank As Long = Acc("AR2 Bank", "Bank Accounts"), Party As Long = Acc("AR2 Party", "Sundry Debtors")
         Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 260, .VchDate = New Date(2024, 4, 12), .Vchno = "AR2PDC", .amount = 750, .PDCType = 1, .PDCDate = New Date(2024, 5, 20)}
         Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {

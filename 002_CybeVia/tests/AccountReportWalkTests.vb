@@ -17,8 +17,8 @@ Public Class AccountReportWalkTests
     End Function
 
     Private Shared Function Account(ByVal Name As String, ByVal Grp As String, ByVal Opening As Double, Optional ByVal DepRate As Double = 0, Optional ByVal CompActOpening As Double = 0) As Long
-        Dim z As Long
-        Return MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, z), .V1 = Opening, .V6 = 1, .V26 = DepRate, .V28 = CompActOpening}, 2)
+        Dim SubType As Long
+        Return MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, SubType), .V1 = Opening, .V6 = 1, .V26 = DepRate, .V28 = CompActOpening}, 2)
     End Function
 
     <Fact>

@@ -10,16 +10,16 @@ Public Class AccountVoucherPrintTests
     Public Sub StandardPayment_PrintsARowPerAccountLineOnItsSide()
         TestCompany.Open()
         If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
-        Dim z As Long
-        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "AVP Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, z)})
+        Dim SubType As Long
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "AVP Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, SubType)})
         For Each Party As String In {"AVP Ravi", "AVP Meena"}
-            MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = Party, .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z)})
+            MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = Party, .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, SubType)})
         Next
         Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 260, .VchDate = New Date(2024, 4, 8), .Vchno = "AVP1", .amount = 3345}
         Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Ravi", 2, z), .DebitAmt = 1000},
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Meena", 2, z), .DebitAmt = 2345},
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Bank", 2, z), .CreditAmt = 3345}}
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Ravi", 2, SubType), .DebitAmt = 1000},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Meena", 2, SubType), .DebitAmt = 2345},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("AVP Bank", 2, SubType), .CreditAmt = 3345}}
         Dim Code As Long = New AccountingVoucherUDT().SaveAccVoucher(Vch, 19, 0)
         Try
             Dim Page As String

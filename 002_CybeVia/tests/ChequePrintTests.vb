@@ -10,14 +10,14 @@ Public Class ChequePrintTests
     <Fact>
     Public Sub Payment_ChequeFields_GivePayeeDateAndAmount()
         GALRAZO.Tests.TestCompany.Open()
-        Dim z As Long
-        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT Bank", .PrintName = "CPT Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, z)})
-        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT Party", .PrintName = "CPT Party", .ChequeName = "CPT Party Pvt Ltd", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z)})
+        Dim SubType As Long
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT Bank", .PrintName = "CPT Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, SubType)})
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT Party", .PrintName = "CPT Party", .ChequeName = "CPT Party Pvt Ltd", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, SubType)})
         ' A payment of 12,500 from the bank to the party, as the payment voucher saves it.
         Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 260, .VchDate = New Date(2024, 4, 5), .Vchno = "CPT1", .amount = 12500}
         Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT Party", 2, z), .DebitAmt = 12500},
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT Bank", 2, z), .CreditAmt = 12500}}
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT Party", 2, SubType), .DebitAmt = 12500},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT Bank", 2, SubType), .CreditAmt = 12500}}
         Dim Code As Long = New AccountingVoucherUDT().SaveAccVoucher(Vch, 19, 0)
         Dim Fields As New Dictionary(Of String, String)
         Using F As New CybeVia.FrmChequePrintPrev
@@ -40,16 +40,16 @@ Public Class ChequePrintTests
     <Fact>
     Public Sub ChequePrinter_SecondListedCheque_PrintsItsListedPayeeAndAmount()
         GALRAZO.Tests.TestCompany.Open()
-        Dim z As Long
-        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT2 Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, z)})
+        Dim SubType As Long
+        MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = "CPT2 Bank", .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Bank Accounts", 1, SubType)})
         For Each Party As String In {"CPT2 Ravi", "CPT2 Meena"}
-            MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = Party, .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z)})
+            MasterConfig.SetAccountMaster(New MasterConfig.udtMasterAcc With {.Name = Party, .UnderGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, SubType)})
         Next
         Dim Vch As New AccountingVoucherUDT.TranHeaderDetails With {.SeriesCode = 260, .VchDate = New Date(2024, 4, 6), .Vchno = "CPT2", .amount = 3345}
         Vch.GridInfo = New List(Of AccountingVoucherUDT.TranAccBodyDetails) From {
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Ravi", 2, z), .DebitAmt = 1000},
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Meena", 2, z), .DebitAmt = 2345},
-            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Bank", 2, z), .CreditAmt = 3345}}
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Ravi", 2, SubType), .DebitAmt = 1000},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 1, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Meena", 2, SubType), .DebitAmt = 2345},
+            New AccountingVoucherUDT.TranAccBodyDetails With {.DC_Nature = 2, .Mastercode1 = GlobalConstant.C_MS.MasterName2Code("CPT2 Bank", 2, SubType), .CreditAmt = 3345}}
         Dim Code As Long = New AccountingVoucherUDT().SaveAccVoucher(Vch, 19, 0)
         Using P As New CybeVia.FrmChequePrinter With {.VchCode = Code}
             P.Show()

@@ -10,8 +10,8 @@ Public Class CostCentreEntryTests
     <Fact>
     Public Sub Payment_AllocatedToTwoCostCentres_ShowsEachShare()
         GALRAZO.Tests.TestCompany.Open()
-        Dim z As Long
-        Dim Acc As Func(Of String, String, Long) = Function(Name, Grp) MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, z), .V6 = 1}, 2)
+        Dim SubType As Long
+        Dim Acc As Func(Of String, String, Long) = Function(Name, Grp) MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, SubType), .V6 = 1}, 2)
         Dim Cash As Long = Acc("CCT Cash", "Cash-in-hand"), Rent As Long = Acc("CCT Rent", "Indirect Expenses")
         Dim Shop As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "CCT Shop", .PrintName = "CCT Shop", .AliasName = ""}, 4)
         Dim Office As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "CCT Office", .PrintName = "CCT Office", .AliasName = ""}, 4)

@@ -8,8 +8,8 @@ Imports Xunit
 ' Job Work Transfer > Add keeps them: the goods go to the target job worker and come from the source one.
 Public Class GstrItc04Tests
     Private Shared Function Worker(ByVal Name As String, ByVal GSTIN As String) As Long
-        Dim z As Long
-        Return MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z), .T10 = GSTIN, .V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, z)}, 2)
+        Dim SubType As Long
+        Return MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, SubType), .T10 = GSTIN, .V10 = GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, SubType)}, 2)
     End Function
 
     <Fact>

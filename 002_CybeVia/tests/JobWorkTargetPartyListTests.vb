@@ -7,8 +7,8 @@ Public Class JobWorkTargetPartyListTests
     <Fact>
     Public Sub TargetJobWorkerBox_ListsTheAccountsOnFocus()
         GALRAZO.Tests.TestCompany.Open()
-        Dim z As Long
-        MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "Target Job Worker", .PrintName = "Target Job Worker", .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, z)}, 2)
+        Dim SubType As Long
+        MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = "Target Job Worker", .PrintName = "Target Job Worker", .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code("Sundry Creditors", 1, SubType)}, 2)
         Using c As New KPListBox With {.ListLoadType = ListLoadType.AccountSalePurchase}
             c.TextBox1.GetType().GetMethod("OnGotFocus", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {EventArgs.Empty})
             Assert.Contains("Target Job Worker", c.ListBox1.Items.Cast(Of Object).Select(Function(x) x.ToString()))

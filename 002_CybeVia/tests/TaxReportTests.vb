@@ -17,8 +17,8 @@ Public Class TaxReportTests
     End Function
 
     Private Shared Function Account(ByVal Name As String, ByVal Grp As String, ByVal SetSql As String) As Long
-        Dim z As Long
-        Dim Code As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, z), .V6 = 1}, 2)
+        Dim SubType As Long
+        Dim Code As Long = MasterStuctures.SaveAllMaster(New GlobalConstant.MasterDetails With {.Name = Name, .PrintName = Name, .AliasName = "", .ParentGrp = GlobalConstant.C_MS.MasterName2Code(Grp, 1, SubType), .V6 = 1}, 2)
         GALRAZO.Tests.TestCompany.Exec("Update Master1 Set " & SetSql & " Where code = " & Code)
         Return Code
     End Function

@@ -6,7 +6,7 @@ Imports Xunit
 
 ' The Pending PDC report of frmReportLst on GALRAZO's test company, from a post-dated receipt saved through the
 ' accounting voucher's own save.
-Public Class AccountReportTests2
+Public Class PDCReportTests
     <Fact>
     Public Sub PDCReport_ListsThePostDatedReceiptByItsChequeDate()
         GALRAZO.Tests.TestCompany.Open()

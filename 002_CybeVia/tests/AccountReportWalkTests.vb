@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports GALRAZO
 Imports Xunit
 
-' Accounting reports of frmReportLst as the walk through the running program left them, on GALRAZO's test company: the
+' Accounting reports of frmReportLst on GALRAZO's test company: the
 ' reconciliation statement and bank entry list reading a clearing date fed through the program's own Feed Clearing
 ' Date form (frmClearDate), and the depreciation chart as per Company Act.
 Public Class AccountReportWalkTests

@@ -26,8 +26,8 @@ namespace GALRAZO.Tests
 				MasterConfig.udtMasterAcc Acc = default(MasterConfig.udtMasterAcc);
 				Acc.Name = "Audit Party"; Acc.PrintName = Acc.Name; Acc.AliasName = ""; Acc.UnderGrp = 116;
 				MasterConfig.SetAccountMaster(Acc, "KEYUR");
-				long AnySubType = 0;
-				Acc.MasterCode = GlobalConstant.C_MS.MasterName2Code("Audit Party", 2, ref AnySubType);
+				long SubType = 0;
+				Acc.MasterCode = GlobalConstant.C_MS.MasterName2Code("Audit Party", 2, ref SubType);
 				Acc.Name = "Audit Party Ltd";
 				MasterConfig.SetAccountMaster(Acc, "MEERA");
 				Assert.Equal("1 KEYUR;2 MEERA;", History(1, Acc.MasterCode));

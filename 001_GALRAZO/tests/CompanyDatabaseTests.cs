@@ -91,7 +91,7 @@ namespace GALRAZO.Tests
 			C_DB.InsertDefaultMaster_DisStructure();
 			C_DB.InsertDefaultMaster_Edition();
 			MasterService C_MS = GlobalConstant.C_MS;
-			long AnySubType = 0, Country = C_MS.MasterName2Code("India", 55, ref AnySubType), State = C_MS.MasterName2Code("Gujarat", 56, ref AnySubType);
+			long SubType = 0, Country = C_MS.MasterName2Code("India", 55, ref SubType), State = C_MS.MasterName2Code("Gujarat", 56, ref SubType);
 			C_DB.UpdateCompanyDefaultState(Country, State);
 			Exec("insert into Config (MasterCode,MasterType) values (8,8) ");
 			Exec("UPDATE Master1 SET  V18 = 1284,V19=" + State + ",V20=" + Country + ",V21 = 1284,V22=" + State + ",V23=" + Country + " ,V2=" + Country + ",V15=" + Country + ",V10=" + State + ",V14=" + State + " where Code <>  1083  and MasterType =  2");
@@ -117,8 +117,8 @@ namespace GALRAZO.Tests
 			Assert.True(CI.EnableGST);
 			Assert.Equal(new DateTime(2024, 4, 1), CI.FYBegin);
 			Assert.EndsWith("db2024.dds", TestCompany.Path);
-			long AnySubType = 0;
-			Assert.Equal(1000, GlobalConstant.C_MS.MasterName2Code("India", 55, ref AnySubType));
+			long SubType = 0;
+			Assert.Equal(1000, GlobalConstant.C_MS.MasterName2Code("India", 55, ref SubType));
 			ADODB.Recordset rs = TestCompany.Rows("SELECT V5, V6, T3 FROM Configuration2 where MasterCode = 2 and MasterType = 2");
 			Assert.Equal(1, rs.RecordCount);
 			Assert.Equal(1000.0, Convert.ToDouble(rs.Fields["V5"].Value));
@@ -134,7 +134,7 @@ namespace GALRAZO.Tests
 			Item.AliasName = ""; Item.Name = "Steel Rod"; Item.PrintName = "Steel Rod";
 			Item.V1 = 1149; Item.V4 = 1149; Item.V8 = 1149; Item.V5 = 1; Item.V9 = 1; Item.V34 = 4; Item.V35 = 5; Item.V36 = 201; Item.V40 = 403; Item.T6 = "0.00";
 			long ItemCode = MasterStuctures.SaveAllMaster(Item, 6);
-			Assert.Equal(ItemCode, GlobalConstant.C_MS.MasterName2Code("Steel Rod", 6, ref AnySubType));
+			Assert.Equal(ItemCode, GlobalConstant.C_MS.MasterName2Code("Steel Rod", 6, ref SubType));
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = default(InventryVoucherUDT.TranSaleVchHeaderDetails);
 			Vch.SeriesCode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 9);
 			Vch.VchDate = new DateTime(2024, 5, 10);

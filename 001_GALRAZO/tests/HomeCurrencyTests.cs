@@ -9,8 +9,8 @@ namespace GALRAZO.Tests
 		public void NewCompany_HomeCurrencyIs1391()
 		{
 			TestCompany.Open();
-			long AnySubType = 0;
-			Assert.Equal(1391, GlobalConstant.C_MS.MasterName2Code(GlobalConstant.C_CI.LoadCompanyInfo("FY1").CurrSymbol, 7, ref AnySubType));
+			long SubType = 0;
+			Assert.Equal(1391, GlobalConstant.C_MS.MasterName2Code(GlobalConstant.C_CI.LoadCompanyInfo("FY1").CurrSymbol, 7, ref SubType));
 		}
 	}
 }

@@ -12,7 +12,7 @@ namespace GALRAZO.Tests
 			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
 			It.Name = "Expiry Item"; It.MCName = 201; It.BatchWise = true; It.ExpiryDays = 45;
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			long AnySubType = 0, Code = GlobalConstant.C_MS.MasterName2Code("Expiry Item", 6, ref AnySubType);
+			long SubType = 0, Code = GlobalConstant.C_MS.MasterName2Code("Expiry Item", 6, ref SubType);
 			Assert.Equal(45.0, MasterStuctures.LoadItemMaster(Code).ExpiryDays);
 		}
 	}

@@ -9,12 +9,12 @@ namespace GALRAZO.Tests
 		public void BulkStructureRun_ShowsAndKeepsCriticalAndSalesAccount()
 		{
 			TestCompany.Open();
-			long AnySubType = 0, Sales = GlobalConstant.C_MS.MasterName2Code("Sales", 2, ref AnySubType);
+			long SubType = 0, Sales = GlobalConstant.C_MS.MasterName2Code("Sales", 2, ref SubType);
 			NewMasterService.udtMasterItem It = default(NewMasterService.udtMasterItem);
 			It.Name = "Bulk Feature Item"; It.MCName = 201; It.SetCritical = true;
 			It.SpcSalesAccYesNo = true; It.SpcSalesAcc = true; It.SalesAccName = Sales.ToString();
 			MasterConfig.SetItemMaster(It, default(MasterConfig.udtItemSerialNoSetting), default(MasterConfig.udtItemBatchSetting));
-			long Code = GlobalConstant.C_MS.MasterName2Code("Bulk Feature Item", 6, ref AnySubType);
+			long Code = GlobalConstant.C_MS.MasterName2Code("Bulk Feature Item", 6, ref SubType);
 			try
 			{
 				// Bulk Item Feature's "Specify Sale Discount Structure" for this item, as it writes it.

@@ -11,19 +11,19 @@ namespace GALRAZO.Tests
 		public void MasterNameCode_BothWays_WithinTheTypeAndSubType()
 		{
 			TestCompany.Open();
-			long AnySubType = 0, Sale = 9, Return = 3;
-			Assert.Equal(1083, C_MS.MasterName2Code("Cash", 2, ref AnySubType));
+			long SubType = 0, Sale = 9, Return = 3;
+			Assert.Equal(1083, C_MS.MasterName2Code("Cash", 2, ref SubType));
 			Assert.Equal("Cash", C_MS.MasterCode2Name(1083));
 			// "Purchase" is both an account group (126) and an account (5): the type decides.
-			Assert.Equal(126, C_MS.MasterName2Code("Purchase", 1, ref AnySubType));
-			Assert.Equal(5, C_MS.MasterName2Code("Purchase", 2, ref AnySubType));
+			Assert.Equal(126, C_MS.MasterName2Code("Purchase", 1, ref SubType));
+			Assert.Equal(5, C_MS.MasterName2Code("Purchase", 2, ref SubType));
 			// Every voucher type has a series "Main": V1 (the voucher type) decides.
 			Assert.Equal(258, C_MS.MasterName2Code("Main", 21, ref Sale));
 			Assert.Equal(252, C_MS.MasterSeriesName2Code("Main", (int)Return));
-			Assert.Equal(0, C_MS.MasterName2Code("Cash", 1, ref AnySubType));
+			Assert.Equal(0, C_MS.MasterName2Code("Cash", 1, ref SubType));
 			Assert.Equal("", C_MS.MasterCode2Name(987654));
 			// A seeded GST category loads with its rates, from the columns the tax category list shows (V2 IGST, V3 CGST, V4 SGST).
-			MasterConfig.udtMasterTaxCategory Gst = MasterConfig.LoadTaxCategory(C_MS.MasterName2Code("GST 18%", GlobalConstant.ConstMasterTaxCategory, ref AnySubType));
+			MasterConfig.udtMasterTaxCategory Gst = MasterConfig.LoadTaxCategory(C_MS.MasterName2Code("GST 18%", GlobalConstant.ConstMasterTaxCategory, ref SubType));
 			Assert.Equal(new[] { 18.0, 9.0, 9.0 }, new[] { Convert.ToDouble(Gst.TaxIGST), Convert.ToDouble(Gst.TaxCGST), Convert.ToDouble(Gst.TaxSGST) });
 			Assert.Equal(new[] { 18.0, 9.0, 9.0 }, new[] { Gst.BasisIGST_ForVch, Gst.BasisCGST_ForVch, Gst.BasisSGST_ForVch });   // the rates a voucher line takes
 		}

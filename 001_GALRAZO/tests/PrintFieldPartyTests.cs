@@ -10,7 +10,7 @@ namespace GALRAZO.Tests
 		public void SalePrint_GivesItsLocationPartyAndSalesmanFields()
 		{
 			TestCompany.Open();
-			long AnySubType = 0;
+			long SubType = 0;
 			MasterConfig.udtMasterMC MC = default(MasterConfig.udtMasterMC);
 			MC.Name = "PF Godown"; MC.PrintName = "PF Godown Print"; MC.AliasName = "PFG"; MC.Add1 = "Plot 7"; MC.Add2 = "GT Road";
 			MasterConfig.SetMCMaster(MC);
@@ -21,17 +21,17 @@ namespace GALRAZO.Tests
 			long Zone = MasterStuctures.SaveAllMaster(new GlobalConstant.MasterDetails { Name = "PF North Zone", PrintName = "PF North Zone", AliasName = "" }, 1122);
 			MasterConfig.udtMasterAcc Acc = default(MasterConfig.udtMasterAcc);
 			Acc.Name = "PF Party"; Acc.PrintName = "PF Party"; Acc.AliasName = ""; Acc.UnderGrp = 116;
-			Acc.StateName = GlobalConstant.C_MS.MasterName2Code("Delhi", 56, ref AnySubType).ToString();
+			Acc.StateName = GlobalConstant.C_MS.MasterName2Code("Delhi", 56, ref SubType).ToString();
 			Acc.OpnBal = 5000; Acc.OpnBalDRCR = 1; Acc.MaxCrLmt = "20000"; Acc.CreditDaySale = 30;
 			Acc.OptFld1 = "Route 9"; Acc.OptFld2 = Zone.ToString(); Acc.Notes1 = "Call before delivery"; Acc.IFSCCode = "PUNB0123400"; Acc.AddAlt1 = "Shed 4"; Acc.AddAlt2 = "Ludhiana"; Acc.TypeDealer = 1;
 			MasterConfig.SetAccountMaster(Acc);
-			long Party = GlobalConstant.C_MS.MasterName2Code("PF Party", 2, ref AnySubType);
+			long Party = GlobalConstant.C_MS.MasterName2Code("PF Party", 2, ref SubType);
 
 			InventryVoucherUDT.TranSaleVchHeaderDetails Vch = VoucherTests.Sale(1000, 10);
 			Vch.Party = Party;
-			Vch.MatCent = GlobalConstant.C_MS.MasterName2Code("PF Godown", 11, ref AnySubType);
+			Vch.MatCent = GlobalConstant.C_MS.MasterName2Code("PF Godown", 11, ref SubType);
 			Vch.GridInfo[0].NetAmt = 1000; Vch.GridInfo[0].AccPostName = "4";
-			Vch.GridInfo[0].Saleman1 = GlobalConstant.C_MS.MasterName2Code("PF Salesman", 19, ref AnySubType);
+			Vch.GridInfo[0].Saleman1 = GlobalConstant.C_MS.MasterName2Code("PF Salesman", 19, ref SubType);
 			long VchCode = new InventryVoucherUDT().SaveInvVoucher(Vch, 9, null, 0, "F2", DateTime.MinValue, false, false);
 			try
 			{

@@ -28,8 +28,8 @@ namespace GALRAZO.Tests
 		{
 			GlobalConstant.MasterDetails MD = default(GlobalConstant.MasterDetails);
 			MD.Name = Name; MD.PrintName = Name; MD.AliasName = ""; MD.ParentGrp = 116;
-			long AnySubType = 0;
-			if (State != null) MD.V10 = GlobalConstant.C_MS.MasterName2Code(State, 56, ref AnySubType);
+			long SubType = 0;
+			if (State != null) MD.V10 = GlobalConstant.C_MS.MasterName2Code(State, 56, ref SubType);
 			return MasterStuctures.SaveAllMaster(MD, 2);
 		}
 
@@ -274,8 +274,8 @@ namespace GALRAZO.Tests
 			Assert.Equal(-200.0, Convert.ToDouble(rs.Fields["TaxAmt"].Value));   // a sale's amounts stored negative
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["CGSTAmt"].Value));
 			Assert.Equal(-18.0, Convert.ToDouble(rs.Fields["SGSTAmt"].Value));
-			long AnySubType = 0;
-			Assert.Equal(GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref AnySubType), Convert.ToInt64(rs.Fields["CompStateCode"].Value));   // the company's state
+			long SubType = 0;
+			Assert.Equal(GlobalConstant.C_MS.MasterName2Code("Gujarat", 56, ref SubType), Convert.ToInt64(rs.Fields["CompStateCode"].Value));   // the company's state
 		}
 
 		[Fact]

@@ -7,22 +7,22 @@ Partial Public Class FrmBulkPrintFilter
     ''' preview per document, in date, number and code order.
     ''' </summary>
     Private Sub DocPrintBPPurchaseQuotation(ByVal P_PRintID As Integer)
-        Dim USCode As Long = 0
-        USCode = C_MS.MasterName2Code(ss(7), 105, 27)
+        Dim FormatCode As Long = 0
+        FormatCode = C_MS.MasterName2Code(ss(7), 105, 27)
         Dim Rs27 As ADODB.Recordset
         Rs27 = New ADODB.Recordset
         Dim ss27 = ""
         Dim VchNo As String
         If UCase(ss(7)) = "STANDARD" Then
-            ss27 = "Select * from master1 where code  =" & USCode & ""
+            ss27 = "Select * from master1 where code  =" & FormatCode & ""
             Rs27 = C_EQ.RunSqlQueryReturn(ss27, 1)
             ' All nine P fields empty means the standard layout has not been set up yet, so the
             ' design dialog opens before anything prints.
             If Rs27.Fields("P1").Value = "" And Rs27.Fields("P2").Value = "" And Rs27.Fields("P3").Value = "" And Rs27.Fields("P4").Value = "" And Rs27.Fields("P5").Value = "" And Rs27.Fields("P6").Value = "" And Rs27.Fields("P7").Value = "" And Rs27.Fields("P8").Value = "" And Rs27.Fields("P9").Value = "" Then
                 frmStandardPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" & C_MS.Vchtype2LongName(Val(Rs27.Fields("V1").Value)) & ")  "
                 frmStandardPrintDesign.tmpVchType = Val(Rs27.Fields("V1").Value)
-                frmStandardPrintDesign.ModMasterCode = USCode
-                C_CI.SetPrintFormatCode(USCode, ss(13))
+                frmStandardPrintDesign.ModMasterCode = FormatCode
+                C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmStandardPrintDesign.MasterType = 105
                 frmStandardPrintDesign.PrintingTypeInvAccount = 1
                 frmStandardPrintDesign.ShowDialog(Me)
@@ -35,7 +35,7 @@ Partial Public Class FrmBulkPrintFilter
         End If
         ' This runs for every format name, so each document uses the format code even when the
         ' design step was skipped.
-        C_CI.SetPrintFormatCode(USCode, ss(13))
+        C_CI.SetPrintFormatCode(FormatCode, ss(13))
         C_CI.CurrentPrintCopyNumber(1)
         D_PrinterName = ss(9)
         D_PrintID = P_PRintID
@@ -86,7 +86,7 @@ Partial Public Class FrmBulkPrintFilter
                     FrmPrintingPreview.P_TaxType = 0
                 End If
 
-                CheckEmailOrRALBETOOption(Rs27.Fields("Vchcode").Value, USCode)
+                CheckEmailOrRALBETOOption(Rs27.Fields("Vchcode").Value, FormatCode)
 
                 ' A non-numeric copy count gives 0.
                 FrmPrintingPreview.Copies = Val(ss(8))
@@ -95,7 +95,7 @@ Partial Public Class FrmBulkPrintFilter
                 FrmPrintingPreview.SeriesCode = Rs27.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = Rs27.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = Rs27.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = USCode
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 105
                 FrmPrintingPreview.P_ProcessCode = 0
                 ' The loop waits here until the preview closes. Dispose makes the next document
@@ -111,22 +111,22 @@ Partial Public Class FrmBulkPrintFilter
     ''' Same flow as the quotation print, but for purchase orders (voucher type 13).
     ''' </summary>
     Private Sub DocPrintBPPurchaseOrder(ByVal P_PRintID As Integer)
-        Dim USCode As Long = 0
-        USCode = C_MS.MasterName2Code(ss(7), 105, 13)
+        Dim FormatCode As Long = 0
+        FormatCode = C_MS.MasterName2Code(ss(7), 105, 13)
         Dim Rs13 As ADODB.Recordset
         Rs13 = New ADODB.Recordset
         Dim ss13 = ""
         Dim VchNo As String
         If UCase(ss(7)) = "STANDARD" Then
-            ss13 = "Select * from master1 where code  =" & USCode & ""
+            ss13 = "Select * from master1 where code  =" & FormatCode & ""
             Rs13 = C_EQ.RunSqlQueryReturn(ss13, 1)
             ' All nine P fields empty means the standard layout is missing, so the design dialog
             ' opens first.
             If Rs13.Fields("P1").Value = "" And Rs13.Fields("P2").Value = "" And Rs13.Fields("P3").Value = "" And Rs13.Fields("P4").Value = "" And Rs13.Fields("P5").Value = "" And Rs13.Fields("P6").Value = "" And Rs13.Fields("P7").Value = "" And Rs13.Fields("P8").Value = "" And Rs13.Fields("P9").Value = "" Then
                 frmStandardPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" & C_MS.Vchtype2LongName(Val(Rs13.Fields("V1").Value)) & ")  "
                 frmStandardPrintDesign.tmpVchType = Val(Rs13.Fields("V1").Value)
-                frmStandardPrintDesign.ModMasterCode = USCode
-                C_CI.SetPrintFormatCode(USCode, ss(13))
+                frmStandardPrintDesign.ModMasterCode = FormatCode
+                C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmStandardPrintDesign.MasterType = 105
                 frmStandardPrintDesign.PrintingTypeInvAccount = 1
                 frmStandardPrintDesign.ShowDialog(Me)
@@ -135,7 +135,7 @@ Partial Public Class FrmBulkPrintFilter
             System.Threading.Thread.Sleep(2000)
             System.Windows.Forms.Application.DoEvents()
         End If
-        C_CI.SetPrintFormatCode(USCode, ss(13))
+        C_CI.SetPrintFormatCode(FormatCode, ss(13))
         C_CI.CurrentPrintCopyNumber(1)
         D_PrinterName = ss(9)
         D_PrintID = P_PRintID
@@ -176,7 +176,7 @@ Partial Public Class FrmBulkPrintFilter
                     FrmPrintingPreview.P_TaxType = 0
                 End If
 
-                CheckEmailOrRALBETOOption(Rs13.Fields("Vchcode").Value, USCode)
+                CheckEmailOrRALBETOOption(Rs13.Fields("Vchcode").Value, FormatCode)
 
                 FrmPrintingPreview.Copies = Val(ss(8))
                 FrmPrintingPreview.PrintCopyTitle = Val(ss(13))
@@ -184,7 +184,7 @@ Partial Public Class FrmBulkPrintFilter
                 FrmPrintingPreview.SeriesCode = Rs13.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = Rs13.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = Rs13.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = USCode
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 105
                 FrmPrintingPreview.P_ProcessCode = 0
                 FrmPrintingPreview.ShowDialog()

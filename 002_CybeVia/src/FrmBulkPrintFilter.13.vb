@@ -11,8 +11,8 @@ Partial Public Class FrmBulkPrintFilter
     ''' Prints receipt vouchers of type 14, one preview per voucher.
     ''' </summary>
     Private Sub DocPrintBPReceipt(ByVal P_PRintID As Integer)
-        Dim M11 As Long = 0
-        M11 = C_MS.MasterName2Code(ss(7), 105, 14)
+        Dim FormatCode As Long = 0
+        FormatCode = C_MS.MasterName2Code(ss(7), 105, 14)
         Dim Rst1 As Recordset
         Dim Str1 As String
         Dim Str2 As String
@@ -22,15 +22,15 @@ Partial Public Class FrmBulkPrintFilter
         Str1 = ""
         If UCase(ss(7)) = "STANDARD" Then
 
-            Str1 = "Select * from master1 where code  =" & M11
+            Str1 = "Select * from master1 where code  =" & FormatCode
             Rst1 = C_EQ.RunSqlQueryReturn(Str1, 1)
             ' When all nine P fields are empty, the standard format has no layout yet, so the
             ' design dialog opens before any voucher prints.
             If Rst1.Fields("P1").Value = "" And Rst1.Fields("P2").Value = "" And Rst1.Fields("P3").Value = "" And Rst1.Fields("P4").Value = "" And Rst1.Fields("P5").Value = "" And Rst1.Fields("P6").Value = "" And Rst1.Fields("P7").Value = "" And Rst1.Fields("P8").Value = "" And Rst1.Fields("P9").Value = "" Then
                 frmAccStdPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" & C_MS.Vchtype2LongName(Val(Rst1.Fields("V1").Value)) & ")  "
                 frmAccStdPrintDesign.tmpVchType = Val(Rst1.Fields("V1").Value)
-                frmAccStdPrintDesign.ModMasterCode = M11
-                C_CI.SetPrintFormatCode(M11, ss(13))
+                frmAccStdPrintDesign.ModMasterCode = FormatCode
+                C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmAccStdPrintDesign.MasterType = 105
                 frmAccStdPrintDesign.PrintingTypeInvAccount = 1
                 frmAccStdPrintDesign.ShowDialog(Me)
@@ -46,7 +46,7 @@ Partial Public Class FrmBulkPrintFilter
 
         ' This is set again after the optional design dialog, so printing uses this format and
         ' copy title in every case.
-        C_CI.SetPrintFormatCode(M11, ss(13))
+        C_CI.SetPrintFormatCode(FormatCode, ss(13))
         C_CI.CurrentPrintCopyNumber(1)
 
         D_PrinterName = ss(9)
@@ -84,7 +84,7 @@ Partial Public Class FrmBulkPrintFilter
                 CopyID = Trim(Rst1.Fields("VchNo").Value)
                 D_PrinterTitle = "Receipt - " & CopyID
 
-                Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, M11)
+                Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, FormatCode)
 
                 FrmPrintingPreview.P_TaxType = 0
                 FrmPrintingPreview.Copies = Val(ss(8))
@@ -93,7 +93,7 @@ Partial Public Class FrmBulkPrintFilter
                 FrmPrintingPreview.SeriesCode = Rst1.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = Rst1.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = Rst1.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = M11
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 105
                 FrmPrintingPreview.P_ProcessCode = 0
                 ' Each preview is modal, so the next voucher waits until this one is closed.
@@ -110,8 +110,8 @@ Partial Public Class FrmBulkPrintFilter
     ''' 19.
     ''' </summary>
     Private Sub DocPrintBPPayment(ByVal P_PRintID As Integer)
-        Dim M11 As Long = 0
-        M11 = C_MS.MasterName2Code(ss(7), 105, 19)
+        Dim FormatCode As Long = 0
+        FormatCode = C_MS.MasterName2Code(ss(7), 105, 19)
         Dim Rst1 As Recordset
         Dim Str1 As String
         Dim Str2 As String
@@ -121,13 +121,13 @@ Partial Public Class FrmBulkPrintFilter
         Str1 = ""
 
         If UCase(ss(7)) = "STANDARD" Then
-            Str1 = "Select * from master1 where code  =" & M11
+            Str1 = "Select * from master1 where code  =" & FormatCode
             Rst1 = C_EQ.RunSqlQueryReturn(Str1, 1)
             If Rst1.Fields("P1").Value = "" And Rst1.Fields("P2").Value = "" And Rst1.Fields("P3").Value = "" And Rst1.Fields("P4").Value = "" And Rst1.Fields("P5").Value = "" And Rst1.Fields("P6").Value = "" And Rst1.Fields("P7").Value = "" And Rst1.Fields("P8").Value = "" And Rst1.Fields("P9").Value = "" Then
                 frmAccStdPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" & C_MS.Vchtype2LongName(Val(Rst1.Fields("V1").Value)) & ")  "
                 frmAccStdPrintDesign.tmpVchType = Val(Rst1.Fields("V1").Value)
-                frmAccStdPrintDesign.ModMasterCode = M11
-                C_CI.SetPrintFormatCode(M11, ss(13))
+                frmAccStdPrintDesign.ModMasterCode = FormatCode
+                C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmAccStdPrintDesign.MasterType = 105
                 frmAccStdPrintDesign.PrintingTypeInvAccount = 1
                 frmAccStdPrintDesign.ShowDialog(Me)
@@ -138,7 +138,7 @@ Partial Public Class FrmBulkPrintFilter
             Application.DoEvents()
         End If
 
-        C_CI.SetPrintFormatCode(M11, ss(13))
+        C_CI.SetPrintFormatCode(FormatCode, ss(13))
         C_CI.CurrentPrintCopyNumber(1)
 
         D_PrinterName = ss(9)
@@ -169,7 +169,7 @@ Partial Public Class FrmBulkPrintFilter
                 CopyID = Trim(Rst1.Fields("VchNo").Value)
                 D_PrinterTitle = "PAYMENT - " & CopyID
 
-                Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, M11)
+                Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, FormatCode)
 
                 FrmPrintingPreview.P_TaxType = 0
                 FrmPrintingPreview.Copies = Val(ss(8))
@@ -178,7 +178,7 @@ Partial Public Class FrmBulkPrintFilter
                 FrmPrintingPreview.SeriesCode = Rst1.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = Rst1.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = Rst1.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = M11
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 105
                 FrmPrintingPreview.P_ProcessCode = 0
                 FrmPrintingPreview.ShowDialog()

@@ -10,21 +10,21 @@ Partial Public Class FrmBulkPrintFilter
     ''' </summary>
     Private Sub AccVchPrintBPJournal(ByVal P_PRintID As Integer)
 #Enable Warning IDE1006 ' Naming Styles
-        Dim AccountCode As Long = 0
-        AccountCode = GlobalConstant.C_MS.MasterName2Code(ss(7), 106, 16)
+        Dim FormatCode As Long = 0
+        FormatCode = GlobalConstant.C_MS.MasterName2Code(ss(7), 106, 16)
         Dim RD As New Recordset
         Dim SQLStr As String = ""
         Dim VchNo As String
         If UCase(ss(7)) = "STANDARD" Then
-            SQLStr = "Select * from master1 where code  =" & AccountCode
+            SQLStr = "Select * from master1 where code  =" & FormatCode
             RD = GlobalConstant.C_EQ.RunSqlQueryReturn(SQLStr, 1)
             ' A STANDARD format with all of P1 to P9 empty has never been set up, so the designer
             ' opens once before any voucher prints.
             If RD.Fields("P1").Value = "" And RD.Fields("P2").Value = "" And RD.Fields("P3").Value = "" And RD.Fields("P4").Value = "" And RD.Fields("P5").Value = "" And RD.Fields("P6").Value = "" And RD.Fields("P7").Value = "" And RD.Fields("P8").Value = "" And RD.Fields("P9").Value = "" Then
                 frmAccStdPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" + GlobalConstant.C_MS.Vchtype2LongName(Val(RD.Fields("V1").Value)) + ")  "
                 frmAccStdPrintDesign.tmpVchType = Val(RD.Fields("V1").Value)
-                frmAccStdPrintDesign.ModMasterCode = AccountCode
-                GlobalConstant.C_CI.SetPrintFormatCode(AccountCode, ss(13))
+                frmAccStdPrintDesign.ModMasterCode = FormatCode
+                GlobalConstant.C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmAccStdPrintDesign.MasterType = 106
                 frmAccStdPrintDesign.PrintingTypeInvAccount = 1
                 frmAccStdPrintDesign.ShowDialog(Me)
@@ -37,7 +37,7 @@ Partial Public Class FrmBulkPrintFilter
         End If
         ' Set for every format, not only STANDARD; the call inside the designer branch does not
         ' cover the non-STANDARD path.
-        GlobalConstant.C_CI.SetPrintFormatCode(AccountCode, ss(13))
+        GlobalConstant.C_CI.SetPrintFormatCode(FormatCode, ss(13))
         GlobalConstant.C_CI.CurrentPrintCopyNumber(1)
         D_PrinterName = ss(9)
         D_PrintID = P_PRintID
@@ -78,14 +78,14 @@ Partial Public Class FrmBulkPrintFilter
                 VchNo = Trim(RD.Fields("VchNo").Value)
                 D_PrinterTitle = "JOURNAL Invoice - " & VchNo
                 FrmPrintingPreview.P_TaxType = 0
-                CheckEmailOrRALBETOOption(RD.Fields("Vchcode").Value, AccountCode)
+                CheckEmailOrRALBETOOption(RD.Fields("Vchcode").Value, FormatCode)
                 FrmPrintingPreview.Copies = Val(ss(8))
                 FrmPrintingPreview.PrintCopyTitle = Val(ss(13))
                 FrmPrintingPreview.P_FormatName = ss(7)
                 FrmPrintingPreview.SeriesCode = RD.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = RD.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = RD.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = AccountCode
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 106
                 FrmPrintingPreview.P_ProcessCode = 0
                 FrmPrintingPreview.ShowDialog()
@@ -101,20 +101,20 @@ Partial Public Class FrmBulkPrintFilter
     ''' both methods, and keep the type in the lookup, query and series code the same.
     ''' </summary>
     Private Sub AccVchPrintBPContra(ByVal P_PRintID As Integer)
-        Dim AccountCode As Long = 0
+        Dim FormatCode As Long = 0
         ' 15 here must match the vchtype filter and the series lookup below.
-        AccountCode = GlobalConstant.C_MS.MasterName2Code(ss(7), 106, 15)
+        FormatCode = GlobalConstant.C_MS.MasterName2Code(ss(7), 106, 15)
         Dim RD As New Recordset
         Dim SQLStr As String = ""
         Dim VchNo As String
         If UCase(ss(7)) = "STANDARD" Then
-            SQLStr = "Select * from master1 where code  =" & AccountCode
+            SQLStr = "Select * from master1 where code  =" & FormatCode
             RD = GlobalConstant.C_EQ.RunSqlQueryReturn(SQLStr, 1)
             If RD.Fields("P1").Value = "" And RD.Fields("P2").Value = "" And RD.Fields("P3").Value = "" And RD.Fields("P4").Value = "" And RD.Fields("P5").Value = "" And RD.Fields("P6").Value = "" And RD.Fields("P7").Value = "" And RD.Fields("P8").Value = "" And RD.Fields("P9").Value = "" Then
                 frmAccStdPrintDesign.KpBackScreen1.lblTitle.Text = "Standard Document Setting (" + GlobalConstant.C_MS.Vchtype2LongName(Val(RD.Fields("V1").Value)) + ")  "
                 frmAccStdPrintDesign.tmpVchType = Val(RD.Fields("V1").Value)
-                frmAccStdPrintDesign.ModMasterCode = AccountCode
-                GlobalConstant.C_CI.SetPrintFormatCode(AccountCode, ss(13))
+                frmAccStdPrintDesign.ModMasterCode = FormatCode
+                GlobalConstant.C_CI.SetPrintFormatCode(FormatCode, ss(13))
                 frmAccStdPrintDesign.MasterType = 106
                 frmAccStdPrintDesign.PrintingTypeInvAccount = 1
                 frmAccStdPrintDesign.ShowDialog(Me)
@@ -123,7 +123,7 @@ Partial Public Class FrmBulkPrintFilter
             System.Threading.Thread.Sleep(2000)
             Application.DoEvents()
         End If
-        GlobalConstant.C_CI.SetPrintFormatCode(AccountCode, ss(13))
+        GlobalConstant.C_CI.SetPrintFormatCode(FormatCode, ss(13))
         GlobalConstant.C_CI.CurrentPrintCopyNumber(1)
         D_PrinterName = ss(9)
         D_PrintID = P_PRintID
@@ -159,14 +159,14 @@ Partial Public Class FrmBulkPrintFilter
                 VchNo = Trim(RD.Fields("VchNo").Value)
                 D_PrinterTitle = "CONTRA Invoice - " & VchNo
                 FrmPrintingPreview.P_TaxType = 0
-                CheckEmailOrRALBETOOption(RD.Fields("Vchcode").Value, AccountCode)
+                CheckEmailOrRALBETOOption(RD.Fields("Vchcode").Value, FormatCode)
                 FrmPrintingPreview.Copies = Val(ss(8))
                 FrmPrintingPreview.PrintCopyTitle = Val(ss(13))
                 FrmPrintingPreview.P_FormatName = ss(7)
                 FrmPrintingPreview.SeriesCode = RD.Fields("SeriesCode").Value
                 FrmPrintingPreview.VchCode = RD.Fields("Vchcode").Value
                 FrmPrintingPreview.VchType = RD.Fields("VchType").Value
-                FrmPrintingPreview.MasterFormatCode = AccountCode
+                FrmPrintingPreview.MasterFormatCode = FormatCode
                 FrmPrintingPreview.MastType = 106
                 FrmPrintingPreview.P_ProcessCode = 0
                 FrmPrintingPreview.ShowDialog()

@@ -77,12 +77,12 @@ Partial Public Class FrmBulkPrintFilter
         Str2 = Str2 & " order by dated,VchNo,vchcode"
         Rst1 = C_EQ.RunSqlQueryReturn(Str2, 1)
 
-        Dim CopyID As String
+        Dim VchNo As String
 
         If Rst1.RecordCount > 0 Then
             Do While Not Rst1.EOF
-                CopyID = Trim(Rst1.Fields("VchNo").Value)
-                D_PrinterTitle = "Receipt - " & CopyID
+                VchNo = Trim(Rst1.Fields("VchNo").Value)
+                D_PrinterTitle = "Receipt - " & VchNo
 
                 Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, FormatCode)
 
@@ -162,12 +162,12 @@ Partial Public Class FrmBulkPrintFilter
 
         Rst1 = C_EQ.RunSqlQueryReturn(Str2, 1)
 
-        Dim CopyID As String
+        Dim VchNo As String
 
         If Rst1.RecordCount > 0 Then
             Do While Not Rst1.EOF
-                CopyID = Trim(Rst1.Fields("VchNo").Value)
-                D_PrinterTitle = "PAYMENT - " & CopyID
+                VchNo = Trim(Rst1.Fields("VchNo").Value)
+                D_PrinterTitle = "PAYMENT - " & VchNo
 
                 Call CheckEmailOrRALBETOOption(Rst1.Fields("Vchcode").Value, FormatCode)
 

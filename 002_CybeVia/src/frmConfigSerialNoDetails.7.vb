@@ -17,9 +17,9 @@ Partial Public Class frmConfigSerialNoDetails
 
         Dim H As Integer
         Dim i As Integer
-        Dim Title As String
+        Dim ItemSrCompString As String
 
-        Title = ""
+        ItemSrCompString = ""
         Dy = Format(Me.Dated, "dd")
         Mon = Format(Me.Dated, "MM")
         Yr = Format(Me.Dated, "yy")
@@ -41,51 +41,51 @@ Partial Public Class frmConfigSerialNoDetails
                 ' PadLeft and PadRight never shorten, so a value longer than ChrWidth is kept
                 ' whole and later components shift right. Alignment must be exactly "Left" or
                 ' "Right"; any other value adds nothing.
-                Title = Title & Me.ItemAlias.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Me.ItemAlias.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "ITEM_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & Me.ItemAlias.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Me.ItemAlias.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
 
             If udtStractureDefinition.gridSetting(i).Component = "MC_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.MCCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.MCCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "MC_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.MCCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.MCCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
             If udtStractureDefinition.gridSetting(i).Component = "PARTY_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.PartyCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.PartyCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "PARTY_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.PartyCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.PartyCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
 
             ' Day, month and year are held as integers, so leading zeros are gone: day 5 is "5"
             ' and needs right alignment, width 2 and pad "0" to read "05".
             If udtStractureDefinition.gridSetting(i).Component = "DAY" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & Dy.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Dy.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "DAY" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & Dy.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Dy.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
 
             If udtStractureDefinition.gridSetting(i).Component = "MONTH" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & Mon.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Mon.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "MONTH" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & Mon.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Mon.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
 
             If udtStractureDefinition.gridSetting(i).Component = "YEAR" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & Yr.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Yr.ToString.PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "YEAR" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & Yr.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & Yr.ToString.PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
 
             If udtStractureDefinition.gridSetting(i).Component = "IGRP_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Left" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.ItemGrpCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.ItemGrpCode).PadRight(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             ElseIf udtStractureDefinition.gridSetting(i).Component = "IGRP_ALIAS" And udtStractureDefinition.gridSetting(i).Alignment = "Right" Then
-                Title = Title & C_MS.MasterCode2Alias(Me.ItemGrpCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
+                ItemSrCompString = ItemSrCompString & C_MS.MasterCode2Alias(Me.ItemGrpCode).PadLeft(udtStractureDefinition.gridSetting(i).ChrWidth, CChar(udtStractureDefinition.gridSetting(i).PadChr))
             End If
             ' Only the width and pad character are kept here; the number itself is added after the
             ' loop. A later AUTO_NUM entry overrides an earlier one.
@@ -128,7 +128,7 @@ Partial Public Class frmConfigSerialNoDetails
                 ' The running number always follows every other component, whatever its place in
                 ' the structure. Right alignment pads it on the left: "7" at width 4 with "0"
                 ' gives "0007". Trim strips any space padding at the ends.
-                KpGridW1.Grid.Rows(H).Cells(GrdTag_SerialNum).Value = Trim(Title & Me.StartingNumber.PadLeft(AutoNumberLength, CChar(AutoNumberPadChr)))
+                KpGridW1.Grid.Rows(H).Cells(GrdTag_SerialNum).Value = Trim(ItemSrCompString & Me.StartingNumber.PadLeft(AutoNumberLength, CChar(AutoNumberPadChr)))
 
 
                 ' True means the serial is a duplicate; rows already written in this run stay in
@@ -160,7 +160,7 @@ Partial Public Class frmConfigSerialNoDetails
 
                 ' Left alignment pads the running number on the right: "7" at width 4 with "0"
                 ' gives "7000".
-                KpGridW1.Grid.Rows(H).Cells(GrdTag_SerialNum).Value = Trim(Title & Me.StartingNumber.PadRight(AutoNumberLength, CChar(AutoNumberPadChr)))
+                KpGridW1.Grid.Rows(H).Cells(GrdTag_SerialNum).Value = Trim(ItemSrCompString & Me.StartingNumber.PadRight(AutoNumberLength, CChar(AutoNumberPadChr)))
 
 
                 If InsertCheckGridChanges(H, KpGridW1.Grid.Rows(H).Cells(GrdTag_SerialNum).Value) = True Then

@@ -3,10 +3,10 @@ Partial Public Class frmAccount
     Inherits System.Windows.Forms.Form
 
     Private Sub txtAddCity_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAddCity.Text_KeyDown
-        ' KeyCode 114 is Keys.F3, so F3 or Alt+C opens the city master in add mode. If Add
+        ' F3 or Alt+C opens the city master in add mode. If Add
         ' permission is missing, Exit Sub also skips the modify check below. That does no harm
         ' only because an F3 or C key can never also be M.
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.City_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             ' Cleared before the dialog opens, so a name left over from an earlier add is not
@@ -71,7 +71,7 @@ Partial Public Class frmAccount
     ''' add and the lookup.
     ''' </summary>
     Private Sub txtState_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtState.Text_KeyDown
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.State_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             GlobalConstant.Master_F3 = ""
@@ -131,7 +131,7 @@ Partial Public Class frmAccount
     ''' Country shortcuts use master code 55 for both the add dialog and the name lookup.
     ''' </summary>
     Private Sub txtCountry_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCountry.Text_KeyDown
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Country_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             GlobalConstant.Master_F3 = ""
@@ -179,7 +179,7 @@ Partial Public Class frmAccount
     ''' The result goes only into the alternate state. Nothing is copied back to the primary state.
     ''' </summary>
     Private Sub txtAltState_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAltState.Text_KeyDown
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.State_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             GlobalConstant.Master_F3 = ""
@@ -242,7 +242,7 @@ Partial Public Class frmAccount
     ''' The added or changed country is written only into the alternate country field.
     ''' </summary>
     Private Sub txtAltCountry_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAltCountry.Text_KeyDown
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.Country_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             GlobalConstant.Master_F3 = ""
@@ -286,7 +286,7 @@ Partial Public Class frmAccount
     ''' city into it.
     ''' </summary>
     Private Sub txtAltAddCity_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtAltAddCity.Text_KeyDown
-        If e.KeyCode = 114 Or (e.KeyCode = Keys.C And e.Alt) Then
+        If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
             If NewGlobalConstant.ConfUserControl.MasterDetails.City_Add = False Then : Exit Sub : End If
             frmF3DefaultMaster.Master_F3New = True
             GlobalConstant.Master_F3 = ""

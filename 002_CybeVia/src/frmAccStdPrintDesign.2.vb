@@ -22,9 +22,8 @@ Partial Public Class frmAccStdPrintDesign
         End If
         ' This is a separate If, not part of the chain above, so it is tested after any save or
         ' tab move. Alt+P matches none of those keys, so only the preview runs.
-        If e.Alt = True And e.KeyCode = 80 Then
+        If e.Alt = True And e.KeyCode = Keys.P Then
             cmdPreview_Click(sender, e)
-            '80=P
         End If
 
 

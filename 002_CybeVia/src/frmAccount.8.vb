@@ -41,7 +41,7 @@ Partial Public Class frmAccount
             frmF3DefaultMaster.CreateF3MasterCode = 114
             ' Single quotes are doubled because the name goes into a string literal. An empty
             ' field is looked up as an empty name.
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtAddCity.TextBox1.Text.Replace("'", "''")), 114, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtAddCity.TextBox1.Text.Replace("'", "''"), 114, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             ' Master_AltM carries the name back from modify. Empty means no change, so the field
@@ -91,7 +91,7 @@ Partial Public Class frmAccount
             If NewGlobalConstant.ConfUserControl.MasterDetails.State_Modify = False Then Exit Sub
             frmF3DefaultMaster.lblTitle.Text = "State Master - Modify"
             frmF3DefaultMaster.CreateF3MasterCode = 56
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtState.TextBox1.Text.Replace("'", "''")), 56, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtState.TextBox1.Text.Replace("'", "''"), 56, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -151,7 +151,7 @@ Partial Public Class frmAccount
             If NewGlobalConstant.ConfUserControl.MasterDetails.Country_Modify = False Then Exit Sub
             frmF3DefaultMaster.lblTitle.Text = "Country Master - Modify"
             frmF3DefaultMaster.CreateF3MasterCode = 55
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtCountry.TextBox1.Text.Replace("'", "''")), 55, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtCountry.TextBox1.Text.Replace("'", "''"), 55, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -199,7 +199,7 @@ Partial Public Class frmAccount
             If NewGlobalConstant.ConfUserControl.MasterDetails.State_Modify = False Then Exit Sub
             frmF3DefaultMaster.lblTitle.Text = "State Master - Modify"
             frmF3DefaultMaster.CreateF3MasterCode = 56
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtAltState.TextBox1.Text.Replace("'", "''")), 56, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtAltState.TextBox1.Text.Replace("'", "''"), 56, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -262,7 +262,7 @@ Partial Public Class frmAccount
             If NewGlobalConstant.ConfUserControl.MasterDetails.Country_Modify = False Then Exit Sub
             frmF3DefaultMaster.lblTitle.Text = "Country Master - Modify"
             frmF3DefaultMaster.CreateF3MasterCode = 55
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtAltCountry.TextBox1.Text.Replace("'", "''")), 55, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtAltCountry.TextBox1.Text.Replace("'", "''"), 55, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub
@@ -306,7 +306,7 @@ Partial Public Class frmAccount
             If NewGlobalConstant.ConfUserControl.MasterDetails.City_Modify = False Then Exit Sub
             frmF3DefaultMaster.lblTitle.Text = "City Master - Modify"
             frmF3DefaultMaster.CreateF3MasterCode = 114
-            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(CStr(Me.txtAltAddCity.TextBox1.Text.Replace("'", "''")), 114, 0)
+            frmF3DefaultMaster.ModMasterCode = GlobalConstant.C_MS.MasterName2Code(Me.txtAltAddCity.TextBox1.Text.Replace("'", "''"), 114, 0)
             frmF3DefaultMaster.ShowDialog(Me)
             frmF3DefaultMaster.Dispose()
             If GlobalConstant.Master_AltM = "" Then Exit Sub

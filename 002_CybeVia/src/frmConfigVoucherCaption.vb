@@ -285,13 +285,13 @@ Public Class frmConfigVoucherCaption
             EnterKey_NotValid = True
         Else
             Dim tmpColIndex As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
-            ' Despite its name, KpRowIndex holds a column index: the first visible column right of
+            ' KpColIndex holds the first visible column right of
             ' the current one, or the current column when none is found. Columns 4 and 5 are
             ' hidden, so from column 3 it stays 3.
-            Dim KpRowIndex As Integer = tmpColIndex, i1 As Integer = 0
+            Dim KpColIndex As Integer = tmpColIndex, i1 As Integer = 0
             For i1 = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1).Visible = True Then
-                    KpRowIndex = i1
+                    KpColIndex = i1
                     Exit For
                 End If
             Next i1
@@ -299,9 +299,9 @@ Public Class frmConfigVoucherCaption
                 ' And binds tighter than Or, so this reads (current <> next And Not current = 75)
                 ' Or next > 75. With six columns neither 75 test can hold, so the branch is taken
                 ' exactly when a later visible column exists in this row.
-                If KpGridW1.Grid.CurrentCell.ColumnIndex <> KpRowIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or KpRowIndex > 75 Then
+                If KpGridW1.Grid.CurrentCell.ColumnIndex <> KpColIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or KpColIndex > 75 Then
                     If KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_YesNo).Value = "Y" Then
-                        ' After Exit For, i1 equals KpRowIndex, so this is the next visible
+                        ' After Exit For, i1 equals KpColIndex, so this is the next visible
                         ' column; the branch is only entered when such a column was found.
                         KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(i1)
                         KpGridW1.Focus()
@@ -390,10 +390,10 @@ ErrHand:
         End If
 
         Dim tmpColIndex As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
-        Dim KpRowIndex As Integer = tmpColIndex, i1 As Integer = 0
+        Dim KpColIndex As Integer = tmpColIndex, i1 As Integer = 0
         For i1 = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1).Visible = True Then
-                KpRowIndex = i1
+                KpColIndex = i1
                 Exit For
             End If
         Next
@@ -412,7 +412,7 @@ ErrHand:
             ' Same test as on Enter in the grid. From Full Name (2) the next visible column is
             ' Short Name (3). From Short Name nothing later is visible, so focus drops to the next
             ' row.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex <> KpRowIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or KpRowIndex > 75 Then
+            If KpGridW1.Grid.CurrentCell.ColumnIndex <> KpColIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 75 Or KpColIndex > 75 Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(i1)
                 KpGridW1.Focus()
             Else
@@ -435,10 +435,10 @@ ErrHand:
     Private Sub ListYesNo_Text_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListYesNo.Text_KeyDown
         If e.KeyCode = Keys.Enter Then
             Dim tmpColIndex As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
-            Dim KpRowIndex As Integer = tmpColIndex, i1 As Integer = 0
+            Dim KpColIndex As Integer = tmpColIndex, i1 As Integer = 0
             For i1 = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1).Visible = True Then
-                    KpRowIndex = i1
+                    KpColIndex = i1
                     Exit For
                 End If
             Next
@@ -460,10 +460,10 @@ ErrHand:
     ''' </summary>
     Private Sub ListYesNo_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListYesNo.Validated
         Dim tmpColIndex As Integer = KpGridW1.Grid.CurrentCell.ColumnIndex
-        Dim KpRowIndex As Integer = tmpColIndex, i1 As Integer = 0
+        Dim KpColIndex As Integer = tmpColIndex, i1 As Integer = 0
         For i1 = KpGridW1.Grid.CurrentCell.ColumnIndex + 1 To KpGridW1.Grid.ColumnCount - 1
             If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1).Visible = True Then
-                KpRowIndex = i1
+                KpColIndex = i1
                 Exit For
             End If
         Next
@@ -577,7 +577,7 @@ ErrHand:
         ' Same shape with 85. With six columns this holds only when a later visible column exists.
         ' From Change Caption (1) that is Full Name (2), reached only when the row is Y; an N row
         ' goes straight to the next row.
-        If Not KpGridW1.Grid.CurrentCell.ColumnIndex = KpRowIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 85 Or KpRowIndex > 85 Then
+        If Not KpGridW1.Grid.CurrentCell.ColumnIndex = KpColIndex And Not KpGridW1.Grid.CurrentCell.ColumnIndex = 85 Or KpColIndex > 85 Then
             If KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_YesNo).Value = "Y" Then
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows.Item(KpGridW1.Grid.CurrentRow.Index).Cells(i1)
                 KpGridW1.Focus()

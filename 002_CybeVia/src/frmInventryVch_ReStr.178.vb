@@ -21,12 +21,12 @@ Partial Public Class frmInventryVch_ReStr
         ' vchData.GridInfo is indexed by the grid row index, so its entries must stay in step with
         ' the grid rows.
         ItemCode = vchData.GridInfo(tmpR1).ItemCode
-        Dim tx10 As String = ""
-        Dim CheckSiz As Boolean = True
+        Dim ItemName As String = ""
+        Dim LoadRate As Boolean = True
         ' Of the result, only PickItemInfo is read below. It picks the dialog title (0, 1 or 2),
         ' decides whether per-field totals are copied back (2 only), and decides whether serial
         ' counts apply (0 or 2).
-        Dim PickItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(ItemCode, tx10, CheckSiz, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
+        Dim PickItem = GALRAZO.NewMasterService.LoadItemInfo_Vch(ItemCode, ItemName, LoadRate, vchData.Party, vchData.VchType, vchData.VchDate, 0, False, 0, False, False, 201, "", "", "", 1)
         ' DoEvents lets queued window messages, and any handlers they trigger, run before the
         ' dialog opens. tmpR1 is already fixed by then. Code below that reads
         ' Grid.CurrentRow.Index again gets whatever row is current at that moment, which need not

@@ -11,27 +11,27 @@ Imports CybeVia.frmSalesInvoiceVch.frmSalesSetting
 Partial Public Class frmInventryVch_ReStr
     Inherits System.Windows.Forms.Form
 
-    Private Sub UpdateLabel2(ByVal abc As Object)
+    Private Sub UpdateLabel2(ByVal TargetControl As Object)
 
     End Sub
 
     ''' <summary>
-    ''' abc is late-bound, so it must have InvokeRequired, Invoke and Visible at run time.
+    ''' TargetControl is late-bound, so it must have InvokeRequired, Invoke and Visible at run time.
     ''' </summary>
-    Private Sub Updatevisible(ByVal abc As Object)
+    Private Sub Updatevisible(ByVal TargetControl As Object)
         ' A disabled form drops the request instead of queuing it.
         If Me.Enabled = False Then
             Exit Sub
         End If
-        If abc.InvokeRequired Then
+        If TargetControl.InvokeRequired Then
 
             ' Invoke re-runs this on the control's own thread and waits for it, so this call must
             ' not touch the control itself.
-            abc.Invoke(New MethodInvoker(Sub() Updatevisible(abc)))
+            TargetControl.Invoke(New MethodInvoker(Sub() Updatevisible(TargetControl)))
             Exit Sub
         End If
 
-        abc.visible = True
+        TargetControl.visible = True
 
     End Sub
 

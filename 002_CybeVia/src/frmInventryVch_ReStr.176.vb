@@ -52,10 +52,10 @@ Partial Public Class frmInventryVch_ReStr
             ' A comma goes before every pair except the first, giving "GSTIGST =
             ' <value>,GSTIGST_AMT = <value>,..." with no trailing comma.
             For gg = 0 To GSTv.Count - 1
-                Dim gg1 As NewGlobalConstant.Galaxy : gg1 = GSTv.Item(gg)
+                Dim ColPair As NewGlobalConstant.Galaxy : ColPair = GSTv.Item(gg)
                 If gg > 0 Then sqlQuery += "," 'Seprate by Comma
-                sqlQuery += "" & gg1.ColumnName & " = " & gg1.ColumnValue
-                gg1 = Nothing
+                sqlQuery += "" & ColPair.ColumnName & " = " & ColPair.ColumnValue
+                ColPair = Nothing
             Next
             ' Every statement in this method filters on FormID, so only the rows of this form
             ' instance are changed.

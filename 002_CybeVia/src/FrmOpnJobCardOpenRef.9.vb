@@ -8,7 +8,7 @@ Partial Public Class FrmOpnJobCardOpenRef
     ''' matches no record, or several, is skipped without any message.
     ''' </summary>
     Private Sub SaveNonZeroRef(a As Int32)
-        Dim GTR As New List(Of NewGlobalConstant.Galaxy)
+        Dim galaxy As New List(Of NewGlobalConstant.Galaxy)
 
 
         ' Val gives 0 for blank or non-numeric text, so a row without a code looks up refcode 0.
@@ -23,46 +23,46 @@ Partial Public Class FrmOpnJobCardOpenRef
 
             ' Grid cells hold master names, which are turned into codes before storing. The second
             ' argument selects which master group is searched.
-            GTR.Add(New NewGlobalConstant.Galaxy("PartyCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
-            GTR.Add(New NewGlobalConstant.Galaxy("ItemCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_ItemName).Value, 6))))
-            GTR.Add(New NewGlobalConstant.Galaxy("MCCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
-            GTR.Add(New NewGlobalConstant.Galaxy("BinCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Bin).Value, 130))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("PartyCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("ItemCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_ItemName).Value, 6))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MCCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("BinCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Bin).Value, 130))))
             ' The date comes from the header box, not the row, so every row saved gets the same
             ' Dated.
-            GTR.Add(New NewGlobalConstant.Galaxy("Dated", GlobalVariables.KP_DateQry(txtDate1.TextBox1.Text)))
-            GTR.Add(New NewGlobalConstant.Galaxy("DueDate", GlobalVariables.KP_DateQry(KpGridW1.Grid.Rows(a).Cells(GrdTag_DueDate).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("RefNo", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_RefNo).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Para1", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param1).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Para2", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param2).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Para3", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param3).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Para4", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param4).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Para5", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param5).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("AltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("SubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("Amount", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Amt).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Dated", GlobalVariables.KP_DateQry(txtDate1.TextBox1.Text)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("DueDate", GlobalVariables.KP_DateQry(KpGridW1.Grid.Rows(a).Cells(GrdTag_DueDate).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("RefNo", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_RefNo).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Para1", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param1).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Para2", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param2).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Para3", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param3).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Para4", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param4).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Para5", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Param5).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("AltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("SubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("Amount", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_Amt).Value)))
             ' Min and Max are both set to the entered quantity, so the reference holds a fixed
             ' amount. For example, MQ 25 stores MinMainQty 25 and MaxMainQty 25.
-            GTR.Add(New NewGlobalConstant.Galaxy("MinMainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MaxMainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MinAltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MaxAltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MinSubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("MaxSubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MinMainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MaxMainQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_MQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MinAltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MaxAltQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_AQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MinSubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("MaxSubQty", NewGlobalConstant.KP_DoubleValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_SQ).Value)))
             ' Process is stored as a code in v4. Barcode, lot, tracking id and job-card number go
             ' to T1, T2, T3 and T5, and T4 is left unchanged.
-            GTR.Add(New NewGlobalConstant.Galaxy("v4", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Process).Value, 206))))
-            GTR.Add(New NewGlobalConstant.Galaxy("T1", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_BCN).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("T2", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_LotNo).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("T3", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_TrackId).Value)))
-            GTR.Add(New NewGlobalConstant.Galaxy("T5", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_JobCardNo).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("v4", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Process).Value, 206))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("T1", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_BCN).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("T2", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_LotNo).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("T3", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_TrackId).Value)))
+            galaxy.Add(New NewGlobalConstant.Galaxy("T5", NewGlobalConstant.KP_StringValue(KpGridW1.Grid.Rows(a).Cells(GrdTag_JobCardNo).Value)))
 
             ' ColumnValue is appended with no quoting here, so each value must already be a SQL
-            ' literal when added to GTR. Result: "update VchItemRef set PartyCode = 12,ItemCode =
+            ' literal when added to galaxy. Result: "update VchItemRef set PartyCode = 12,ItemCode =
             ' 40,... where refcode=7".
             Dim Sqry As String = " update VchItemRef set "
-            For I = 0 To GTR.Count - 1
-                With GTR.Item(I)
+            For I = 0 To galaxy.Count - 1
+                With galaxy.Item(I)
 
 
                     ' A comma goes before every pair except the first.

@@ -31,11 +31,11 @@ Partial Public Class frmItemPurchaseParameter
                     Param1 = C_MS.MasterCode2ParGrpCode(CLng(cmbrec.Fields("itemcode").Value))
                 End If
                 Param2 = C_MS.MasterCode2ParGrpCode(ItemCode)
-                Dim mudtLedgerGroup As New MasterStuctures.udtMasterItemGrp
-                mudtLedgerGroup = LoadItemGrpMaster(Param1)
-                If mudtLedgerGroup.ParameterConfigType = 0 Then Param1 = -1
-                mudtLedgerGroup = LoadItemGrpMaster(Param2)
-                If mudtLedgerGroup.ParameterConfigType = 0 Then Param2 = -1
+                Dim mudtItemGroup As New MasterStuctures.udtMasterItemGrp
+                mudtItemGroup = LoadItemGrpMaster(Param1)
+                If mudtItemGroup.ParameterConfigType = 0 Then Param1 = -1
+                mudtItemGroup = LoadItemGrpMaster(Param2)
+                If mudtItemGroup.ParameterConfigType = 0 Then Param2 = -1
                 ' Groups whose ParameterConfigType is 0 were set to -1 above, so two unconfigured
                 ' groups compare equal and the reload goes ahead. Param1 stays 0 when no stored
                 ' row is found.

@@ -14,8 +14,8 @@ Partial Public Class frmItemPurchaseParameter
 
         ElseIf e.KeyCode = Keys.R And e.Alt = True Then
             If Vchtype = enumObjectType.MasterItem Then
-                Dim Param1 As Long = 0
-                Dim Param2 As Long = 0
+                Dim StoredGrpCode As Long = 0
+                Dim CurrentGrpCode As Long = 0
                 Dim cmbrec As New ADODB.Recordset
                 Dim cmbsql As String = ""
                 ' Stored rows are keyed by ItemGridSrno + 1000, the same key that LoadGridModify2
@@ -28,18 +28,18 @@ Partial Public Class frmItemPurchaseParameter
                         "  order by Srno "
                 cmbrec = C_EQ.RunTmpSqlQueryReturn(cmbsql, 1)
                 If cmbrec.RecordCount > 0 Then
-                    Param1 = C_MS.MasterCode2ParGrpCode(CLng(cmbrec.Fields("itemcode").Value))
+                    StoredGrpCode = C_MS.MasterCode2ParGrpCode(CLng(cmbrec.Fields("itemcode").Value))
                 End If
-                Param2 = C_MS.MasterCode2ParGrpCode(ItemCode)
+                CurrentGrpCode = C_MS.MasterCode2ParGrpCode(ItemCode)
                 Dim mudtItemGroup As New MasterStuctures.udtMasterItemGrp
-                mudtItemGroup = LoadItemGrpMaster(Param1)
-                If mudtItemGroup.ParameterConfigType = 0 Then Param1 = -1
-                mudtItemGroup = LoadItemGrpMaster(Param2)
-                If mudtItemGroup.ParameterConfigType = 0 Then Param2 = -1
+                mudtItemGroup = LoadItemGrpMaster(StoredGrpCode)
+                If mudtItemGroup.ParameterConfigType = 0 Then StoredGrpCode = -1
+                mudtItemGroup = LoadItemGrpMaster(CurrentGrpCode)
+                If mudtItemGroup.ParameterConfigType = 0 Then CurrentGrpCode = -1
                 ' Groups whose ParameterConfigType is 0 were set to -1 above, so two unconfigured
-                ' groups compare equal and the reload goes ahead. Param1 stays 0 when no stored
+                ' groups compare equal and the reload goes ahead. StoredGrpCode stays 0 when no stored
                 ' row is found.
-                If Not Param2 = Param1 Then
+                If Not CurrentGrpCode = StoredGrpCode Then
                     frmMsgOk.MsgImg.Image = My.Resources.cry
                     frmMsgOk.lblTitle.Text = "Warning"
                     frmMsgOk.lblMsg.Text = "Item Group is Different."

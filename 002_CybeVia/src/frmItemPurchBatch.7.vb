@@ -34,16 +34,16 @@ Partial Public Class frmItemPurchBatch
         LSBoxPadChr = ""
 
 
-        Dim UdtMasterHierarchy As MasterStuctures.udtItemBatchStracture
-        UdtMasterHierarchy = MasterStuctures.LoadMasterBatchStrature(StractureCode)
+        Dim udtBatchStracture As MasterStuctures.udtItemBatchStracture
+        udtBatchStracture = MasterStuctures.LoadMasterBatchStrature(StractureCode)
 
 
         ' The loop stops one short of UBound, so the last gridSetting entry is never read. It also
         ' stops at the first empty Component, so entries after a gap are ignored. The order of
         ' entries is the order of the parts in the code.
-        For i As Integer = 0 To UBound(UdtMasterHierarchy.gridSetting) - 1
+        For i As Integer = 0 To UBound(udtBatchStracture.gridSetting) - 1
 
-            If UdtMasterHierarchy.gridSetting(i).Component = Nothing Then
+            If udtBatchStracture.gridSetting(i).Component = Nothing Then
                 Exit For
             End If
 
@@ -52,95 +52,95 @@ Partial Public Class frmItemPurchBatch
             ' keeps its full length. An Alignment other than Left or Right adds nothing for that
             ' part. For example, alias "AB" with width 4 and pad "0" gives "AB00" for Left and
             ' "00AB" for Right.
-            If UdtMasterHierarchy.gridSetting(i).Component = "ITEM_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += ItemAlias.PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            If udtBatchStracture.gridSetting(i).Component = "ITEM_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += ItemAlias.PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "ITEM_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += ItemAlias.PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
-
-
-            End If
-
-
-
-
-            If UdtMasterHierarchy.gridSetting(i).Component = "MC_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(MCCode).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
-
-
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "MC_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(MCCode).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            ElseIf udtBatchStracture.gridSetting(i).Component = "ITEM_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += ItemAlias.PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
             End If
 
 
-            If UdtMasterHierarchy.gridSetting(i).Component = "PARTY_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(SupplierCode).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
 
 
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "PARTY_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(SupplierCode).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            If udtBatchStracture.gridSetting(i).Component = "MC_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(MCCode).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
-            End If
-
-            If UdtMasterHierarchy.gridSetting(i).Component = "DAY" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += CStr(LIDay).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
-
-
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "DAY" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += CStr(LIDay).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            ElseIf udtBatchStracture.gridSetting(i).Component = "MC_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(MCCode).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
             End If
 
-            If UdtMasterHierarchy.gridSetting(i).Component = "MONTH" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += CStr(LIMonth).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+
+            If udtBatchStracture.gridSetting(i).Component = "PARTY_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(SupplierCode).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "MONTH" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += CStr(LIMonth).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
-
-
-            End If
-
-            If UdtMasterHierarchy.gridSetting(i).Component = "YEAR" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += CStr(LIYear).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
-
-
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "YEAR" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += CStr(LIYear).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            ElseIf udtBatchStracture.gridSetting(i).Component = "PARTY_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(SupplierCode).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
             End If
 
-            If UdtMasterHierarchy.gridSetting(i).Component = "IGRP_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(ItemGrpCode).PadRight(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            If udtBatchStracture.gridSetting(i).Component = "DAY" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += CStr(LIDay).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "IGRP_ALIAS" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
-                LsSeperatorCode += C_MS.MasterCode2Alias(ItemGrpCode).PadLeft(CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth), CChar(UdtMasterHierarchy.gridSetting(i).PadChr))
+            ElseIf udtBatchStracture.gridSetting(i).Component = "DAY" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += CStr(LIDay).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            End If
+
+            If udtBatchStracture.gridSetting(i).Component = "MONTH" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += CStr(LIMonth).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            ElseIf udtBatchStracture.gridSetting(i).Component = "MONTH" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += CStr(LIMonth).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            End If
+
+            If udtBatchStracture.gridSetting(i).Component = "YEAR" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += CStr(LIYear).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            ElseIf udtBatchStracture.gridSetting(i).Component = "YEAR" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += CStr(LIYear).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            End If
+
+            If udtBatchStracture.gridSetting(i).Component = "IGRP_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(ItemGrpCode).PadRight(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
+
+
+            ElseIf udtBatchStracture.gridSetting(i).Component = "IGRP_ALIAS" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
+                LsSeperatorCode += C_MS.MasterCode2Alias(ItemGrpCode).PadLeft(CInt(udtBatchStracture.gridSetting(i).ChrWidth), CChar(udtBatchStracture.gridSetting(i).PadChr))
 
 
             End If
             ' AUTO_NUM adds nothing to the code in the loop. It only records the width and pad
             ' character, so the running number always goes at the end, wherever this setting sits
             ' in the order.
-            If UdtMasterHierarchy.gridSetting(i).Component = "AUTO_NUM" And UdtMasterHierarchy.gridSetting(i).Alignment = "Left" Then
+            If udtBatchStracture.gridSetting(i).Component = "AUTO_NUM" And udtBatchStracture.gridSetting(i).Alignment = "Left" Then
                 LBLBoxAutoOn = True
 
 
-                LIBoxPadWidth = CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth)
-                LSBoxPadChr = UdtMasterHierarchy.gridSetting(i).PadChr
+                LIBoxPadWidth = CInt(udtBatchStracture.gridSetting(i).ChrWidth)
+                LSBoxPadChr = udtBatchStracture.gridSetting(i).PadChr
 
-            ElseIf UdtMasterHierarchy.gridSetting(i).Component = "AUTO_NUM" And UdtMasterHierarchy.gridSetting(i).Alignment = "Right" Then
+            ElseIf udtBatchStracture.gridSetting(i).Component = "AUTO_NUM" And udtBatchStracture.gridSetting(i).Alignment = "Right" Then
                 LBLBoxAutoOn = False
 
 
-                LIBoxPadWidth = CInt(UdtMasterHierarchy.gridSetting(i).ChrWidth)
-                LSBoxPadChr = UdtMasterHierarchy.gridSetting(i).PadChr
+                LIBoxPadWidth = CInt(udtBatchStracture.gridSetting(i).ChrWidth)
+                LSBoxPadChr = udtBatchStracture.gridSetting(i).PadChr
 
             End If
 

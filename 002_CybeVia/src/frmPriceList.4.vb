@@ -687,51 +687,51 @@ Partial Public Class frmPriceList
             End If
         End If
 
-        Dim rsConfig3 As New ADODB.Recordset
-        Dim queryy As String
-        rsConfig3.CursorLocation = CursorLocationEnum.adUseClient
+        Dim rsDate1 As New ADODB.Recordset
+        Dim queryDate1 As String
+        rsDate1.CursorLocation = CursorLocationEnum.adUseClient
         ' Each tab's date box shows the newest date stored for its type: 1 is item-wise
         ' (txtDate1), 2 serial number, 3 batch, 4 parameter and 5 MRP. Only this item-wise query
         ' also requires VchType = 0; the other four take the newest date whatever the VchType.
         ' When no row matches, the box keeps the start date set earlier.
-        queryy = "select  distinct top 1 dated from DateWisePriceStracture where type=1 and VchType=0 order by dated desc  "
-        rsConfig3 = C_EQ.RunSqlQueryReturn(queryy, 0)
-        If rsConfig3.RecordCount > 0 Then
+        queryDate1 = "select  distinct top 1 dated from DateWisePriceStracture where type=1 and VchType=0 order by dated desc  "
+        rsDate1 = C_EQ.RunSqlQueryReturn(queryDate1, 0)
+        If rsDate1.RecordCount > 0 Then
             ' dd-MM-yyyy gives a two-digit day, a two-digit month and a four-digit year joined by
             ' hyphens. The other four tabs use the same format.
-            txtDate1.TextBox1.Text = Format(rsConfig3.Fields("dated").Value, "dd-MM-yyyy")
+            txtDate1.TextBox1.Text = Format(rsDate1.Fields("dated").Value, "dd-MM-yyyy")
         End If
 
-        Dim rsConfig4 As ADODB.Recordset
-        Dim queryy1 As String
-        queryy1 = "select  distinct top 1 dated from DateWisePriceStracture where type=2 order by dated desc  "
-        rsConfig4 = C_EQ.RunSqlQueryReturn(queryy1, 0)
-        If rsConfig4.RecordCount > 0 Then
-            txtDate2.TextBox1.Text = Format(rsConfig4.Fields("dated").Value, "dd-MM-yyyy")
+        Dim rsDate2 As ADODB.Recordset
+        Dim queryDate2 As String
+        queryDate2 = "select  distinct top 1 dated from DateWisePriceStracture where type=2 order by dated desc  "
+        rsDate2 = C_EQ.RunSqlQueryReturn(queryDate2, 0)
+        If rsDate2.RecordCount > 0 Then
+            txtDate2.TextBox1.Text = Format(rsDate2.Fields("dated").Value, "dd-MM-yyyy")
         End If
 
-        Dim rsConfig41 As ADODB.Recordset
-        Dim queryy12 As String
-        queryy12 = "select  distinct top 1 dated from DateWisePriceStracture where type=3 order by dated desc  "
-        rsConfig41 = C_EQ.RunSqlQueryReturn(queryy12, 0)
-        If rsConfig41.RecordCount > 0 Then
-            txtDate3.TextBox1.Text = Format(rsConfig41.Fields("dated").Value, "dd-MM-yyyy")
+        Dim rsDate3 As ADODB.Recordset
+        Dim queryDate3 As String
+        queryDate3 = "select  distinct top 1 dated from DateWisePriceStracture where type=3 order by dated desc  "
+        rsDate3 = C_EQ.RunSqlQueryReturn(queryDate3, 0)
+        If rsDate3.RecordCount > 0 Then
+            txtDate3.TextBox1.Text = Format(rsDate3.Fields("dated").Value, "dd-MM-yyyy")
         End If
 
-        Dim rsConfig4123 As ADODB.Recordset
-        Dim queryy123 As String
-        queryy123 = "select  distinct top 1 dated from DateWisePriceStracture where type=4 order by dated desc  "
-        rsConfig4123 = C_EQ.RunSqlQueryReturn(queryy123, 0)
-        If rsConfig4123.RecordCount > 0 Then
-            txtDate4.TextBox1.Text = Format(rsConfig4123.Fields("dated").Value, "dd-MM-yyyy")
+        Dim rsDate4 As ADODB.Recordset
+        Dim queryDate4 As String
+        queryDate4 = "select  distinct top 1 dated from DateWisePriceStracture where type=4 order by dated desc  "
+        rsDate4 = C_EQ.RunSqlQueryReturn(queryDate4, 0)
+        If rsDate4.RecordCount > 0 Then
+            txtDate4.TextBox1.Text = Format(rsDate4.Fields("dated").Value, "dd-MM-yyyy")
         End If
 
-        Dim rsConfig331 As ADODB.Recordset
-        Dim queryyz As String
-        queryyz = "select  distinct top 1 dated from DateWisePriceStracture where type=5 order by dated desc  "
-        rsConfig331 = C_EQ.RunSqlQueryReturn(queryyz, 0)
-        If rsConfig331.RecordCount > 0 Then
-            txtDate5.TextBox1.Text = Format(rsConfig331.Fields("dated").Value, "dd-MM-yyyy")
+        Dim rsDate5 As ADODB.Recordset
+        Dim queryDate5 As String
+        queryDate5 = "select  distinct top 1 dated from DateWisePriceStracture where type=5 order by dated desc  "
+        rsDate5 = C_EQ.RunSqlQueryReturn(queryDate5, 0)
+        If rsDate5.RecordCount > 0 Then
+            txtDate5.TextBox1.Text = Format(rsDate5.Fields("dated").Value, "dd-MM-yyyy")
         End If
 
     End Sub

@@ -20,7 +20,7 @@ Partial Public Class frmUpdateHSNDesc
         Dim s33 As String = "Select t50 from master1 where mastertype=2 and b7=-1 group by t50 "
 
         Dim ms3 As String
-        Dim msMes, strs As String
+        Dim msItemHsn, strs As String
         Dim sa As String
         Dim strc As String
         Dim mshsn As String
@@ -56,17 +56,17 @@ NextRec:        Rs88.MoveNext()
         Rs1 = C_EQ.RunSqlQueryReturn(ms3, 1)
         If Rs1.RecordCount > 0 Then
             While Not Rs1.EOF
-                msMes = ""
-                If Not IsDBNull(Rs1.Fields("t5").Value) Then msMes = CStr(Rs1.Fields("t5").Value)
+                msItemHsn = ""
+                If Not IsDBNull(Rs1.Fields("t5").Value) Then msItemHsn = CStr(Rs1.Fields("t5").Value)
                 ' Here the unit comes from v1 of each row, so one code may get several rows, one
                 ' per unit.
-                strc = "select hsncode from hsncodedesc where hsncode='" & Replace(msMes, "'", "''") & "' and unit=" & Rs1.Fields("v1").Value & ""
+                strc = "select hsncode from hsncodedesc where hsncode='" & Replace(msItemHsn, "'", "''") & "' and unit=" & Rs1.Fields("v1").Value & ""
                 Rs89 = New Recordset
                 Rs89 = C_EQ.RunSqlQueryReturn(strc, 1)
                 If Rs89.RecordCount > 0 Then
                     GoTo NextRec1
                 End If
-                sc = "insert into hsncodedesc values('" & Replace(msMes, "'", "''") & "'," & Rs1.Fields("v1").Value & ",'')"
+                sc = "insert into hsncodedesc values('" & Replace(msItemHsn, "'", "''") & "'," & Rs1.Fields("v1").Value & ",'')"
                 C_EQ.RunSqlQueryExecute(sc, 1, 0, "")
 NextRec1:       Rs1.MoveNext()
             End While

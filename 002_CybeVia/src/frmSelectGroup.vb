@@ -40,8 +40,8 @@ Public Class frmSelectGroup
         If Len(Trim$(GlobalConstant.TempSelectedGroup)) > 0 Then
             iD_Array = Split(GlobalConstant.TempSelectedGroup, ",")
             ' Stops one short of UBound, so the trailing "-10" is never looked up.
-            For Data1 = 0 To UBound(iD_Array) - 1
-                TempU = GlobalConstant.C_MS.MasterCode2Name(iD_Array(Data1))
+            For i = 0 To UBound(iD_Array) - 1
+                TempU = GlobalConstant.C_MS.MasterCode2Name(iD_Array(i))
                 If Len(Trim$(TempU)) > 0 Then CheckedListBox1.SetItemChecked(CheckedListBox1.Items.IndexOf(TempU), True)
             Next
         End If

@@ -4,7 +4,7 @@ Partial Public Class frmVchItemAdjRef
     Inherits Form
 
     Private Sub UpdateRowSetting_StkJournl(ByVal GridRowIndex As Integer)
-        Dim F As New List(Of Galaxy)
+        Dim Fields As New List(Of Galaxy)
         Dim Para1 As String
         Dim Para2 As String
         Dim Para3 As String
@@ -44,30 +44,30 @@ Partial Public Class frmVchItemAdjRef
         End If
 
         ' SrNo is 1-based: grid row index plus one.
-        F.Add(New Galaxy("SrNo", KP_LongValue(GridRowIndex + 1)))
-        F.Add(New Galaxy("RefNo", KP_StringValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RefNo).Value)))
+        Fields.Add(New Galaxy("SrNo", KP_LongValue(GridRowIndex + 1)))
+        Fields.Add(New Galaxy("RefNo", KP_StringValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RefNo).Value)))
 
-        F.Add(New Galaxy("RefCode", KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RefCode).Value)))
+        Fields.Add(New Galaxy("RefCode", KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RefCode).Value)))
         If Vchtype = Vchtype Then
-            F.Add(New Galaxy("ItemCode", ItemMasterCode))
-            F.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
-            F.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
-            F.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
+            Fields.Add(New Galaxy("ItemCode", ItemMasterCode))
+            Fields.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
+            Fields.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
+            Fields.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
         ElseIf Vchtype = 4 Then
-            F.Add(New Galaxy("ItemCode", ItemMasterCode))
-            F.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1, 0)))
-            F.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * -1, 0)))
-            F.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value * -1, 0)))
+            Fields.Add(New Galaxy("ItemCode", ItemMasterCode))
+            Fields.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value * -1, 0)))
+            Fields.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value * -1, 0)))
+            Fields.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value * -1, 0)))
         ElseIf Vchtype = 11 Then
-            F.Add(New Galaxy("ItemCode", ItemMasterCode))
-            F.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
-            F.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
-            F.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
+            Fields.Add(New Galaxy("ItemCode", ItemMasterCode))
+            Fields.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
+            Fields.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
+            Fields.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
         Else
-            F.Add(New Galaxy("ItemCode", ItemMasterCode))
-            F.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
-            F.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
-            F.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
+            Fields.Add(New Galaxy("ItemCode", ItemMasterCode))
+            Fields.Add(New Galaxy("MainQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MainQty).Value, 0)))
+            Fields.Add(New Galaxy("AltQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_AltQty).Value, 0)))
+            Fields.Add(New Galaxy("SubQty", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_SubQty).Value, 0)))
         End If
 
         ReDim MstName(5)
@@ -99,13 +99,13 @@ Partial Public Class frmVchItemAdjRef
             End If
         Next
 
-        F.Add(New Galaxy("Para1", KP_StringValue(Para1)))
-        F.Add(New Galaxy("Para2", KP_StringValue(Para2)))
-        F.Add(New Galaxy("Para3", KP_StringValue(Para3)))
-        F.Add(New Galaxy("Para4", KP_StringValue(Para4)))
-        F.Add(New Galaxy("Para5", KP_StringValue(Para5)))
+        Fields.Add(New Galaxy("Para1", KP_StringValue(Para1)))
+        Fields.Add(New Galaxy("Para2", KP_StringValue(Para2)))
+        Fields.Add(New Galaxy("Para3", KP_StringValue(Para3)))
+        Fields.Add(New Galaxy("Para4", KP_StringValue(Para4)))
+        Fields.Add(New Galaxy("Para5", KP_StringValue(Para5)))
 
-        F.Add(New Galaxy("Amount", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Amount).Value, 0)))
+        Fields.Add(New Galaxy("Amount", KP_DoubleValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Amount).Value, 0)))
 
         ' For this record type, the text and value fields come from the Method 1 record with the
         ' same RefCode. If none exists, T1-T5 and V1-V6 are left unchanged in both the table and
@@ -114,18 +114,18 @@ Partial Public Class frmVchItemAdjRef
             Rst = C_EQ.RunSqlQueryReturn("Select * from VchItemRef where  method = 1 and refcode  = " & KP_LongValue(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_RefCode).Value) & " ", 1)
 
             If Rst.RecordCount > 0 Then
-                F.Add(New Galaxy("T1", KP_StringValue(Rst.Fields("T1").Value)))
-                F.Add(New Galaxy("T2", KP_StringValue(Rst.Fields("T2").Value)))
-                F.Add(New Galaxy("T3", KP_StringValue(Rst.Fields("T3").Value)))
-                F.Add(New Galaxy("T4", KP_StringValue(Rst.Fields("T4").Value)))
-                F.Add(New Galaxy("T5", KP_StringValue(Rst.Fields("T5").Value)))
+                Fields.Add(New Galaxy("T1", KP_StringValue(Rst.Fields("T1").Value)))
+                Fields.Add(New Galaxy("T2", KP_StringValue(Rst.Fields("T2").Value)))
+                Fields.Add(New Galaxy("T3", KP_StringValue(Rst.Fields("T3").Value)))
+                Fields.Add(New Galaxy("T4", KP_StringValue(Rst.Fields("T4").Value)))
+                Fields.Add(New Galaxy("T5", KP_StringValue(Rst.Fields("T5").Value)))
 
-                F.Add(New Galaxy("V1", KP_DoubleValue(Rst.Fields("V1").Value, 0)))
-                F.Add(New Galaxy("V2", KP_DoubleValue(Rst.Fields("V2").Value, 0)))
-                F.Add(New Galaxy("V3", KP_DoubleValue(Rst.Fields("V3").Value, 0)))
-                F.Add(New Galaxy("V4", KP_DoubleValue(Rst.Fields("V4").Value, 0)))
-                F.Add(New Galaxy("V5", KP_DoubleValue(Rst.Fields("V5").Value, 0)))
-                F.Add(New Galaxy("V6", KP_DoubleValue(Rst.Fields("V6").Value, 0)))
+                Fields.Add(New Galaxy("V1", KP_DoubleValue(Rst.Fields("V1").Value, 0)))
+                Fields.Add(New Galaxy("V2", KP_DoubleValue(Rst.Fields("V2").Value, 0)))
+                Fields.Add(New Galaxy("V3", KP_DoubleValue(Rst.Fields("V3").Value, 0)))
+                Fields.Add(New Galaxy("V4", KP_DoubleValue(Rst.Fields("V4").Value, 0)))
+                Fields.Add(New Galaxy("V5", KP_DoubleValue(Rst.Fields("V5").Value, 0)))
+                Fields.Add(New Galaxy("V6", KP_DoubleValue(Rst.Fields("V6").Value, 0)))
 
                 ' The grid cells are filled before RecalculateGrid runs, so the recalculation sees
                 ' the copied values.
@@ -146,10 +146,10 @@ Partial Public Class frmVchItemAdjRef
 
         SqlStr = ""
         SqlStr &= "UPDATE VchItemRef set "
-        ' This builds the SET list with a comma before every column but the first. F always holds
+        ' This builds the SET list with a comma before every column but the first. Fields always holds
         ' at least SrNo, RefNo and RefCode, so the list is never empty.
-        For Ctr = 0 To F.Count - 1
-            Dim row As Galaxy = F.Item(Ctr)
+        For Ctr = 0 To Fields.Count - 1
+            Dim row As Galaxy = Fields.Item(Ctr)
 
             If Ctr > 0 Then SqlStr &= ","
             SqlStr &= row.ColumnName & " = " & row.ColumnValue

@@ -131,11 +131,11 @@ Partial Public Class frmVchItemAdjRef
             MyQry = ""
             MyQry = MyQry & "UPDATE VchItemRef set "
             For jx As Integer = 0 To sGalaxy.Count - 1
-                Dim na As Galaxy
-                na = sGalaxy(jx)
+                Dim row As Galaxy
+                row = sGalaxy(jx)
                 If jx > 0 Then MyQry = MyQry & ","
-                MyQry = MyQry & na.ColumnName & " = " & na.ColumnValue
-                na = Nothing
+                MyQry = MyQry & row.ColumnName & " = " & row.ColumnValue
+                row = Nothing
             Next
 
             MyQry = MyQry & " where Method <> 1 and  FormID = '" & Replace(FormID, "'", "''") & "' and SrNo = " & GridRowIndex + 1 & " and ItemCode = " & ItemMasterCode

@@ -14,7 +14,7 @@ Partial Public Class frmRawMaterial
             frmF4List.ShowDialog(Me)
             ' Both picker fields are read before Dispose releases the picker's controls. CDbl
             ' raises an exception if the quantity box is empty or not numeric.
-            Dim Proc As Double = CDbl(frmF4List.txtBomQty.TextBox1.Text)
+            Dim BomQty As Double = CDbl(frmF4List.txtBomQty.TextBox1.Text)
             Dim ProcCode As Long = C_MS.MasterName2Code(frmF4List.txtProcess.TextBox1.Text, 206, 0)
             ' MainQty keeps the entered BOM quantity, which the next Alt+B passes back through
             ' frmF4List.MainQty.
@@ -29,7 +29,7 @@ Partial Public Class frmRawMaterial
             ' nothing.
             C_MS.MasterBOMName2Code(Master_AltM, BomCode)
             If BomCode = 15 Then F4Setting(Master_AltM, KpGridW1.Grid.CurrentRow.Index)
-            If BomCode = 208 Then F4ProcessBomSetting(Master_AltM, KpGridW1.Grid.CurrentRow.Index, Proc, ProcCode)
+            If BomCode = 208 Then F4ProcessBomSetting(Master_AltM, KpGridW1.Grid.CurrentRow.Index, BomQty, ProcCode)
             KpGridW1.Focus()
         Else
             'F3 New

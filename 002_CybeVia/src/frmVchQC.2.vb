@@ -64,7 +64,7 @@ Partial Public Class frmVchQC
             frmMsgYesNo.Dispose()
             If YesNoClick = 0 Or YesNoClick = 27 Then Exit Sub
             Dim recordsetsADO As New ADODB.Recordset
-            recordsetsADO.CursorLocation = 3
+            recordsetsADO.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             ' This first pass checks every linked QC transaction before any is deleted, so a
             ' refusal leaves all of them in place.
             recordsetsADO = C_EQ.RunSqlQueryReturn("SELECT * FROM tran1 where ExternalVchCode = " & ModVchCode & " and QCType > 0 ", 1)

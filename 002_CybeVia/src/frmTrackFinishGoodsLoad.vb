@@ -263,18 +263,18 @@ Public Class frmTrackFinishGoodsLoad
         ' table and the form does not close.
         For i As Integer = 0 To MastList.Items.Count - 1
             If MastList.Items(i).Checked = True Then
-                Dim rates() As String
+                Dim RowFields() As String
                 ' Each checked row's Tag must hold at least 14 fields split on ";" and in this
                 ' order: date, RefCode, RefNo, ItemName, ProcessName, TrackingID, Para1 to Para5,
                 ' MQty, AQty, SQty. A value that itself contains ";" shifts every later field, and
                 ' a Tag with fewer fields throws at the missing index.
-                rates = Split(MastList.Items(i).Tag, ";")
+                RowFields = Split(MastList.Items(i).Tag, ";")
                 sqlstr1 = " insert into tempTrackFinishGood ([FormID],[Dated],RefCode,[RefNo],[ItemName],[ProcessName],[TrackingID],[Para1],[Para2],[Para3],[Para4],[Para5],MQty,AQty,SQty) values "
                 ' The date is placed between # delimiters after stripping any # inside it. Text
                 ' fields have single quotes doubled so they stay inside their literals. RefCode
                 ' goes in as a number, not a quoted string.
-                sqlstr1 = sqlstr1 & " ('" & Replace(tempFormID, "'", "''") & "',#" & Replace(rates(0), "#", "") & "# ," & SqlNumber(rates(1)) & ",'" & Replace(rates(2), "'", "''") & "','" & Replace(rates(3), "'", "''") & "','" & Replace(rates(4), "'", "''") & "','" & Replace(rates(5), "'", "''") & "', "
-                sqlstr1 = sqlstr1 & "   '" & Replace(rates(6), "'", "''") & "','" & Replace(rates(7), "'", "''") & "','" & Replace(rates(8), "'", "''") & "','" & Replace(rates(9), "'", "''") & "','" & Replace(rates(10), "'", "''") & "'," & SqlNumber(rates(11)) & "," & SqlNumber(rates(12)) & "," & SqlNumber(rates(13)) & " ) "
+                sqlstr1 = sqlstr1 & " ('" & Replace(tempFormID, "'", "''") & "',#" & Replace(RowFields(0), "#", "") & "# ," & SqlNumber(RowFields(1)) & ",'" & Replace(RowFields(2), "'", "''") & "','" & Replace(RowFields(3), "'", "''") & "','" & Replace(RowFields(4), "'", "''") & "','" & Replace(RowFields(5), "'", "''") & "', "
+                sqlstr1 = sqlstr1 & "   '" & Replace(RowFields(6), "'", "''") & "','" & Replace(RowFields(7), "'", "''") & "','" & Replace(RowFields(8), "'", "''") & "','" & Replace(RowFields(9), "'", "''") & "','" & Replace(RowFields(10), "'", "''") & "'," & SqlNumber(RowFields(11)) & "," & SqlNumber(RowFields(12)) & "," & SqlNumber(RowFields(13)) & " ) "
                 GlobalConstant.C_EQ.RunTmpSqlQueryExecute(sqlstr1, 1)
             End If
         Next

@@ -6,16 +6,16 @@ Imports System.Management
 Partial Public Class frmInventryVch
     Inherits System.Windows.Forms.Form
 
-    Private Sub UpdateLabel2(ByVal abc As Object)
+    Private Sub UpdateLabel2(ByVal TargetControl As Object)
     End Sub
-    Private Sub Updatevisible(ByVal abc As Object)
+    Private Sub Updatevisible(ByVal TargetControl As Object)
         ' Disabled screen ignores every request.
         If Me.Enabled = False Then Exit Sub
-        If abc.InvokeRequired Then
+        If TargetControl.InvokeRequired Then
             ' Reruns this method on the UI thread, repeating the Enabled check there.
-            abc.Invoke(New MethodInvoker(Sub() Updatevisible(abc)))
+            TargetControl.Invoke(New MethodInvoker(Sub() Updatevisible(TargetControl)))
             Return
         End If
-        abc.visible = True
+        TargetControl.visible = True
     End Sub
 End Class

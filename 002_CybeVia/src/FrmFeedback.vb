@@ -27,7 +27,7 @@ Public Class FrmFeedback
 
         KpBackScreen1.lblTitle.Text = "Feedback Portal"
 
-        SqlDBCon = New SqlConnection("Data Source=203.0.113.10; Initial Catalog=cybeviafeedback; User ID=cybeviafeedback; Password=<password>;")
+        SqlDBCon = New SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("FeedbackServer").ConnectionString)
         SqlDBCon.Open()
 
         SqlComand = New SqlCommand("select code,Category,cattype from feedbackCategory  order by Category", SqlDBCon)

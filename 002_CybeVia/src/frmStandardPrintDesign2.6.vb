@@ -114,62 +114,62 @@ Partial Public Class frmStandardPrintDesign2
                                & ", [v20] = " & StandardPrintConfig.FontConfigHeader20.FontSize _
                 & ", [v21] = " & StandardPrintConfig.FontConfigHeader21.FontSize _
                 & ", [v22] = " & StandardPrintConfig.FontConfigHeader22.FontSize _
-                & ", [v23] = " & Me.txtHeightLogo1.TextBox1.Text _
-                 & ", [V24] = " & Me.txtWidthLogo1.TextBox1.Text _
-                & ", [V25] = " & Me.txtHeightLogo2.TextBox1.Text _
-                & ", [V26] = " & Me.txtWidthLogo2.TextBox1.Text _
-                 & ", [V27] = " & Me.txtNoLineSkip.TextBox1.Text _
-                & ", [V28] = " & Me.txtSrno.TextBox1.Text _
-                & ", [V29] = " & Me.txtPrintName.TextBox1.Text _
-                & " , [V30] = " & Me.txtItmNameChr.TextBox1.Text _
-                & ", [V31] = " & Me.txtItmAliasChr.TextBox1.Text _
-                & " , [V32] = " & Me.txtItmHSNChr.TextBox1.Text _
-                & ", [V33] = " & Me.txtSubCommChr.TextBox1.Text _
-                & " , [V34] = " & Me.txtItmTaxRateChr.TextBox1.Text _
-                & " , [V35] = " & Me.txtItmAddfldchr.TextBox1.Text _
-                & " , [V36] = " & Me.txtItmOpt1Chr.TextBox1.Text _
-                & " , [V37] = " & Me.txtItmOpt2Chr.TextBox1.Text _
-                & " , [V38] = " & Me.txtItmQtyChr.TextBox1.Text _
-                                & ", [V39] = " & Me.txtItmUnitChr.TextBox1.Text _
-                & " , [V40] = " & Me.txtAltQtyChr.TextBox1.Text _
-                & " ,[v41] = " & Me.txtAltUnitChr.TextBox1.Text _
-                & " ,[v42] = " & Me.txtAltQtyPriceChr.TextBox1.Text _
-                & " ,[v43] = " & Me.txtItmSubChr.TextBox1.Text _
-                & " , [v44] = " & Me.txtItmSubUnitChr.TextBox1.Text _
-                & "  , [v45] = " & Me.txtItmConFac1Chr.TextBox1.Text _
-                & " , [v46] = " & Me.txtItmConFac2Chr.TextBox1.Text _
-                & " , [v47] = " & Me.txtItmMRPChr.TextBox1.Text _
-                & ", [v48] = " & Me.txtItmListPricechr.TextBox1.Text _
-                        & ", [v49] = " & Me.txtItmDisPerChr.TextBox1.Text _
-                & ", [v50] = " & Me.txtItmDisAmtChr.TextBox1.Text _
-                          & ", [v51] = " & Me.txtTotalDisAmtChr.TextBox1.Text _
-                & ", [v52] = " & Me.txtMarkupChr.TextBox1.Text _
-                        & ", [v53] = " & Me.txtMarkupAmtChr.TextBox1.Text _
-                & ", [v54] = " & Me.txtTotalMarkupChr.TextBox1.Text _
-                        & ", [v55] = " & Me.txtNetPriceChr.TextBox1.Text _
-                & ", [v56] = " & Me.txtWastageQtyChr.TextBox1.Text _
-                          & ", [v57] = " & Me.txtAmtChr.TextBox1.Text _
-                                & ", [v58] = " & Me.txtProcessNameChr.TextBox1.Text _
-                        & ", [v59] = " & Me.txtProcessAliasChr.TextBox1.Text _
-                         & ", [v60] = " & Me.txtWorkAreaChr.TextBox1.Text _
-                                & ", [v61] = " & Me.txtTypeChr.TextBox1.Text _
-                                & ", [v62] = " & Me.txtMCChr.TextBox1.Text _
-                                & ", [v63] = " & Me.txtBinChr.TextBox1.Text _
-                                & ", [V64] = " & Me.txtWastageUnitChr.TextBox1.Text _
-                                & ", [V65] = " & Me.txtProcessMCChr.TextBox1.Text _
-                              & ", [V66] = " & Me.txtFooterLogoHeight1.TextBox1.Text _
-                    & ", [V67] = " & Me.txtFooterLogoHeight2.TextBox1.Text _
-                    & ", [V68] = " & Me.txtFooterLogoHeight3.TextBox1.Text _
-                         & ", [V69] = " & Me.txtFooterLogoHeight4.TextBox1.Text _
-                    & " , [V70] = " & Me.txtFooterLogoHeight5.TextBox1.Text _
-                  & ", [V71] = " & Me.txtFooterLogoWidth1.TextBox1.Text _
-                & " , [V72] = " & Me.txtFooterLogoWidth2.TextBox1.Text _
-                & ", [V73] = " & Me.txtFooterLogoWidth3.TextBox1.Text _
-                         & " , [V74] = " & Me.txtFooterLogoWidth4.TextBox1.Text _
-                & " , [V75] = " & Me.txtFooterLogoWidth5.TextBox1.Text _
-                    & " , [V76] = " & Me.txtFooterNoOfLogo.TextBox1.Text _
+                & ", [v23] = ?" _
+                 & ", [V24] = ?" _
+                & ", [V25] = ?" _
+                & ", [V26] = ?" _
+                 & ", [V27] = ?" _
+                & ", [V28] = ?" _
+                & ", [V29] = ?" _
+                & " , [V30] = ?" _
+                & ", [V31] = ?" _
+                & " , [V32] = ?" _
+                & ", [V33] = ?" _
+                & " , [V34] = ?" _
+                & " , [V35] = ?" _
+                & " , [V36] = ?" _
+                & " , [V37] = ?" _
+                & " , [V38] = ?" _
+                                & ", [V39] = ?" _
+                & " , [V40] = ?" _
+                & " ,[v41] = ?" _
+                & " ,[v42] = ?" _
+                & " ,[v43] = ?" _
+                & " , [v44] = ?" _
+                & "  , [v45] = ?" _
+                & " , [v46] = ?" _
+                & " , [v47] = ?" _
+                & ", [v48] = ?" _
+                        & ", [v49] = ?" _
+                & ", [v50] = ?" _
+                          & ", [v51] = ?" _
+                & ", [v52] = ?" _
+                        & ", [v53] = ?" _
+                & ", [v54] = ?" _
+                        & ", [v55] = ?" _
+                & ", [v56] = ?" _
+                          & ", [v57] = ?" _
+                                & ", [v58] = ?" _
+                        & ", [v59] = ?" _
+                         & ", [v60] = ?" _
+                                & ", [v61] = ?" _
+                                & ", [v62] = ?" _
+                                & ", [v63] = ?" _
+                                & ", [V64] = ?" _
+                                & ", [V65] = ?" _
+                              & ", [V66] = ?" _
+                    & ", [V67] = ?" _
+                    & ", [V68] = ?" _
+                         & ", [V69] = ?" _
+                    & " , [V70] = ?" _
+                  & ", [V71] = ?" _
+                & " , [V72] = ?" _
+                & ", [V73] = ?" _
+                         & " , [V74] = ?" _
+                & " , [V75] = ?" _
+                    & " , [V76] = ?" _
                 & "     where   [Type] = 1 and  [code] = " & ModMasterCode & " "
-        C_EQ.RunSqlQueryExecute(SqlStr)
+        GlobalConstant.KP_Query(SqlStr, 1, KP_DoubleValue(Me.txtHeightLogo1.TextBox1.Text), KP_DoubleValue(Me.txtWidthLogo1.TextBox1.Text), KP_DoubleValue(Me.txtHeightLogo2.TextBox1.Text), KP_DoubleValue(Me.txtWidthLogo2.TextBox1.Text), KP_DoubleValue(Me.txtNoLineSkip.TextBox1.Text), KP_DoubleValue(Me.txtSrno.TextBox1.Text), KP_DoubleValue(Me.txtPrintName.TextBox1.Text), KP_DoubleValue(Me.txtItmNameChr.TextBox1.Text), KP_DoubleValue(Me.txtItmAliasChr.TextBox1.Text), KP_DoubleValue(Me.txtItmHSNChr.TextBox1.Text), KP_DoubleValue(Me.txtSubCommChr.TextBox1.Text), KP_DoubleValue(Me.txtItmTaxRateChr.TextBox1.Text), KP_DoubleValue(Me.txtItmAddfldchr.TextBox1.Text), KP_DoubleValue(Me.txtItmOpt1Chr.TextBox1.Text), KP_DoubleValue(Me.txtItmOpt2Chr.TextBox1.Text), KP_DoubleValue(Me.txtItmQtyChr.TextBox1.Text), KP_DoubleValue(Me.txtItmUnitChr.TextBox1.Text), KP_DoubleValue(Me.txtAltQtyChr.TextBox1.Text), KP_DoubleValue(Me.txtAltUnitChr.TextBox1.Text), KP_DoubleValue(Me.txtAltQtyPriceChr.TextBox1.Text), KP_DoubleValue(Me.txtItmSubChr.TextBox1.Text), KP_DoubleValue(Me.txtItmSubUnitChr.TextBox1.Text), KP_DoubleValue(Me.txtItmConFac1Chr.TextBox1.Text), KP_DoubleValue(Me.txtItmConFac2Chr.TextBox1.Text), KP_DoubleValue(Me.txtItmMRPChr.TextBox1.Text), KP_DoubleValue(Me.txtItmListPricechr.TextBox1.Text), KP_DoubleValue(Me.txtItmDisPerChr.TextBox1.Text), KP_DoubleValue(Me.txtItmDisAmtChr.TextBox1.Text), KP_DoubleValue(Me.txtTotalDisAmtChr.TextBox1.Text), KP_DoubleValue(Me.txtMarkupChr.TextBox1.Text), KP_DoubleValue(Me.txtMarkupAmtChr.TextBox1.Text), KP_DoubleValue(Me.txtTotalMarkupChr.TextBox1.Text), KP_DoubleValue(Me.txtNetPriceChr.TextBox1.Text), KP_DoubleValue(Me.txtWastageQtyChr.TextBox1.Text), KP_DoubleValue(Me.txtAmtChr.TextBox1.Text), KP_DoubleValue(Me.txtProcessNameChr.TextBox1.Text), KP_DoubleValue(Me.txtProcessAliasChr.TextBox1.Text), KP_DoubleValue(Me.txtWorkAreaChr.TextBox1.Text), KP_DoubleValue(Me.txtTypeChr.TextBox1.Text), KP_DoubleValue(Me.txtMCChr.TextBox1.Text), KP_DoubleValue(Me.txtBinChr.TextBox1.Text), KP_DoubleValue(Me.txtWastageUnitChr.TextBox1.Text), KP_DoubleValue(Me.txtProcessMCChr.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoHeight1.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoHeight2.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoHeight3.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoHeight4.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoHeight5.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoWidth1.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoWidth2.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoWidth3.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoWidth4.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoWidth5.TextBox1.Text), KP_DoubleValue(Me.txtFooterNoOfLogo.TextBox1.Text))
 
 
         SqlStr = " update  StandardPrintSetting set [T1] = '" & Me.txtItmMrp.TextBox1.Text.Replace("'", "''") & "'" _
@@ -223,18 +223,18 @@ Partial Public Class frmStandardPrintDesign2
         C_EQ.RunSqlQueryExecute(SqlStr)
 
 
-        SqlStr = " update  StandardPrintSetting set [v1] = " & Me.txtFooterLogoTop1.TextBox1.Text _
-                & " ,[v2] = " & Me.txtFooterLogoTop2.TextBox1.Text _
-                & " ,[v3] = " & Me.txtFooterLogoTop3.TextBox1.Text _
-                & " , [v4] = " & Me.txtFooterLogoTop4.TextBox1.Text _
-                & "  , [v5] = " & Me.txtFooterLogoTop5.TextBox1.Text _
-                & " , [v6] = " & Me.txtFooterLogoLeft1.TextBox1.Text _
-                & " , [v7] = " & Me.txtFooterLogoLeft2.TextBox1.Text _
-                & ", [v8] = " & Me.txtFooterLogoLeft3.TextBox1.Text _
-                & ", [v9] = " & Me.txtFooterLogoLeft4.TextBox1.Text _
-                & ", [v10] = " & Me.txtFooterLogoLeft5.TextBox1.Text _
+        SqlStr = " update  StandardPrintSetting set [v1] = ?" _
+                & " ,[v2] = ?" _
+                & " ,[v3] = ?" _
+                & " , [v4] = ?" _
+                & "  , [v5] = ?" _
+                & " , [v6] = ?" _
+                & " , [v7] = ?" _
+                & ", [v8] = ?" _
+                & ", [v9] = ?" _
+                & ", [v10] = ?" _
                 & "     where   [Type] = 2 and  [code] = " & ModMasterCode & " "
-        C_EQ.RunSqlQueryExecute(SqlStr)
+        GlobalConstant.KP_Query(SqlStr, 1, KP_DoubleValue(Me.txtFooterLogoTop1.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoTop2.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoTop3.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoTop4.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoTop5.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoLeft1.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoLeft2.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoLeft3.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoLeft4.TextBox1.Text), KP_DoubleValue(Me.txtFooterLogoLeft5.TextBox1.Text))
 
     End Sub
 

@@ -82,6 +82,33 @@ Public Class PrintSetupTests
         End Try
     End Sub
 
+    ' A logo height (V23) and a footer logo's top (Type 2 V1) left empty save as 0, and the boxes saved beside them (logo
+    ' width V24, footer logo left V6) keep what was typed when the setting is opened again.
+    <Fact>
+    Public Sub StandardDocumentSetting_Sales_SavesAnEmptySizeBoxAsZeroWithTheBoxesBesideIt()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("create table PST_Keep as select * from StandardPrintSetting where [code] = 1321", 1)
+        Try
+            Using F As CybeVia.frmStandardPrintDesign = SalesDesign()
+                F.txtHeightLogo1.TextBox1.Text = ""
+                F.txtWidthLogo1.TextBox1.Text = "37.5"
+                F.txtFooterLogoTop1.TextBox1.Text = ""
+                F.txtFooterLogoLeft1.TextBox1.Text = "15"
+                Run(F, "cmdSave_Click")
+            End Using
+            Using F As CybeVia.frmStandardPrintDesign = SalesDesign()
+                Assert.Equal(0.0, Val(F.txtHeightLogo1.TextBox1.Text))
+                Assert.Equal(37.5, Val(F.txtWidthLogo1.TextBox1.Text))
+                Assert.Equal(0.0, Val(F.txtFooterLogoTop1.TextBox1.Text))
+                Assert.Equal(15.0, Val(F.txtFooterLogoLeft1.TextBox1.Text))
+            End Using
+        Finally
+            GlobalConstant.KP_Query("delete from StandardPrintSetting where [code] = 1321", 1)
+            GlobalConstant.KP_Query("insert into StandardPrintSetting select * from PST_Keep", 1)
+            GlobalConstant.KP_Query("drop table PST_Keep", 1)
+        End Try
+    End Sub
+
     ' Enter on the menu's Standard Document Setting opens the screen when the key is let go, not while it is down, so
     ' the key (or its repeats while held) cannot reach the screen's tree, which opens a designer on Enter.
     <Fact>

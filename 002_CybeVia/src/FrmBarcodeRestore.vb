@@ -119,9 +119,10 @@ Public Class FrmBarcodeRestore
 
             My_Rs1.Fields("M1").Value = ConsVal
 
-            ' Index 0 is skipped. Fields 1 to 12 fill D1 to D12 and fields 13 to 22 fill C1 to
-            ' C10, so the section needs at least 23 entries.
-            For I = 1 To 12
+            ' Index 0 is skipped. Fields 1 to 10 fill D1 to D10 (the table has no D11 or D12, so
+            ' fields 11 and 12 are passed over) and fields 13 to 22 fill C1 to C10, so the section
+            ' needs at least 23 entries.
+            For I = 1 To 10
                 My_Rs1.Fields("D" & I).Value = Val(DesignField(I).ToString)
             Next
 

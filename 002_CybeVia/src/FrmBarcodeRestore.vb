@@ -107,7 +107,7 @@ Public Class FrmBarcodeRestore
             ' The file separator is turned into the <#Col$> token before it is stored in M1.
             ConsVal = Replace(ConsVal, "ÿ", "<#Col$>")
 
-            Dim M1Code As String = MasterName2Code(CodeVal(0), 2)
+            Dim M1Code As String = MasterName2Code(CodeVal(0), 1102)
             If My_Rs1.State = 1 Then My_Rs1.Close()
             My_Rs1.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             My_Rs1.Open("Select * from atBarcodeDesign Where FCode=" & P_Code, CompInfo.KP_Conn, ADODB.CursorTypeEnum.adOpenKeyset, ADODB.LockTypeEnum.adLockOptimistic)

@@ -346,7 +346,9 @@ ErrGetData1:
 
         Next F_1
 
+        ' The job is done: the next one on this document (the preview's Print) starts again at the first cheque.
         e.HasMorePages = False
+        P_CurrentPage = 0 : P_StartRow = 1
 
     End Sub
 

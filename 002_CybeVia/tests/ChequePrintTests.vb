@@ -91,4 +91,38 @@ Public Class ChequePrintTests
         End Using
         Assert.Equal("Cheque height can not be less than 2.5 inches ", Msg)
     End Sub
+
+    ' Two cheques, one a page: after the preview has drawn both pages, the print its Print button starts (a second job on the
+    ' same document) draws both again, from the first cheque, not only the last.
+    <Fact>
+    Public Sub ChequePreview_PrintAfterPagesDrawn_StartsAtTheFirstCheque()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Name = 'CPT3 Cheque'")
+        Dim FCode As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Max(Code) As M From Master1").Fields("M").Value) + 1
+        GlobalConstant.KP_Query("Insert Into Master1 (Code, MasterType, Name, Alias, PrintName) Values (?, ?, ?, ?, ?)", 1, FCode, 1106, "CPT3 Cheque", "CPT3 Cheque", "CPT3 Cheque")
+        ' One plain text a cheque: Pay, 10 pixels in, in Arial 10 Regular.
+        Dim Text As String = "<#Row$>" & String.Join("<#Col$>", {"", "1", "Plain Text", "", "Pay", "", "", "10", "10", "20", "100", "Left", "Arial", "N", "N", "Regular", "10"})
+        GlobalConstant.KP_Query("Insert Into atBarcodeDesign (FCode, M1, C1, C2, D2, D3, D4, D5, D6) Values (?, ?, ?, ?, ?, ?, ?, ?, ?)", 1, FCode, Text, "Inches", "Portrait", 0, 0, 0, 3, 8)
+        Dim Drawn As New List(Of String)
+        Using F As New CybeVia.FrmChequePrintPrev With {.P_DocName = "CPT3 Cheque", .P_TotalCount = 2}
+            Using T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+                T.Start()
+                F.Show()
+            End Using
+            ' The pages of the preview, then of the print, each as the document asks for them; the form's page label names the cheque drawn.
+            Dim PrintPage As MethodInfo = GetType(CybeVia.FrmChequePrintPrev).GetMethod("PrintDocument1_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance)
+            Using Page As New Drawing.Bitmap(850, 1100), G As Drawing.Graphics = Drawing.Graphics.FromImage(Page)
+                For Each Job As String In {"Preview", "Print"}
+                    Dim E As Drawing.Printing.PrintPageEventArgs
+                    Do
+                        E = New Drawing.Printing.PrintPageEventArgs(G, New Drawing.Rectangle(0, 0, 850, 1100), New Drawing.Rectangle(0, 0, 850, 1100), Nothing)
+                        PrintPage.Invoke(F, {F.PrintDocument1, E})
+                        Drawn.Add(Job & ": " & F.Label5.Text)
+                    Loop While E.HasMorePages And Drawn.Count < 10
+                Next
+            End Using
+        End Using
+        Assert.Equal({"Preview: Page 1 of 2", "Preview: Page 2 of 2", "Print: Page 1 of 2", "Print: Page 2 of 2"}, Drawn)
+    End Sub
 End Class

@@ -74,6 +74,7 @@ Partial Public Class frmAccContactCreate
             ' Only load types whose constant is above 1100 accept F3 here; Alt+C does nothing in
             ' this branch.
             If MasterString2Constant(LM(Val(Mid(Me.ActiveControl.Name, 4, 2))).ListLoadType.ToString) > 1100 And e.KeyCode = System.Windows.Forms.Keys.F3 Then
+                If Not NewGlobalConstant.ConfUserControl.MasterDetails.Account_Add Then Exit Sub
                 frmF3DefaultMaster.Master_F3New = True
                 Master_F3 = ""
                 frmF3DefaultMaster.lblTitle.Text = "Account/Contact  Creation- Add"

@@ -99,6 +99,9 @@ Partial Public Class frmSaleType2
             End If
             Exit Sub
         ElseIf sender.text = "F8/Alt D - Delete" And ModMasterCode > 0 Then
+            ' Deleting needs both delete and modify rights for the type being edited, as with F8.
+            If (ConfUserControl.MasterDetails.SaleType_Delete = False Or ConfUserControl.MasterDetails.SaleType_Modify = False) And tmpSTPTType_Load = "SaleType" Then Exit Sub
+            If (ConfUserControl.MasterDetails.PurchaseType_Delete = False Or ConfUserControl.MasterDetails.PurchaseType_Modify = False) And Not tmpSTPTType_Load = "SaleType" Then Exit Sub
             If ModMasterCode > 0 Then
                 ' Any non-empty text means the master is still in use; it is shown and the delete
                 ' is refused.

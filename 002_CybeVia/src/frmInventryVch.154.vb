@@ -175,6 +175,7 @@ Partial Public Class frmInventryVch
 
     Private Sub txtBomList_Text_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBomList.Text_KeyDown
         If e.KeyCode = Keys.F3 Or (e.KeyCode = Keys.C And e.Alt) Then
+            If ConfUserControl.MasterDetails.BOM_Add = False Then Exit Sub
             FrmBOM.Master_F3New = True
             ' Same flow as the account field: an empty value after the dialog means no BOM was
             ' added.

@@ -179,6 +179,7 @@ Partial Public Class frmInventryVch_ReStr
     ''' </summary>
     Private Sub txtBomList_Text_KeyDown(sender As Object, e As KeyEventArgs) Handles txtBomList.Text_KeyDown
         If (e.KeyCode = Keys.F3) Or (e.KeyCode = Keys.C And e.Alt = True) Then
+            If ConfUserControl.MasterDetails.BOM_Add = False Then Exit Sub
             FrmBOM.Master_F3New = True
             Master_F3 = ""
             FrmBOM.KpBackScreen1.lblTitle.Text = "BOM Master - Add"

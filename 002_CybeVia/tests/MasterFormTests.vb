@@ -558,4 +558,76 @@ Public Class MasterFormTests
             ConfUserControl.MasterDetails = Was
         End Try
     End Sub
+
+    ' Every modal form that opens is named in Opened and closed.
+    Private Shared Function CloseModal(Opened As List(Of String)) As Timer
+        Dim T As New Timer With {.Interval = 200}
+        AddHandler T.Tick, Sub()
+                               For Each Open As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList()
+                                   Opened.Add(Open.Name) : Open.Close()
+                               Next
+                           End Sub
+        T.Start()
+        Return T
+    End Function
+
+    ' A user who may modify sale types but not delete them clicks the delete shortcut of the back screen on an existing
+    ' sale type and confirms: the sale type stays, as with F8.
+    <Fact>
+    Public Sub SaleTypeModify_DeleteShortcutWithoutDeleteRight_KeepsTheSaleType()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = ConfUserControl.MasterDetails
+        Dim Code As Func(Of Long) = Function() GALRAZO.GlobalConstant.C_MS.MasterName2Code("Kept Sale Type", 13, 0)
+        Try
+            ConfUserControl.MasterDetails.SaleType_Add = True : ConfUserControl.MasterDetails.SaleType_Modify = True : ConfUserControl.MasterDetails.SaleType_Delete = False
+            If Code() = 0 Then
+                Using F As New frmSaleType2 With {.tmpSTPTType_Load = "SaleType"}
+                    F.Show()
+                    F.txtSaleTypeName.TextBox1.Text = "Kept Sale Type" : F.txtTypeTrans.TextBox1.Text = "Others"
+                    GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F.txtTypeTrans.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                    GetType(frmSaleType2).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+                End Using
+            End If
+            Dim Kept As Long = Code()
+            Assert.True(Kept > 0)
+            Using T As Timer = AnswerYes(New List(Of String)), F As New frmSaleType2 With {.tmpSTPTType_Load = "SaleType", .ModMasterCode = Kept}
+                F.Show()
+                GetType(frmSaleType2).GetMethod("KpBackScreen1_ShortCutId", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpBackScreen1.lbl_Short4, EventArgs.Empty})
+            End Using
+            Assert.Equal(Kept, Code())
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+    End Sub
+
+    ' A user without the add right presses F3 in an account/contact list field of Account/Contact Creation, and in the
+    ' BOM box of either inventory voucher form: no add dialog opens.
+    <Fact>
+    Public Sub AccContactListAndBomBox_F3WithoutAddRight_OpensNoAddDialog()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = ConfUserControl.MasterDetails
+        Dim Opened As New List(Of String)
+        Try
+            ConfUserControl.MasterDetails.Account_Add = False : ConfUserControl.MasterDetails.BOM_Add = False
+            Using T As Timer = CloseModal(Opened)
+                Using F As New frmAccContactCreate
+                    Dim L As New KPListBox With {.Name = "LM(1)"}
+                    F.Controls.Add(L)
+                    L.ListLoadType = ListLoadType.Acc_Contact1
+                    GetType(frmAccContactCreate).GetField("LM", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(F, New KPListBox() {Nothing, L})
+                    F.Show()
+                    F.ActiveControl = L
+                    F.Text_KeyDown(L, New KeyEventArgs(Keys.F3))
+                End Using
+                For Each F As Form In {New frmInventryVch_ReStr With {.InventryVchtype = 9}, New frmInventryVch With {.InventryVchtype = 9}}
+                    Using F
+                        F.GetType().GetMethod("txtBomList_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, New KeyEventArgs(Keys.F3)})
+                    End Using
+                Next
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+        Assert.Empty(Opened)
+    End Sub
 End Class

@@ -193,7 +193,7 @@ Partial Public Class frmInventryVch
         End If
 
         If (e.Alt And e.KeyCode = Keys.M) Or (e.Control And e.KeyCode = Keys.M) Then
-            If ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
+            If ConfUserControl.MasterDetails.BOM_Modify = False Then Exit Sub
             ' A name that resolves to code 0 has no BOM master to modify, so no dialog is shown.
             If C_MS.MasterName2Code(txtBomList.TextBox1.Text, 15, 0) = 0 Then Exit Sub
             FrmBOM.KpBackScreen1.lblTitle.Text = "Modify BOM Master"

@@ -195,7 +195,7 @@ Partial Public Class frmInventryVch_ReStr
         End If
 
         If (e.Alt = True And e.KeyCode = Keys.M) Or (e.Control = True And e.KeyCode = Keys.M) Then
-            If ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
+            If ConfUserControl.MasterDetails.BOM_Modify = False Then Exit Sub
             ' A name with no matching code (0) stops here, before the dialog opens.
             If C_MS.MasterName2Code(Me.txtBomList.TextBox1.Text, 15, 0) = 0 Then Exit Sub
             FrmBOM.KpBackScreen1.lblTitle.Text = "Modify BOM Master"

@@ -630,4 +630,32 @@ Public Class MasterFormTests
         End Try
         Assert.Empty(Opened)
     End Sub
+
+    ' A user who may modify BOMs but not locations presses Alt+M in the BOM box of either inventory voucher form on an
+    ' existing BOM: the BOM master opens for the change.
+    <Fact>
+    Public Sub InventoryVoucherBomBox_AltMWithBomModifyRight_OpensTheBom()
+        GALRAZO.Tests.TestCompany.Open()
+        If GALRAZO.GlobalConstant.C_MS.MasterName2Code("Rights BOM", 15, 0) = 0 Then
+            GALRAZO.MasterConfig.SetItemMaster(New GALRAZO.NewMasterService.udtMasterItem With {.Name = "Rights BOM Item", .MCName = 201}, Nothing, Nothing)
+            Dim Item As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code("Rights BOM Item", 6, 0)
+            GALRAZO.MasterConfig.SetBomMaster(New GALRAZO.MasterConfig.udtMasterBOM With {.Name = "Rights BOM", .ItemProduce = Item, .Qty = "1", .udtMasterBOMRawConsumedDetails = {New GALRAZO.MasterConfig.udtMasterBOMRawConsumedDetailsRow With {.MasterCode = Item, .Qty = 1, .Type = 1}}})
+        End If
+        Dim Was = ConfUserControl.MasterDetails
+        Dim Opened As New List(Of String)
+        Try
+            ConfUserControl.MasterDetails.BOM_Modify = True : ConfUserControl.MasterDetails.MaterialCenter_Modify = False
+            Using T As Timer = CloseModal(Opened)
+                Using R As New frmInventryVch_ReStr With {.InventryVchtype = 9}, V As New frmInventryVch With {.InventryVchtype = 9}
+                    R.txtBomList.TextBox1.Text = "Rights BOM" : V.txtBomList.TextBox1.Text = "Rights BOM"
+                    For Each F As Form In {R, V}
+                        F.GetType().GetMethod("txtBomList_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, New KeyEventArgs(Keys.M Or Keys.Alt)})
+                    Next
+                End Using
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+        Assert.Equal({"FrmBOM", "FrmBOM"}, Opened)
+    End Sub
 End Class

@@ -352,12 +352,12 @@ Partial Module InventryModify
                 colllist.Add(New Galaxy("ListPriceSU", gridinfo(i).ListPriceSU))
                 colllist.Add(New Galaxy("ListPriceAllUnit", gridinfo(i).ListPriceAllUnit))
 
-                colllist.Add(New Galaxy("BCN", "'" & gridinfo(i).BCN & "'"))
-                colllist.Add(New Galaxy("Para1", "'" & gridinfo(i).Para1 & "'"))
-                colllist.Add(New Galaxy("Para2", "'" & gridinfo(i).Para2 & "'"))
-                colllist.Add(New Galaxy("Para3", "'" & gridinfo(i).Para3 & "'"))
-                colllist.Add(New Galaxy("Para4", "'" & gridinfo(i).Para4 & "'"))
-                colllist.Add(New Galaxy("Para5", "'" & gridinfo(i).Para5 & "'"))
+                colllist.Add(New Galaxy("BCN", KP_StringValue(gridinfo(i).BCN)))
+                colllist.Add(New Galaxy("Para1", KP_StringValue(gridinfo(i).Para1)))
+                colllist.Add(New Galaxy("Para2", KP_StringValue(gridinfo(i).Para2)))
+                colllist.Add(New Galaxy("Para3", KP_StringValue(gridinfo(i).Para3)))
+                colllist.Add(New Galaxy("Para4", KP_StringValue(gridinfo(i).Para4)))
+                colllist.Add(New Galaxy("Para5", KP_StringValue(gridinfo(i).Para5)))
 
                 colllist.Add(New Galaxy("IGSTPer", KP_DoubleValue(gridinfo(i).IGSTPer, 0)))
                 colllist.Add(New Galaxy("CGSTPer", KP_DoubleValue(gridinfo(i).CGSTPer, 0)))
@@ -415,7 +415,7 @@ Partial Module InventryModify
 
                 colllist.Add(New Galaxy("TaxAmt", KP_DoubleValue(gridinfo(i).TaxAmt, 0)))
                 colllist.Add(New Galaxy("NetAmt", KP_DoubleValue(gridinfo(i).NetAmt, 0)))
-                colllist.Add(New Galaxy("HSNCode", "'" & gridinfo(i).HSNCode & "'"))
+                colllist.Add(New Galaxy("HSNCode", KP_StringValue(gridinfo(i).HSNCode)))
                 colllist.Add(New Galaxy("TaxType", 0))
 
 

@@ -68,4 +68,37 @@ Public Class PackingListPackRefTests
             GlobalConstant.ConfInventoryVij.AltQtyDecimal = AltWas : GlobalConstant.ConfInventoryVij.SubUnitDecimal = SubWas
         End Try
     End Sub
+
+    ' Modify copies a packing list's saved texts that hold an apostrophe into the working rows unchanged: the packed line's
+    ' BCN and parameter (tran2Pack), its parameter row's narration, its job's remark and the bundle's narration.
+    <Fact>
+    Public Sub ModifyLoad_CopiesSavedTextsWithAnApostrophe()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "PLQ Carton", .MCName = 201}, Nothing, Nothing)
+        Dim Carton As Long = GlobalConstant.C_MS.MasterName2Code("PLQ Carton", 6)
+        Dim Unit As Long = Val(TestCompany.Rows("Select min(Code) as C From Master1 where MasterType = 8").Fields("C").Value & "")
+        Dim Vch As New InventryVoucherUDT.TranSaleVchHeaderDetails With {.VchDate = New Date(2024, 4, 11), .Vchno = "PLQ1", .MatCent = 201}
+        Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(0) {}
+        Vch.GridInfo(0).ItemCode = Carton : Vch.GridInfo(0).MainQty = 2 : Vch.GridInfo(0).SrNo = 1
+        Vch.GridInfo(0).udtPackListRef = New Object() {New InventryVoucherUDT.udtVchPackListInvBodyDetails With {.SrNo = 2, .BillMainQty = 1, .ItemCode = Carton, .MainQty = 1, .MainUnit = Unit, .AltUnit = Unit, .SubUnit = Unit, .BCN = "Ram's", .Para1 = "Ram's"}, Nothing}
+        Dim Code As Long = New InventryVoucherUDT().SaveInvVoucher(Vch, 35, Nothing, 0, "PLQSAVE", Date.MinValue, False, False)
+        Dim Seed = Sub(Table As String, Zeros As String, Dates As String, Text As String)
+                       TestCompany.Exec("Insert Into " & Table & " (vchcode, " & Zeros & ", " & Dates & ", " & Text & ") Values (" & Code & ", " & String.Join(", ", Zeros.Split(","c).Select(Function(c) If(c.Trim() Like "*ItemSrno", "2", "0"))) & ", " & String.Join(", ", Dates.Split(","c).Select(Function(c) "#11-Apr-2024#")) & ", 'Ram''s shop')")
+                   End Sub
+        Seed("ItemParameterDetails", "Vchtype, Rectype, ItemCode, MasterCode1, MasterCode2, BinCode, ItemSrno, Srno, MainQty, MainPrice, AltQty, AltPrice, SubQty, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, AutoBCN, Supplier, v1, v2, v3, v4, v5", "VchDate, Dated, ExpDated, MfgDated", "Narration")
+        Seed("VchJobDetails", "refcode, vchtype, ProcessID, MasterCode, ItemSrno, method, SrNo, MasterCode1, MasterCode2, MasterCode3, RecType, " & String.Join(", ", Enumerable.Range(1, 20).Select(Function(n) "V" & n)), "dated, DueDated", "Remarks")
+        Seed("MasterBundle", "vchtype, VchItemSrno, GridSN, ItemCode, MCCode, BinCode, Srno, GridItemCode, GrdTag_MRP, MainQty, AltQty, SubQty, MainUnit, AltUnit, SubUnit, MainPrice, AltPrice, SubPrice, ConFAU, ConFSU, ConFTypeAU, ConFTypeSU, ListPriceMU, ListPriceAU, ListPriceSU, Discount, Markup, NotionalPer, NotionalAmt, GrdTag_GrdPrice, GrdTag_GrdAmount, v1, v2, v3", "Dated", "GrdTag_Narration")
+        CybeVia.InventryModify.LoadModify_InvVch_GridInfo_Pack(Code, 35, Nothing, "PLQMOD")
+        Dim Texts As New List(Of String)
+        For Each Sql As String In {"Select BCN, Para1 From tran2Pack", "Select Narration From VchItemParameterDetails", "Select Remarks From VchJobDetails", "Select GrdTag_Narration From MasterBundle"}
+            Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query(Sql & " where FormID = ?", 2, "PLQMOD")
+            While Not Rs.EOF
+                For Each Col As String In Sql.Substring(7, Sql.IndexOf(" From") - 7).Split(","c)
+                    Texts.Add(Rs.Fields(Col.Trim()).Value & "")
+                Next
+                Rs.MoveNext()
+            End While
+        Next
+        Assert.Equal({"Ram's", "Ram's", "Ram's shop", "Ram's shop", "Ram's shop"}, Texts)
+    End Sub
 End Class

@@ -62,7 +62,7 @@ Partial Public Class frmPhysicalStkTaking
 
 
             GlobalConstant.C_EQ.RunTmpSqlQueryExecute("delete from VchBinItem where  FormID = '" & FormID & "' and GridSrNo = " & KpGridW1.Grid.CurrentRow.Index + 1 & " ", 1)
-            GlobalConstant.C_EQ.RunTmpSqlQueryExecute("UPDATE tran2 SET  Para1 = '" & Rs.Fields("Para1").Value & "',Para2 = '" & Rs.Fields("Para2").Value & "',Para3 = '" & Rs.Fields("Para3").Value & "',Para4 = '" & Rs.Fields("Para4").Value & "',Para5 = '" & Rs.Fields("Para5").Value & "' , BCN = '" & Rs.Fields("BCN").Value & "'    where SrNo = " & KpGridW1.Grid.CurrentRow.Index & "  and FormID = '" & FormID & "'", 1)
+            GlobalConstant.KP_Query("UPDATE tran2 SET  Para1 = ?,Para2 = ?,Para3 = ?,Para4 = ?,Para5 = ? , BCN = ?    where SrNo = " & KpGridW1.Grid.CurrentRow.Index & "  and FormID = ?", 2, Rs.Fields("Para1").Value & "", Rs.Fields("Para2").Value & "", Rs.Fields("Para3").Value & "", Rs.Fields("Para4").Value & "", Rs.Fields("Para5").Value & "", Rs.Fields("BCN").Value & "", FormID)
             CvsetLoadDataFromInsertGrid(KpGridW1.Grid.CurrentRow.Index)
 
 

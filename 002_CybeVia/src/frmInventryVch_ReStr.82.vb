@@ -85,7 +85,7 @@ Partial Public Class frmInventryVch_ReStr
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice1").Value) & " , " & CDbl(mRs.Fields("SalePrice1").Value * 1) _
                                & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
-                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','','') ", 1)
 
                 ' The list price and the net price both take the chosen sale price, rounded to the
                 ' configured item price decimals.
@@ -104,7 +104,7 @@ Partial Public Class frmInventryVch_ReStr
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice2").Value) & " , " & CDbl(mRs.Fields("SalePrice2").Value * 1) _
                                & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
-                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','','') ", 1)
 
 
                 ' SalePrice2 here replaces the SalePrice1 used for list 0. Otherwise the insert is
@@ -124,7 +124,7 @@ Partial Public Class frmInventryVch_ReStr
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice3").Value) & " , " & CDbl(mRs.Fields("SalePrice3").Value * 1) _
                                & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
-                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','','') ", 1)
 
 
                 ' List 2 takes SalePrice3.
@@ -144,7 +144,7 @@ Partial Public Class frmInventryVch_ReStr
                                & ", " & CDbl(mRs.Fields("SalePrice1").Value) & ", " & CDbl(mRs.Fields("SalePrice2").Value) & ", " & CDbl(mRs.Fields("SalePrice3").Value) _
                                & ", '" & SqlText(mRs.Fields("Narration").Value) & "' , '" & SqlText(mRs.Fields("Para1").Value) & "', '" & SqlText(mRs.Fields("Para2").Value) & "', '" & SqlText(mRs.Fields("Para3").Value) & "', '" & SqlText(mRs.Fields("Para4").Value) & "', '" & SqlText(mRs.Fields("Para5").Value) & "', " & CDbl(mRs.Fields("ListPrice").Value) & " , " & mRs.Fields("Discount").Value & " , " & mRs.Fields("Markup").Value & " , " & CDbl(mRs.Fields("Amount").Value * 1) & " , '" & SqlText(mRs.Fields("BCN").Value) & "', 0, '" & SqlText(mRs.Fields("Lotno").Value) & "', " & mRs.Fields("Supplier").Value & " , " & CDbl(mRs.Fields("v1").Value * 1) & ", 0, " & CDbl(mRs.Fields("v3").Value * 1) & " , " & CDbl(mRs.Fields("SalePrice3").Value) & " , " & CDbl(mRs.Fields("SalePrice3").Value * 1) _
                                & ", " & SqlDate(mRs.Fields("ExpDated").Value) & " , " & SqlDate(mRs.Fields("MfgDated").Value) _
-                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','') ", 1)
+                    & " , '" & SqlText(mRs.Fields("BatchNo").Value) & "',0,0,0," & vchData.Party & "," & mRs.Fields("BinCode").Value & ",'','','','') ", 1)
 
                 ' List 3 also takes SalePrice3, the same as list 2.
                 KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = GlobalConstant.KPCurrencyFormat(mRs.Fields("SalePrice3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

@@ -204,4 +204,70 @@ Public Class ParameterVoucherTests
             GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
         End Try
     End Sub
+
+    ' A batch picked on a sale line (BatchParameter_setting) whose stock row has the parameter and narration "Ram's":
+    ' the line's working row and its parameter row keep them.
+    <Fact>
+    Public Sub BatchPicked_ParameterWithApostrophe_IsKeptOnTheLine()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Kurta", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Kurta'").Fields("Code").Value)
+        GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
+                                "values (0, ?, 201, ?, 'PVB-1', 'PVB-1', '', ?, ?, 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), "Ram's", "Ram's", New Date(2025, 12, 31), New Date(2024, 4, 1))
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MatCentCode, MainQty, FreeMU) values (?, 0, ?, 201, 1, 0)", 2, ID, Item)
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+                F.GetType().GetMethod("BatchParameter_setting", Flags).Invoke(F, {"PVB-1", 0, Item})
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select p.Para1, p.Narration, t.Para1 as TPara1 from VchItemParameterDetails p, Tran2 t where p.FormID = ? and t.FormID = p.FormID and t.SrNo = 0", 2, ID)
+                Assert.False(Rs.EOF)
+                Assert.Equal({"Ram's", "Ram's", "Ram's"}, {CStr(Rs.Fields("Para1").Value), CStr(Rs.Fields("Narration").Value), CStr(Rs.Fields("TPara1").Value)})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+
+    ' On the twin voucher form, a lot picked on a line (LotParameter_setting) and a barcode scanned on a consumed line
+    ' (BCNParameter_setting_Consumed) whose stock rows have the parameter "Ram's": the lines' parameter rows keep it.
+    <Fact>
+    Public Sub TwinLotAndConsumedBarcode_ParameterWithApostrophe_IsKept()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Saree", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Saree'").Fields("Code").Value)
+        GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
+                                "values (0, ?, 201, ?, 'PVC-1', 'PVC-1', '', ?, ?, 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), "Ram's", "Ram's", New Date(2025, 12, 31), New Date(2024, 4, 1))
+        GlobalConstant.KP_Query("Insert into ParamLotNoDetails (ItemCode, LotNo, MQty, AQty, SQty, Mrp, amt, BCN, TrackingID, Para1, SalePrice1, SalePrice2, SalePrice3) values (?, 'PVL-1', 2, 0, 0, 12, 20, 'PVL-1', '', ?, 11, 11, 11)", 2, Item, "Ram's")
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch_ReStr With {.InventryVchtype = 8, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 8)}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = F.GetType().GetField("vchData", Flags).GetValue(F)
+                Vch.GridInfo = New InventryVoucherUDT.TranInvBodyDetails(999) {} : Vch.GridInfoConsumed = New InventryVoucherUDT.TranInvBodyDetails(999) {}
+                Vch.GridInfoConsumed(0).ItemCode = Item : Vch.GridInfoConsumed(0).MatCentCode = 201
+                F.GetType().GetField("vchData", Flags).SetValue(F, Vch)
+                ReDim CybeVia.Module1.tmpUdtVchInfo(0).ItemDesc(20)   ' as a new voucher on the voucher form leaves it
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MatCentCode, MainQty, FreeMU) values (?, 0, ?, 201, 1, 0)", 2, ID, Item)
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+                Dim Para1 = Function(Table As String) GlobalConstant.KP_Query("Select max(Para1) as P from " & Table & " where FormID = ?", 2, ID).Fields("P").Value & ""
+                F.GetType().GetMethod("LotParameter_setting", Flags).Invoke(F, {"PVL-1", 0, Item})
+                Dim Lot As String() = {Para1("Tran2"), Para1("VchItemParameterDetails")}
+                F.KpGridConsumed.Grid.CurrentCell = F.KpGridConsumed.Grid.Rows(0).Cells(0)
+                F.GetType().GetMethod("BCNParameter_setting_Consumed", Flags).Invoke(F, {"PVC-1", 0, Item})
+                Assert.Equal({"Ram's", "Ram's", "Ram's"}, {Lot(0), Lot(1), Para1("VchItemParameterDetails")})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
 End Class

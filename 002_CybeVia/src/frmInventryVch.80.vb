@@ -13,7 +13,7 @@ Partial Public Class frmInventryVch
 
         C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemParameterDetails where  FormID = '" + FormID + "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
 
-        Batchpara = "SELECT top 1 *  FROM ItemParameterDetails  where    BatchNo = '" & Replace(BatchParameter, "'", "''") & "' and MainQty > 0 "
+        Batchpara = "SELECT top 1 *  FROM ItemParameterDetails  where    BatchNo = '" & Replace(BatchParameter, "'", "''") & "' and MainQty > 0 " & If(ItemCode <> 0, " and ItemCode = " & ItemCode & " ", "")
         BtParaRs = C_EQ.RunSqlQueryReturn(Batchpara, 1)
         Do While Not BtParaRs.EOF = True
 

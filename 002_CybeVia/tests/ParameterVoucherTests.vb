@@ -205,15 +205,19 @@ Public Class ParameterVoucherTests
         End Try
     End Sub
 
-    ' A batch picked on a sale line (BatchParameter_setting) whose stock row has the parameter and narration "Ram's":
-    ' the line's working row and its parameter row keep them.
+    ' A batch picked on a sale line (BatchParameter_setting) whose stock row has the parameter and narration "Ram's",
+    ' another item's batch of the same number kept before it: the line's working row and its parameter row take this
+    ' item's row and keep the apostrophe.
     <Fact>
     Public Sub BatchPicked_ParameterWithApostrophe_IsKeptOnTheLine()
         GALRAZO.Tests.TestCompany.Open()
-        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Kurta", .MCName = 201}, Nothing, Nothing)
-        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Kurta'").Fields("Code").Value)
-        GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
-                                "values (0, ?, 201, ?, 'PVB-1', 'PVB-1', '', ?, ?, 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), "Ram's", "Ram's", New Date(2025, 12, 31), New Date(2024, 4, 1))
+        Dim Item As Long
+        For Each N As String In {"Para Dhoti", "Para Kurta"}
+            MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = N, .MCName = 201}, Nothing, Nothing)
+            Item = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = '" & N & "'").Fields("Code").Value)
+            GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
+                                    "values (0, ?, 201, ?, 'PVB-1', 'PVB-1', '', ?, ?, 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), "Ram's", If(N = "Para Kurta", "Ram's", "Other"), New Date(2025, 12, 31), New Date(2024, 4, 1))
+        Next
         Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
         Using T As New Timer With {.Interval = 200}

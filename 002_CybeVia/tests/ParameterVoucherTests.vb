@@ -238,8 +238,9 @@ Public Class ParameterVoucherTests
         End Using
     End Sub
 
-    ' On the twin voucher form, a lot picked on a line (LotParameter_setting) and a barcode scanned on a consumed line
-    ' (BCNParameter_setting_Consumed) whose stock rows have the parameter "Ram's": the lines' parameter rows keep it.
+    ' On the twin voucher form, a lot picked on a line (LotParameter_setting) and then a barcode scanned on the first
+    ' consumed line (BCNParameter_setting_Consumed), their stock rows with the parameter "Ram's": the line's working
+    ' row and parameter row (ItemSrno 1) and the consumed line's own parameter row (ItemSrno 1001) keep it.
     <Fact>
     Public Sub TwinLotAndConsumedBarcode_ParameterWithApostrophe_IsKept()
         GALRAZO.Tests.TestCompany.Open()
@@ -263,12 +264,15 @@ Public Class ParameterVoucherTests
                 ReDim CybeVia.Module1.tmpUdtVchInfo(0).ItemDesc(20)   ' as a new voucher on the voucher form leaves it
                 GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MatCentCode, MainQty, FreeMU) values (?, 0, ?, 201, 1, 0)", 2, ID, Item)
                 F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
-                Dim Para1 = Function(Table As String) GlobalConstant.KP_Query("Select max(Para1) as P from " & Table & " where FormID = ?", 2, ID).Fields("P").Value & ""
                 F.GetType().GetMethod("LotParameter_setting", Flags).Invoke(F, {"PVL-1", 0, Item})
-                Dim Lot As String() = {Para1("Tran2"), Para1("VchItemParameterDetails")}
                 F.KpGridConsumed.Grid.CurrentCell = F.KpGridConsumed.Grid.Rows(0).Cells(0)
                 F.GetType().GetMethod("BCNParameter_setting_Consumed", Flags).Invoke(F, {"PVC-1", 0, Item})
-                Assert.Equal({"Ram's", "Ram's", "Ram's"}, {Lot(0), Lot(1), Para1("VchItemParameterDetails")})
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select 'Line' as s, Para1 from Tran2 where FormID = ? union all Select ItemSrno, Para1 from VchItemParameterDetails where FormID = ? order by 1", 2, ID, ID)
+                Dim Rows As New List(Of String)
+                Do While Not Rs.EOF
+                    Rows.Add(Rs.Fields("s").Value & " " & Rs.Fields("Para1").Value) : Rs.MoveNext()
+                Loop
+                Assert.Equal({"1 Ram's", "1001 Ram's", "Line Ram's"}, Rows)
             Finally
                 F.Close() : F.Dispose()
             End Try

@@ -822,20 +822,20 @@ Partial Public Class frmCreateCompany
 
         Rs = C_EQ.RunSqlQueryReturn("Select * from Master1   where Name='" & Replace(txtSymbol.TextBox1.Text, "'", "''") & "' and MasterType=" & 7 & " ", 1)
         If Rs.RecordCount > 0 Then
-            sqlstr = " update  Master1   set [v2] = 1, [PrintName]  = '" & txtCurrency.TextBox1.Text & "' ,[t1] = '" & txtSubCurrency.TextBox1.Text & "'  where   [MasterType] = 7 and  [Name] = '" & Replace(txtSymbol.TextBox1.Text, "'", "''") & "'  "
-            C_EQ.RunSqlQueryExecute(sqlstr, 1, 0, "")
+            sqlstr = " update  Master1   set [v2] = 1, [PrintName]  = ? ,[t1] = ?  where   [MasterType] = 7 and  [Name] = ?  "
+            KP_Query(sqlstr, 1, txtCurrency.TextBox1.Text, txtSubCurrency.TextBox1.Text, txtSymbol.TextBox1.Text)
             Application.DoEvents()
         Else
             SaveAllMaster(New GlobalConstant.MasterDetails With {.Code = 0, .Name = txtSymbol.TextBox1.Text, .PrintName = txtCurrency.TextBox1.Text, .T1 = txtSubCurrency.TextBox1.Text, .V1 = 0, .V2 = 1}, 7)
             Application.DoEvents()
         End If
         'GST No on print layout
-        sqlstr = " update  StandardPrintSetting set [t6] = 'GST No : " & txtGSTIN.TextBox1.Text & "' ,   [t54] = '" & txtName.TextBox1.Text & "' ,[t55] = '" & txtAdd1.TextBox1.Text & " " & txtAdd2.TextBox1.Text & "' ,[t56] = '" & txtAdd3.TextBox1.Text & " " & txtAdd4.TextBox1.Text & "' ,[t57] = 'Tel. No. : " & txtTelNo.TextBox1.Text & "," & txtFax.TextBox1.Text & " . Email ID : " & txtEMail.TextBox1.Text & "',b57=0,b58=0, [b64] = 1 , [b65] = 1,[b66] =1  where   [Type] = 1 and  [code] = " & 1280 + 41 & " "
-        C_EQ.RunSqlQueryExecute(sqlstr, 1, 0, "")
+        sqlstr = " update  StandardPrintSetting set [t6] = ? ,   [t54] = ? ,[t55] = ? ,[t56] = ? ,[t57] = ?,b57=0,b58=0, [b64] = 1 , [b65] = 1,[b66] =1  where   [Type] = 1 and  [code] = " & 1280 + 41 & " "
+        KP_Query(sqlstr, 1, "GST No : " & txtGSTIN.TextBox1.Text, txtName.TextBox1.Text, txtAdd1.TextBox1.Text & " " & txtAdd2.TextBox1.Text, txtAdd3.TextBox1.Text & " " & txtAdd4.TextBox1.Text, "Tel. No. : " & txtTelNo.TextBox1.Text & "," & txtFax.TextBox1.Text & " . Email ID : " & txtEMail.TextBox1.Text)
         Label29.Visible = True
         Label29.Visible = False
-        sqlstr = " update  StandardPrintSetting set [t27] = 'E.O.E.', [t28] = '1. Goods once sold will not be taken back.', [t29] = '2. Interest 18 p.a. will be charged if the payment' ,[t30]='is not made with in the stipulated time.',[t31]='3. Subject to " & txtState.TextBox1.Text & " Jurisdiction only.',[t32]='', [t33] = 'For " & txtName.TextBox1.Text & "' , [t34] = 'Authorised Signatory'     where   [Type] = 2 and  [code] = " & 1280 + 41 & " "
-        C_EQ.RunSqlQueryExecute(sqlstr, 1, 0, "")
+        sqlstr = " update  StandardPrintSetting set [t27] = 'E.O.E.', [t28] = '1. Goods once sold will not be taken back.', [t29] = '2. Interest 18 p.a. will be charged if the payment' ,[t30]='is not made with in the stipulated time.',[t31]=?,[t32]='', [t33] = ? , [t34] = 'Authorised Signatory'     where   [Type] = 2 and  [code] = " & 1280 + 41 & " "
+        KP_Query(sqlstr, 1, "3. Subject to " & txtState.TextBox1.Text & " Jurisdiction only.", "For " & txtName.TextBox1.Text)
         Application.DoEvents()
         sqlstr = "UPDATE master1 SET  V37 = 1 , V36 = 1 , V39 = 1 , V38 = 201 ,V43=1 ,V42=1 ,V70=1  ,V44=1191   where code in (258,252) "
         C_EQ.RunSqlQueryExecute(sqlstr, 1, 0, "")

@@ -34,4 +34,58 @@ Public Class CreateCompanyTests
             Assert.Equal(F.txtPayers.TextBox1.Text, CStr(F.txtPayers.ListBox1.SelectedItem))
         End Using
     End Sub
+
+    ' A company whose name and address hold an apostrophe is created as typed: its CompanyInfo row, the TDS settings'
+    ' address and the print settings' name keep the text, and the opened company shows its name.
+    <Fact>
+    Public Sub Save_NameAndAddressWithApostrophe_KeptAsTyped()
+        GALRAZO.Tests.TestCompany.Open()
+        Calendar()
+        Const Key As String = "HKEY_CURRENT_USER\CybeVia\"
+        Dim WasModel As Object = Microsoft.Win32.Registry.GetValue(Key, "StringModel", Nothing)
+        Dim WasDir As Object = Microsoft.Win32.Registry.GetValue(Key, "SetDataDir", Nothing)
+        Dim WasUser As String = CybeVia.CompInfo.CurrentUser, WasInfo As NewGlobalConstant.udtCompanyInfo = NewGlobalConstant.CompanyInfoIxdatix
+        Dim DataDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "DATA" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        IO.Directory.CreateDirectory(DataDir)
+        Microsoft.Win32.Registry.SetValue(Key, "StringModel", "Acc_Model")
+        Microsoft.Win32.Registry.SetValue(Key, "SetDataDir", DataDir)
+        Dim Boxes As New List(Of String)
+        Try
+            Using F As New frmCreateCompany, T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each B As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                           If TypeOf B Is frmMsgYesNo Then
+                                               B.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {B, EventArgs.Empty})
+                                           Else
+                                               Boxes.Add(B.Text & ": " & If(TypeOf B Is frmMsgOk, CType(B, frmMsgOk).lblMsg.Text, "")) : B.Close()
+                                           End If
+                                       Next
+                                   End Sub
+                T.Start()
+                F.Show()
+                F.txtName.TextBox1.Text = "Sai's Traders"
+                F.txtAdd1.TextBox1.Text = "Ram's Lane"
+                F.txtState.TextBox1.Text = "Delhi"
+                F.txtAuthentication.TextBox1.Text = "N"
+                GetType(frmCreateCompany).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.cmdSave, EventArgs.Empty})
+            End Using
+            Assert.Contains(Boxes, Function(b) b.Contains("Company has been created successfully."))
+            Dim Info As ADODB.Recordset = GALRAZO.GlobalConstant.KP_Query("select Name, Add1 from CompanyInfo", 0)
+            Assert.False(Info.EOF, "CompanyInfo row")
+            Assert.Equal("Sai's Traders", CStr(Info.Fields("Name").Value))
+            Assert.Equal("Ram's Lane", CStr(Info.Fields("Add1").Value))
+            Assert.Equal("Sai's Traders", NewGlobalConstant.CompanyInfoIxdatix.Name)
+            Dim Tds As ADODB.Recordset = GALRAZO.GlobalConstant.KP_Query("select T5 from Configuration2 where MasterCode = 5 and MasterType = 5", 1)
+            Assert.Equal("Ram's Lane", CStr(Tds.Fields("T5").Value))
+            Dim Print1 As ADODB.Recordset = GALRAZO.GlobalConstant.KP_Query("select t54 from StandardPrintSetting where Type = 1 and code = 1321", 1)
+            Assert.Equal("Sai's Traders", CStr(Print1.Fields("t54").Value))
+            Dim Print2 As ADODB.Recordset = GALRAZO.GlobalConstant.KP_Query("select t33 from StandardPrintSetting where Type = 2 and code = 1321", 1)
+            Assert.Equal("For Sai's Traders", CStr(Print2.Fields("t33").Value))
+        Finally
+            If WasModel IsNot Nothing Then Microsoft.Win32.Registry.SetValue(Key, "StringModel", WasModel) Else Microsoft.Win32.Registry.CurrentUser.OpenSubKey("CybeVia", True)?.DeleteValue("StringModel", False)
+            If WasDir IsNot Nothing Then Microsoft.Win32.Registry.SetValue(Key, "SetDataDir", WasDir) Else Microsoft.Win32.Registry.CurrentUser.OpenSubKey("CybeVia", True)?.DeleteValue("SetDataDir", False)
+            CybeVia.CompInfo.CurrentUser = WasUser : NewGlobalConstant.CompanyInfoIxdatix = WasInfo
+            GALRAZO.Tests.TestCompany.Open()
+        End Try
+    End Sub
 End Class

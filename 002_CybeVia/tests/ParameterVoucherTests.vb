@@ -238,6 +238,35 @@ Public Class ParameterVoucherTests
         End Using
     End Sub
 
+    ' A barcode scanned on a sale line (BCNParameter_setting) whose stock row has the parameter, narration and lot "Ram's":
+    ' the line's working row and its parameter row keep the apostrophe.
+    <Fact>
+    Public Sub BarcodeScanned_ParameterWithApostrophe_IsKeptOnTheLine()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Lungi", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Lungi'").Fields("Code").Value)
+        GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, Vchtype, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
+                                "values (0, 2, ?, 201, ?, 'PVS-1', 'PVS-1', ?, ?, ?, 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), "Ram's", "Ram's", "Ram's", New Date(2025, 12, 31), New Date(2024, 4, 1))
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MatCentCode, MainQty, FreeMU) values (?, 0, ?, 201, 1, 0)", 2, ID, Item)
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+                F.GetType().GetMethod("BCNParameter_setting", Flags).Invoke(F, {"PVS-1", 0, Item})
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select p.Para1, p.Narration, p.LotNo, t.Para1 as TPara1 from VchItemParameterDetails p, Tran2 t where p.FormID = ? and t.FormID = p.FormID and t.SrNo = 0", 2, ID)
+                Assert.False(Rs.EOF)
+                Assert.Equal({"Ram's", "Ram's", "Ram's", "Ram's"}, {CStr(Rs.Fields("Para1").Value), CStr(Rs.Fields("Narration").Value), CStr(Rs.Fields("LotNo").Value), CStr(Rs.Fields("TPara1").Value)})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' On the twin voucher form, a lot picked on a line (LotParameter_setting) and then a barcode scanned on the first
     ' consumed line (BCNParameter_setting_Consumed), their stock rows with the parameter "Ram's": the line's working
     ' row and parameter row (ItemSrno 1) and the consumed line's own parameter row (ItemSrno 1001) keep it.

@@ -246,7 +246,9 @@ Public Class FrmPrintInvBarcode
 
             End If
         Next
+        ' The job is done: the next one on this document (the preview's Print) starts again at the first label.
         e.HasMorePages = False
+        P_CurrentPage = 0 : P_StartRow = 1
     End Sub
 
 

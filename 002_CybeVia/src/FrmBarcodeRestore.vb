@@ -74,7 +74,7 @@ Public Class FrmBarcodeRestore
             MainStr = Split(Fieldval, "ÿ$*$ÿ")
 
             FormatName = MainStr(0)
-            P_Code = GlobalConstant.C_MS.MasterName2Code(FormatName, 1101)
+            P_Code = GlobalConstant.C_MS.MasterName2Code(Replace(FormatName, "'", "''"), 1101)
 
             Dim My_Rs1 As New ADODB.Recordset
             If P_Code > 0 Then

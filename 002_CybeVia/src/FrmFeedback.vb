@@ -28,7 +28,17 @@ Public Class FrmFeedback
         KpBackScreen1.lblTitle.Text = "Feedback Portal"
 
         SqlDBCon = New SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("FeedbackServer").ConnectionString)
-        SqlDBCon.Open()
+        Try
+            SqlDBCon.Open()
+        Catch ex As Exception
+            frmMsgOk.MsgImg.Image = My.Resources.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Warning"
+            frmMsgOk.lblMsg.Text = ex.Message
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+            Me.Close()
+            Exit Sub
+        End Try
 
         SqlComand = New SqlCommand("select code,Category,cattype from feedbackCategory  order by Category", SqlDBCon)
         sqlReader = SqlComand.ExecuteReader

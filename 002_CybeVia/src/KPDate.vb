@@ -637,9 +637,14 @@ Public Class KPDate
                         RomanMonth = tmpStr(1)
                         RomanDay = tmpStr(2)
                     End If
-                    ' New Date throws for an impossible combination such as 31-02-2024, and this
-                    ' branch does not catch it.
-                    TextDateBefore = New Date(RomanYear, RomanMonth, RomanDay)
+                    ' An impossible date such as 31-02-2024 makes New Date throw. The entry is refused:
+                    ' TextDateBefore keeps its previous value, and the parts and the box show it again.
+                    Try
+                        TextDateBefore = New Date(RomanYear, RomanMonth, RomanDay)
+                    Catch ex As Exception
+                        RomanDay = TextDateBefore.Day : RomanMonth = TextDateBefore.Month : RomanYear = TextDateBefore.Year
+                        TextBox1.Text = Format(TextDateBefore, If(TextLoadDateFormat = KPDateFormat.DateMMDDYYYY, "MM-dd-yyyy", If(TextLoadDateFormat = KPDateFormat.DateYYYYMMDD, "yyyy-MM-dd", "dd-MM-yyyy")))
+                    End Try
                     ' The Roman date is re-read from the Nepalidate table to fill the Nepali
                     ' parts. If no row matches, those parts keep their old values.
                     rc = C_EQ.RunNepaliSqlQueryReturn("SELECT * FROM Nepalidate where RomanDate = #" & Format(TextDateBefore, "dd-MMM-yyyy") & "# ", 1)

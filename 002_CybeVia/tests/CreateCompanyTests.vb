@@ -88,4 +88,25 @@ Public Class CreateCompanyTests
             GALRAZO.Tests.TestCompany.Open()
         End Try
     End Sub
+
+    ' An impossible date typed in a Roman company-creation date box (F.Y. beginning, books commencing) is refused: Enter
+    ' goes on to the form with the box, its day and its date back at the last date; a real date is taken as before.
+    <Fact>
+    Public Sub DateBox_ImpossibleDateOnEnter_IsRefused_ARealDateIsTaken()
+        GALRAZO.Tests.TestCompany.Open()
+        Calendar()
+        For Each Typed As String() In {New String() {"31-02-2024", "01-04-2024"}, New String() {"01-13-2024", "01-04-2024"}, New String() {"15-05-2024", "15-05-2024"}}
+            Using c As New KPDate With {.KPDateLoadType = KPDateLoadType.DateText, .TextLoadDateType = KPDateType.DateCreateCompany, .TextDateStyle = KPDateStyle.Roman, .TextLoadDateFormat = KPDateFormat.DateDDMMYYYY}
+                c.TextDateBefore = New Date(2024, 4, 1)
+                Dim Passed As Boolean = False
+                AddHandler c.Text_KeyDown, Sub(s, e) Passed = True
+                c.TextBox1.Text = Typed(0)
+                GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                Assert.True(Passed, Typed(0))
+                Assert.Equal(Typed(1), c.TextBox1.Text)
+                Assert.Equal(Typed(1), c.TextDateBefore.ToString("dd-MM-yyyy"))
+                Assert.Equal(CLng(Typed(1).Substring(0, 2)), c.RomanDay)
+            End Using
+        Next
+    End Sub
 End Class

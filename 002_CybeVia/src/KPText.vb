@@ -765,7 +765,8 @@ Partial Public Class KPText
             TextBox1.Text = FormatNumber(TextBox1.Text, 0)
         End If
         If Me.TextELoadType = TextELoadType.NumbericDeci Then
-            If TextBox1.Text = "" Then
+            ' An entry that is no number (empty, a lone minus sign, two decimal points) becomes zero.
+            If Not IsNumeric(TextBox1.Text) Then
                 TextBox1.Text = "0.00"
             End If
             ' With DecimalLenE at 2 and a culture that groups with commas, "1234.5" becomes
@@ -862,7 +863,7 @@ Partial Public Class KPText
             TextBox1.Text = FormatNumber(TextBox1.Text, 0)
         End If
         If Me.TextELoadType = TextELoadType.NumbericDeci Then
-            If TextBox1.Text = "" Then
+            If Not IsNumeric(TextBox1.Text) Then
                 TextBox1.Text = "0.00"
             End If
             TextBox1.Text = FormatNumber(TextBox1.Text, DecimalLenE)

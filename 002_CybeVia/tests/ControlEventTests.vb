@@ -190,4 +190,20 @@ Public Class ControlEventTests
             Assert.Equal({1, 1}, seen)
         End Using
     End Sub
+
+    ' A decimal box (KPText) left with two decimal points or a lone minus sign, by Enter or by leaving it, shows zero as an
+    ' empty one does; a number typed there is formatted as before.
+    <Fact>
+    Public Sub KPText_DecimalBoxWithNoNumber_ShowsZero_ANumberIsFormatted()
+        For Each Typed As String() In {New String() {"1.2.3", "0.00"}, New String() {"-", "0.00"}, New String() {"", "0.00"}, New String() {"1234.5", "1,234.50"}}
+            For Each Leave As Boolean In {False, True}
+                Using c As New KPText
+                    c.TextBox1.Text = Typed(0)   ' as typed: the box formats only text set while it has no focus
+                    c.TextELoadType = TextELoadType.NumbericDeci
+                    If Leave Then Raise(c.TextBox1, "OnValidated", EventArgs.Empty) Else Key(c.TextBox1, Keys.Enter, ChrW(13))
+                    Assert.Equal(Typed(1), c.TextBox1.Text)
+                End Using
+            Next
+        Next
+    End Sub
 End Class

@@ -113,7 +113,7 @@ Partial Public Class FrmItemPriceDiscount
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc1PerVal) / 100)
             ElseIf CalNature(0) = "Percent" And ValueCalOn(0) = "Item MRP" Then
                 Disc1Price.Text = KPCurrencyFormat(txtListPrice.TextBox1.Text - ((tmpMRPPrice * Disc1PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                Disc1Amt.Text = KPCurrencyFormat((tmpMRPPrice * Disc1PerVal), 2)
+                Disc1Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc1PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc1Price.Text
                 tmpDisc2ListPrice = txtListPrice.TextBox1.Text - Disc1Price.Text
                 AffectPrice = AffectPrice + ((tmpMRPPrice * Disc1PerVal) / 100)
@@ -192,7 +192,7 @@ Partial Public Class FrmItemPriceDiscount
                 ' price, so the list price only matters through the earlier stages.
                 Disc2Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc2PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
-                Disc2Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc2PerVal)), 2)
+                Disc2Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc2PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc2Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc2Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc2PerVal) / 100)
@@ -253,7 +253,7 @@ Partial Public Class FrmItemPriceDiscount
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100)
             ElseIf CalNature(2) = "Percent" And ValueCalOn(2) = "Item MRP" Then
                 Disc3Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc3PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                Disc3Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc3PerVal)), 2)
+                Disc3Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc3PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc3Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc3Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc3PerVal) / 100)
@@ -311,7 +311,7 @@ Partial Public Class FrmItemPriceDiscount
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100)
             ElseIf CalNature(3) = "Percent" And ValueCalOn(3) = "Item MRP" Then
                 Disc4Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc4PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                Disc4Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc4PerVal)), 2)
+                Disc4Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc4PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc4Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc4Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc4PerVal) / 100)
@@ -369,7 +369,7 @@ Partial Public Class FrmItemPriceDiscount
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100)
             ElseIf CalNature(4) = "Percent" And ValueCalOn(4) = "Item MRP" Then
                 Disc5Price.Text = KPCurrencyFormat(tmpPrice - ((tmpMRPPrice * Disc5PerVal) / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                Disc5Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc5PerVal)), 2)
+                Disc5Amt.Text = KPCurrencyFormat(((tmpMRPPrice * Disc5PerVal) / 100) * tmpQty, 2)
                 tmpPrice = Disc5Price.Text
                 tmpDisc3ListPrice = txtListPrice.TextBox1.Text - Disc5Price.Text
                 AffectPrice = AffectPrice + ((txtListPrice.TextBox1.Text * Disc5PerVal) / 100)

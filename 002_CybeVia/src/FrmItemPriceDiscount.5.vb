@@ -121,7 +121,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(0) = "Percent Inc" And ValueCalOn(0) = "Item MRP" Then
             Disc1Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(txtListPrice.TextBox1.Text) + CDbl(tmpMRPPrice) * tmpValue1 / (100 + tmpValue1), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc1Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(Disc1Price.Text) + CDbl(txtListPrice.TextBox1.Text)) * tmpQty + tmpFirstDiscPriceWithAddty, 2)
+            Disc1Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue1 / (100 + tmpValue1) * tmpQty), 2)
             tmpPrice0 = Disc1Price.Text
             tmpFirstDiscCalcPrc = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc1Price.Text)
             AffectPrice = (CDbl(tmpMRPPrice) * tmpValue1 / (100 + tmpValue1)) + AffectPrice

@@ -95,7 +95,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(0) = "Percent" And ValueCalOn(0) = "Item MRP" Then
             Disc1Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(txtListPrice.TextBox1.Text) + CDbl(tmpMRPPrice) * tmpValue1 / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc1Amt.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpMRPPrice) * tmpValue1, 2)
+            Disc1Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue1 / 100 * tmpQty), 2)
             tmpPrice0 = Disc1Price.Text
             tmpFirstDiscCalcPrc = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc1Price.Text)
             ' In step 1 the per-unit share of tmpMRPPrice is added to AffectPrice as well as to
@@ -185,7 +185,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(1) = "Percent" And ValueCalOn(1) = "Item MRP" Then
             Disc2Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpPrice0) + (CDbl(tmpMRPPrice) * tmpValue2 / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc2Amt.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpMRPPrice) * tmpValue2, 2)
+            Disc2Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue2 / 100 * tmpQty), 2)
             tmpPrice0 = Disc2Price.Text
             tmpFirstDiscPriceWithAddty = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc2Price.Text)
             AffectPrice = (CDbl(txtListPrice.TextBox1.Text) * tmpValue2 / 100) + AffectPrice
@@ -263,7 +263,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(2) = "Percent" And ValueCalOn(2) = "Item MRP" Then
             Disc3Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpPrice0) + (CDbl(tmpMRPPrice) * tmpValue3 / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc3Amt.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpMRPPrice) * tmpValue3, 2)
+            Disc3Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue3 / 100 * tmpQty), 2)
             tmpPrice0 = Disc3Price.Text
             tmpFirstDiscPriceWithAddty = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc3Price.Text)
             AffectPrice = (CDbl(txtListPrice.TextBox1.Text) * tmpValue3 / 100) + AffectPrice
@@ -335,7 +335,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(3) = "Percent" And ValueCalOn(3) = "Item MRP" Then
             Disc4Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpPrice0) + (CDbl(tmpMRPPrice) * tmpValue4 / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc4Amt.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpMRPPrice) * tmpValue4, 2)
+            Disc4Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue4 / 100 * tmpQty), 2)
             tmpPrice0 = Disc4Price.Text
             tmpFirstDiscPriceWithAddty = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc4Price.Text)
             AffectPrice = (CDbl(txtListPrice.TextBox1.Text) * tmpValue4 / 100) + AffectPrice
@@ -408,7 +408,7 @@ Partial Public Class FrmItemPriceDiscount
 
         ElseIf CalNature(4) = "Percent" And ValueCalOn(4) = "Item MRP" Then
             Disc5Price.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpPrice0) + (CDbl(tmpMRPPrice) * tmpValue5 / 100), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-            Disc5Amt.Text = GlobalConstant.KPCurrencyFormat(CDbl(tmpMRPPrice) * tmpValue5, 2)
+            Disc5Amt.Text = GlobalConstant.KPCurrencyFormat((CDbl(tmpMRPPrice) * tmpValue5 / 100 * tmpQty), 2)
             tmpPrice0 = Disc5Price.Text
             tmpFirstDiscPriceWithAddty = CDbl(txtListPrice.TextBox1.Text) + CDbl(Disc5Price.Text)
             AffectPrice = (CDbl(txtListPrice.TextBox1.Text) * tmpValue5 / 100) + AffectPrice

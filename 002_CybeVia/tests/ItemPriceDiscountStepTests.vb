@@ -26,4 +26,11 @@ Public Class ItemPriceDiscountStepTests
         Dim MRP As String() = {"Percent", "Item MRP"}
         Assert.Equal({"35.40", "17.70"}, Figure(True, {MRP, MRP}, {"10", "5"}))
     End Sub
+
+    ' Markup steps of 18 Percent Inc on Item MRP (18 of the 118 a piece) and 10 Percent on Item MRP (11.80 a piece)
+    ' add 54.00 and 35.40 for the line.
+    <Fact>
+    Public Sub MarkupOnMRP_AmountIsThatShareOfTheMRPForTheLine()
+        Assert.Equal({"54.00", "35.40"}, Figure(False, {New String() {"Percent Inc", "Item MRP"}, New String() {"Percent", "Item MRP"}}, {"18", "10"}))
+    End Sub
 End Class

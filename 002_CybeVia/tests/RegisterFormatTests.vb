@@ -105,4 +105,23 @@ Public Class RegisterFormatTests
             IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KPG.pdf"))   ' the preview's page
         End Try
     End Sub
+
+    ' A layout with an apostrophe, saved twice, is stored as typed (the save writes the field, it builds no SQL).
+    <Fact>
+    Public Sub RegisterDesigner_ApostropheInALayout_IsSavedAsTyped()
+        TestCompany.Open()
+        Try
+            Dim Code As Long = NewFormat()
+            For I As Integer = 1 To 2
+                Using D As New CybeVia.frmConfigInvRegFormat With {.ModMasterCode = Code}
+                    D.Show()
+                    If I = 1 Then D.txtFooterSetting.Text = "{TEXT,Buyer's Sign,15,L}"
+                    D.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(D, {D, EventArgs.Empty})
+                End Using
+            Next
+            Assert.Equal("{TEXT,Buyer's Sign,15,L}", GlobalConstant.KP_Query("select P9 from Master1 where Code = ?", 1, Code).Fields("P9").Value & "")
+        Finally
+            DropFormat()
+        End Try
+    End Sub
 End Class

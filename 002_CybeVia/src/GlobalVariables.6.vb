@@ -345,7 +345,7 @@ End Module
 Partial Module NewGlobalConstant
     ' The day, month and year typed in a date box (parts split by ".", "/", "-" or a space, in the box's
     ' format: KPDateFormat or TextELoadDateFormat), parts left out taken from Def; a two-digit year is 20xx.
-    ' Element 3 is 1 when the year was typed.
+    ' Element 3 is 1 when the year was typed. A day or year that is no number gives 0, which names no date.
     Private Function DateBoxParts(ByVal DateText As String, ByVal DateFormat As Integer, ByVal DefD As Integer, ByVal DefM As Integer, ByVal DefY As Integer) As Integer()
         Dim P() As String = (Trim(DateText) & "//").Split("."c, "/"c, "-"c, " "c), D, M, Y As String
         Select Case DateFormat
@@ -355,7 +355,7 @@ Partial Module NewGlobalConstant
             Case Else : D = P(0) : M = P(1) : Y = P(2)
         End Select
         If M <> "" And Not IsNumeric(M) Then M = Array.FindIndex(Globalization.CultureInfo.CurrentCulture.DateTimeFormat.AbbreviatedMonthNames, Function(N) N <> "" AndAlso M.StartsWith(N, StringComparison.OrdinalIgnoreCase)) + 1
-        Return New Integer() {If(D = "", DefD, CInt(D)), If(M = "", DefM, CInt(M)), If(Y = "", DefY, CInt(Y) + If(Y.Length = 2, 2000, 0)), If(Y = "", 0, 1)}
+        Return New Integer() {If(D = "", DefD, If(IsNumeric(D), CInt(D), 0)), If(M = "", DefM, CInt(M)), If(Y = "", DefY, If(IsNumeric(Y), CInt(Y) + If(Y.Length = 2, 2000, 0), 0)), If(Y = "", 0, 1)}
     End Function
     ' The date the parts name; parts that name no date (a date typed without separators reads as one
     ' large day) give Date.MinValue, which the date boxes refuse as out of range.

@@ -2,19 +2,22 @@ Imports System.Reflection
 Imports System.Windows.Forms
 Imports Xunit
 
-' A date typed without separators in a KPText date box (as the work order references dialog's due date).
+' A date typed without separators, or text that is no date (a letter typed on the batch settings' date cell, a
+' year with a letter), in a KPText date box (as the work order references dialog's due date) is refused on Enter.
 Public Class KPTextDateTests
     <Fact>
     Public Sub KPText_DateWithoutSeparators_IsRefusedAndTheBoxKeepsItsDate()
-        Using c As New KPText With {.TextELoadType = TextELoadType.DateText, .TextLoadDateType = TextELoadDateType.DateAnyYear, .TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY}
-            c.TextDateBefore = New Date(2026, 4, 1)
-            Dim Passed As Boolean = False
-            AddHandler c.Text_KeyDown, Sub(s, e) Passed = True
-            c.TextBox1.Text = "05042026"
-            GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {New KeyEventArgs(Keys.Enter)})
-            Assert.False(Passed)
-            Assert.NotEqual("05042026", c.TextBox1.Text)
-        End Using
+        For Each Typed As String In {"05042026", "x", "01-04-20x6"}
+            Using c As New KPText With {.TextELoadType = TextELoadType.DateText, .TextLoadDateType = TextELoadDateType.DateAnyYear, .TextLoadDateFormat = TextELoadDateFormat.DateDDMMYYYY}
+                c.TextDateBefore = New Date(2026, 4, 1)
+                Dim Passed As Boolean = False
+                AddHandler c.Text_KeyDown, Sub(s, e) Passed = True
+                c.TextBox1.Text = Typed
+                GetType(TextBox).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c.TextBox1, {New KeyEventArgs(Keys.Enter)})
+                Assert.False(Passed, Typed)
+                Assert.NotEqual(Typed, c.TextBox1.Text)
+            End Using
+        Next
     End Sub
 
     ' A typed date whose month is past 12, whose year is past 9999 or with a part too long for any of them

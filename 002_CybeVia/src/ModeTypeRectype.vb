@@ -521,10 +521,10 @@ Module ModeTypeRectype
                 GetVchRectypeID.AdjRectypeID = RecTypeID_SaleOrd_OpenMode
 
                 '_Job Work Transfer() or fixed mode direct
-            Case 5 & "Fixed ModeDirect"
+            Case 39 & "Fixed ModeDirect"
                 GetVchRectypeID.newRectypeID = RecTypeID_JobWorkTransfer_FixMode
                 GetVchRectypeID.AdjRectypeID = RecTypeID_JobWorkTransfer_FixMode
-            Case 5 & "Fixed ModeAgainst Job Order"
+            Case 39 & "Fixed ModeAgainst Job Order"
                 GetVchRectypeID.newRectypeID = RecTypeID_JobWorkTransfer_FixMode
                 GetVchRectypeID.AdjRectypeID = RecTypeID_JobWorkTransfer_FixMode
 

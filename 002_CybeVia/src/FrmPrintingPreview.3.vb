@@ -16,7 +16,7 @@ Partial Public Class FrmPrintingPreview
         TotalLines = Split(txtPageCoding, vbNewLine)
         ' Siri is Static, so it keeps its value between PrintPage calls on this form. Each page
         ' resumes with the template line after the last one started, because Siri is set to i + 1
-        ' before that line's tokens run.
+        ' before that line's tokens run. Once the last line is done it is set back to 0.
         Static Siri As Integer = 0
 
         For i = Siri To UBound(TotalLines)
@@ -309,6 +309,8 @@ Partial Public Class FrmPrintingPreview
             TOP_POSTION = TOP_POSTION + PrintStyleTextHeight
             LEFT_POSTION = 12
         Next
+        ' The job is done: the next one on this document (a second preview or print) starts again at the first line.
+        Siri = 0
         ' These large starting values make the first comparison in the scan below take the first
         ' entry.
         TOP_POSTION = 5000

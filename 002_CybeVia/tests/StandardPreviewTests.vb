@@ -60,4 +60,33 @@ Public Class StandardPreviewTests
             Assert.Equal("{TEXT,Thank You,20,L}" & vbCrLf & vbCrLf & vbCrLf, CStr(GetType(CybeVia.FrmPrintingPreview).GetField("txtPageCoding", Flags).GetValue(P)))
         End Using
     End Sub
+
+    ' The page layout printed twice from the same form (a second preview, or Print after the preview): the second job
+    ' draws the layout's line as the first did.
+    <Fact>
+    Public Sub LayoutPrintedTwice_SecondJobDrawsItToo()
+        TestCompany.Open()
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New CybeVia.PdfFontResolver()
+        Using P As New CybeVia.FrmPrintingPreview
+            Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            Dim Inked As New List(Of Integer)
+            For Job As Integer = 1 To 2
+                GetType(CybeVia.FrmPrintingPreview).GetField("txtPageCoding", Flags).SetValue(P, "{TEXT,Thank You,20,L}")
+                Using Bmp As New System.Drawing.Bitmap(827, 1169), G As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Bmp)
+                    G.Clear(System.Drawing.Color.White) : G.PageUnit = System.Drawing.GraphicsUnit.Pixel
+                    GetType(CybeVia.FrmPrintingPreview).GetMethod("PrintDocument1_PrintPage", Flags).Invoke(P, {P, New System.Drawing.Printing.PrintPageEventArgs(G, New System.Drawing.Rectangle(50, 50, 727, 1069), New System.Drawing.Rectangle(0, 0, 827, 1169), Nothing)})
+                    ' Dark dots in the first row's band, below the frame's top edge.
+                    Dim N As Integer = 0
+                    For X As Integer = 14 To 400
+                        For Y As Integer = 52 To 80
+                            If Bmp.GetPixel(X, Y).GetBrightness() < 0.5 Then N += 1
+                        Next
+                    Next
+                    Inked.Add(N)
+                End Using
+            Next
+            Assert.True(Inked(0) > 20)
+            Assert.Equal(Inked(0), Inked(1))
+        End Using
+    End Sub
 End Class

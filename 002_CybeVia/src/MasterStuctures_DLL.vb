@@ -657,6 +657,9 @@ Module MasterStuctures_DLL
 
                     C_EQ.RunTmpSqlQueryExecute(tmpstr)
                     rs6.MoveNext()
+                Else
+                    ' Other voucher types copy no batch row; the row is passed over.
+                    rs6.MoveNext()
                 End If
 
             End While

@@ -244,18 +244,17 @@ Partial Public Class FrmProcessBOM
     End Sub
 
     Private Sub DeleteRow(ByVal currentRowIndex As Integer)
-        ' Removes lines with this GridSrNo under every mastercode and renumbers nothing, so later
-        ' rows keep their old numbers.
-        C_EQ.RunTmpSqlQueryExecute("delete from  ProcessBomParameter  where GridSrNo = " & currentRowIndex, 1)
+        ' Removes this master's lines with this GridSrNo and renumbers nothing, so later rows keep
+        ' their old numbers.
+        GlobalConstant.KP_Query("delete from  ProcessBomParameter  where GridSrNo = ? and mastercode = ?", 2, currentRowIndex, ModMasterCode)
     End Sub
 
     Private Sub KpGridW1_Row_DeleteRow(ByVal sender As Object) Handles KpGridW1.Row_DeleteRow
         Dim rs As New ADODB.Recordset
 
         ' This delete must run before the renumbering; otherwise the line shifted into this index
-        ' would be deleted too. It has no mastercode filter, so matching GridSrNo lines of every
-        ' mastercode are removed.
-        rs = C_EQ.RunTmpSqlQueryExecute("delete from  ProcessBomParameter  where GridSrNo = " & KpGridW1.Grid.CurrentRow.Index, 1)
+        ' would be deleted too. Like the renumbering, it touches only this master's lines.
+        rs = GlobalConstant.KP_Query("delete from  ProcessBomParameter  where GridSrNo = ? and mastercode = ?", 2, KpGridW1.Grid.CurrentRow.Index, ModMasterCode)
         ' Shifts later parameter lines down by one so GridSrNo keeps matching the grid row index.
         ' For example, deleting row 2 turns 3 into 2 and 4 into 3. Values of 1000 or more, and
         ' other mastercodes, are left as they are.

@@ -155,6 +155,26 @@ Public Class ManufacturingTests
         End Try
     End Sub
 
+    ' Master > Process BOM: F9 deleting a grid row, and a row's item changed, drop that row's parameter lines of this BOM
+    ' only; another BOM's lines of the same row numbers stay.
+    <Fact>
+    Public Sub ProcessBomRowDeleted_KeepsOtherBomsParameterLines()
+        TestCompany.Open()
+        Using F As New CybeVia.FrmProcessBOM
+            Open(F)
+            For Each M As Long In {0L, 9901L}
+                For Each G As Integer In {0, 1}
+                    GlobalConstant.KP_Query("Insert into ProcessBomParameter (Mastercode, GridSrNo, SrNo, V1) values (?, ?, 1, 5)", 2, M, G)
+                Next
+            Next
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+            F.GetType().GetMethod("KpGridW1_Row_DeleteRow", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.KpGridW1})
+            F.GetType().GetMethod("DeleteRow", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {0})
+            Dim Lines = Function(M As Long) CInt(GlobalConstant.KP_Query("Select count(*) from ProcessBomParameter where Mastercode = ?", 2, M).Fields(0).Value)
+            Assert.Equal({0, 2}, {Lines(0), Lines(9901)})
+        End Using
+    End Sub
+
     ' Master > Process BOM > a line's process details: Ok with the labour charge box cleared keeps the details with a
     ' labour charge of 0 instead of failing.
     <Fact>

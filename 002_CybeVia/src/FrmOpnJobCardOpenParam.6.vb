@@ -104,12 +104,16 @@ Partial Public Class FrmOpnJobCardOpenParam
                 KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i1)
                 KpGridW1.Focus()
             Else
-                ' The new row's current cell is GrdTag_Param1, and that is the cell checked just
-                ' below.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
-                KpGridW1.Focus()
-                ' CDbl needs numeric text in lblMainQty. Save gets focus only when the new row's
-                ' cell is empty and the label total equals MainQty.
+                ' On the last row focus goes to Save. Otherwise the next row's GrdTag_Param1
+                ' becomes current, and that is the cell checked just below.
+                If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then
+                    cmdSave.Focus()
+                Else
+                    KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index + 1).Cells(GrdTag_Param1)
+                    KpGridW1.Focus()
+                End If
+                ' CDbl needs numeric text in lblMainQty. Save gets focus only when the cell now
+                ' current is empty and the label total equals MainQty.
                 If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(KpGridW1.Grid.CurrentCell.ColumnIndex).Value = Nothing And CDbl(lblMainQty.Text) = MainQty Then
                     cmdSave.Focus()
                 Else

@@ -23,7 +23,7 @@ Partial Public Class FrmOpnJobCardOpenRef
 
             ' Grid cells hold master names, which are turned into codes before storing. The second
             ' argument selects which master group is searched.
-            galaxy.Add(New NewGlobalConstant.Galaxy("PartyCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
+            galaxy.Add(New NewGlobalConstant.Galaxy("PartyCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Party).Value, 2))))
             galaxy.Add(New NewGlobalConstant.Galaxy("ItemCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_ItemName).Value, 6))))
             galaxy.Add(New NewGlobalConstant.Galaxy("MCCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_MC).Value, 11))))
             galaxy.Add(New NewGlobalConstant.Galaxy("BinCode", NewGlobalConstant.KP_DoubleValue(GlobalConstant.C_MS.MasterName2Code(KpGridW1.Grid.Rows(a).Cells(GrdTag_Bin).Value, 130))))

@@ -25,7 +25,7 @@ Partial Public Class FrmOpnJobCardOpenRef
         galaxy.Add(New NewGlobalConstant.Galaxy("VchCode", KP_DoubleValue(0, 0)))
         galaxy.Add(New NewGlobalConstant.Galaxy("VchNo", KP_StringValue("")))
         galaxy.Add(New NewGlobalConstant.Galaxy("VchType", KP_DoubleValue(1300, 0)))
-        galaxy.Add(New NewGlobalConstant.Galaxy("PartyCode", KP_DoubleValue(C_MS.MasterName2Code(KpGridW1.Grid.Rows(ik).Cells(GrdTag_MC).Value, 11, 0), 0)))
+        galaxy.Add(New NewGlobalConstant.Galaxy("PartyCode", KP_DoubleValue(C_MS.MasterName2Code(KpGridW1.Grid.Rows(ik).Cells(GrdTag_Party).Value, 2, 0), 0)))
         galaxy.Add(New NewGlobalConstant.Galaxy("ItemCode", KP_DoubleValue(C_MS.MasterName2Code(KpGridW1.Grid.Rows(ik).Cells(GrdTag_ItemName).Value, 6, 0), 0)))
         galaxy.Add(New NewGlobalConstant.Galaxy("MCCode", KP_DoubleValue(C_MS.MasterName2Code(KpGridW1.Grid.Rows(ik).Cells(GrdTag_MC).Value, 11, 0), 0)))
 

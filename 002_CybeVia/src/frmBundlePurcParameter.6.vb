@@ -594,13 +594,13 @@ Partial Public Class frmBundlePurcParameter
                     Exit Sub
                 End If
 
-                ' VB compares left to right and And binds tighter than Or, so this reads as
-                ' (current column <> next visible column And current column <> 75) Or next visible
-                ' column > 75. Enter on column 75 therefore drops to the next-row branch, unless a
-                ' visible column lies beyond 75.
-                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> wrkBlankColIndx) And (KpGridW1.Grid.CurrentCell.ColumnIndex = 75 = False) Or wrkBlankColIndx > 75 Then
-                    ' This moves to column i. i equals wrkBlankColIndx only when the search above
-                    ' exited early; when no visible column followed, i holds ColumnCount.
+                ' This reads as current column <> next visible column And (current column <> 75 Or
+                ' next visible column > 75). Enter on column 75 therefore drops to the next-row
+                ' branch, unless a visible column lies beyond 75, and so does Enter on the last
+                ' visible column.
+                If (KpGridW1.Grid.CurrentCell.ColumnIndex <> wrkBlankColIndx) And (KpGridW1.Grid.CurrentCell.ColumnIndex = 75 = False Or wrkBlankColIndx > 75) Then
+                    ' This moves to column i, which equals wrkBlankColIndx because the search above
+                    ' exited early on it.
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 Else
 

@@ -603,6 +603,8 @@ Partial Public Class frmBundlePurcParameter
                     ' exited early on it.
                     KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(i)
                 Else
+                    ' On the last row there is no next row, so focus goes to Save.
+                    If KpGridW1.Grid.CurrentRow.Index = KpGridW1.Grid.RowCount - 1 Then cmdSave.Focus() : Exit Sub
 
                     ' Next-row target is the first match in this order: column 0 when the manual
                     ' barcode column shows, then Batch, ManufDate, ExpDate, and finally Param1.

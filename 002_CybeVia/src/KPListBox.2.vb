@@ -19,7 +19,7 @@ Partial Public Class KPListBox
 
     Private Sub MasterListSetting()
         lblMasterInfo.Visible = False
-        If myListLoadType = ListLoadType.AccountSalePurchase Or myListLoadType = ListLoadType.AccountSalePurchase Then
+        If myListLoadType = ListLoadType.AccountSalePurchase Or myListLoadType = ListLoadType.AccountSalePurchaseFY Then
             GlobalConstant.AccountConfigInfo_Enable = True
             lblMasterInfo.Visible = True
             ' Resized before ListBox1 is measured below.

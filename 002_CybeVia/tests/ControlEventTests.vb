@@ -206,4 +206,16 @@ Public Class ControlEventTests
             Next
         Next
     End Sub
+
+    ' The sale/purchase party list of the financial year is laid out as the plain party list: its master info panel
+    ' stays under the list.
+    <Fact>
+    Public Sub KPListBox_YearPartyList_IsLaidOutAsThePartyList()
+        Using c As New KPListBox, y As New KPListBox
+            c.ListLoadType = ListLoadType.AccountSalePurchase
+            y.ListLoadType = ListLoadType.AccountSalePurchaseFY
+            Assert.NotEqual(142, c.Height)
+            Assert.Equal(c.Height, y.Height)
+        End Using
+    End Sub
 End Class

@@ -79,9 +79,9 @@ Partial Public Class KPListBoxText
             LBI.Width = 8.2 * TT
         ElseIf GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = True And Me.ListLoadType = CybeVia.ListLoadType.Item Then
             TT = 50
-            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 1 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width
-            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 2 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width
-            If GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 3 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width
+            If GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 1 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width
+            If GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 2 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width
+            If GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 3 Then TT = TT + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width + GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField3Width
             LBI.Width = 8.2 * TT
         Else
             ' With no additional fields enabled, LBI takes this control's width.

@@ -218,4 +218,24 @@ Public Class ControlEventTests
             Assert.Equal(c.Height, y.Height)
         End Using
     End Sub
+
+    ' An item list with additional fields opens as wide as its own item fields, whatever the account list's field count.
+    <Fact>
+    Public Sub KPListBoxText_ItemListWithAdditionalFields_IsAsWideAsTheItemFields()
+        Dim WasAcc = GALRAZO.GlobalConstant.ConfAccMasterOpnFldVij, WasItm = GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij
+        Try
+            GALRAZO.GlobalConstant.ConfAccMasterOpnFldVij.ConfigMasterAccNoOfField = 0
+            GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableBottomDetail = False
+            GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmEnableAdditionField = True
+            GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmNoOfField = 2
+            GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField1Width = 20
+            GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij.ConfigMasterItmField2Width = 15
+            Using c As New KPListBoxText With {.ListLoadType = ListLoadType.Item}
+                GetType(KPListBoxText).GetMethod("SetListWidths", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, Nothing)
+                Assert.Equal(CInt(8.2 * (50 + 20 + 15)), c.LBI.Width)
+            End Using
+        Finally
+            GALRAZO.GlobalConstant.ConfAccMasterOpnFldVij = WasAcc : GALRAZO.GlobalConstant.ConfItmMasterOpnFldVij = WasItm
+        End Try
+    End Sub
 End Class

@@ -73,7 +73,7 @@ Partial Public Class frmAccContactCreate
             LM(tmpTabIndex).Height = 22
             LM(tmpTabIndex).Width = 250
             ' Both code forms are accepted, so 1103 and 3 both give Acc_Contact3. A code with no
-            ' matching line, such as 10, leaves the list type unchanged.
+            ' matching line, such as 21, leaves the list type unchanged.
             If tmpMastertypeCode = 1101 Or tmpMastertypeCode = 1 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact1
             If tmpMastertypeCode = 1102 Or tmpMastertypeCode = 2 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact2
             If tmpMastertypeCode = 1103 Or tmpMastertypeCode = 3 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact3
@@ -83,7 +83,7 @@ Partial Public Class frmAccContactCreate
             If tmpMastertypeCode = 1107 Or tmpMastertypeCode = 7 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact7
             If tmpMastertypeCode = 1108 Or tmpMastertypeCode = 8 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact8
             If tmpMastertypeCode = 1109 Or tmpMastertypeCode = 9 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact9
-            If tmpMastertypeCode = 1111 Or tmpMastertypeCode = 11 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact11
+            If tmpMastertypeCode = 1110 Or tmpMastertypeCode = 10 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact10
 
             If tmpMastertypeCode = 1111 Or tmpMastertypeCode = 11 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact11
             If tmpMastertypeCode = 1112 Or tmpMastertypeCode = 12 Then LM(tmpTabIndex).ListLoadType = ListLoadType.Acc_Contact12

@@ -658,4 +658,20 @@ Public Class MasterFormTests
         End Try
         Assert.Equal({"FrmBOM", "FrmBOM"}, Opened)
     End Sub
+
+    ' A List field of the account creation form set to the tenth contact list (master type 1110, or 10) looks up that list.
+    <Fact>
+    Public Sub AccContactCreate_ListFieldOfTheTenthContactList_LooksUpThatList()
+        Dim Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        For Each Code As Long In {1110, 10}
+            Using F As New frmAccContactCreate
+                Dim L As New KPListBox
+                GetType(frmAccContactCreate).GetField("LB", Flags).SetValue(F, New Label() {Nothing, New Label})
+                GetType(frmAccContactCreate).GetField("LM", Flags).SetValue(F, New KPListBox() {Nothing, L})
+                GetType(frmAccContactCreate).GetField("tmpTabIndex", Flags).SetValue(F, 1)
+                F.LoadOptFld("Zone", "List", 0, False, Code)
+                Assert.Equal(ListLoadType.Acc_Contact10, L.ListLoadType)
+            End Using
+        Next
+    End Sub
 End Class

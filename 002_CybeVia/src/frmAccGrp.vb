@@ -995,9 +995,9 @@ ErrGridPress:
             txtPrimary.TextLocked = TextLocked.LockFalse
             txtUnderGrp.TextListLocked = TextListLocked.LockFalse
         End If
-        ' ReDim without Preserve discards the previous contents and leaves 21 empty slots (0 to
-        ' 20) in both arrays.
-        ReDim udtConfigOptFld_MasterConfig(0 To 20)
+        ' The group's own field list is read into udtConfigOptFld_MasterConfig (21 slots, 0 to 20).
+        ' ReDim without Preserve leaves 21 empty slots in the account configuration.
+        MasterStuctures.LoadConfigMastOptFld(ModMasterCode)
         ReDim GlobalConstant.ConfAccMasterOpnFldVij.udtMasterOpFldConfigAccount(0 To 20)
 
         ' Codes below 105 take their field list from the account configuration, and all others

@@ -1402,7 +1402,8 @@ namespace GALRAZO
 		}
 
 		// Writes the master: a new row (NewMasterCode) when MasterCode is 0 or not stored yet,
-		// otherwise the mapped columns of the stored row.
+		// otherwise the mapped columns of the stored row. tmpMaxCode keeps the code written, which the group forms
+		// read to file the group's optional field list under it.
 		private static long SaveMaster(object Master, int MasterType, string Map, long MasterCode, string CurrentUser)
 		{
 			int QType = 1, Refresh = 0;
@@ -1432,6 +1433,7 @@ namespace GALRAZO
 			}
 			GlobalConstant.C_EQ.RunSqlQueryExecute(ref Sql, ref QType, ref Refresh, ref Err);
 			GlobalConstant.KP_CheckList(MasterCode, Exists ? 2 : 1, 1, CurrentUser);
+			GlobalConstant.tmpMaxCode = MasterCode;
 			return MasterCode;
 		}
 

@@ -674,4 +674,25 @@ Public Class MasterFormTests
             End Using
         Next
     End Sub
+
+    ' A new account group saved with Configurable optional fields opens in Modify with the fields it was saved with.
+    <Fact>
+    Public Sub AccountGroup_SavedWithConfigurableFields_ModifyShowsThem()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.AccountGroup_Add = True : ConfUserControl.MasterDetails.AccountGroup_Modify = True
+        Using F As New frmAccGrp
+            F.Show()
+            F.txtName.TextBox1.Text = "Zone Parties"
+            F.txtOptFldConfig.ListBox1.SelectedIndex = 2 : F.txtOptFldConfig.TextBox1.Text = "Configurable"
+            F.txtAccount.TextBox1.Text = "1"
+            F.KpGridW1.Grid.Rows(0).Cells(0).Value = "Zone" : F.KpGridW1.Grid.Rows(0).Cells(1).Value = "Text"
+            GetType(frmAccGrp).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+        End Using
+        Using F As New frmAccGrp With {.ModMasterCode = CInt(GALRAZO.GlobalConstant.C_MS.MasterName2Code("Zone Parties", 1, 0))}
+            F.Show()
+            Assert.Equal("Configurable", F.txtOptFldConfig.TextBox1.Text)
+            Assert.Equal("1", F.txtAccount.TextBox1.Text)
+            Assert.Equal("Zone", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
+        End Using
+    End Sub
 End Class

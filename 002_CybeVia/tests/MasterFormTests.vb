@@ -695,4 +695,30 @@ Public Class MasterFormTests
             Assert.Equal("Zone", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
         End Using
     End Sub
+
+    ' A new material centre, contact or item group saved with Configurable optional fields keeps its field list under its
+    ' own code.
+    <Fact>
+    Public Sub OtherGroups_SavedWithConfigurableFields_KeepThemUnderTheirCode()
+        GALRAZO.Tests.TestCompany.Open()
+        ConfUserControl.MasterDetails.MaterialCenterGroup_Add = True : ConfUserControl.MasterDetails.ContactGroup_Add = True : ConfUserControl.MasterDetails.ItemGroup_Add = True
+        For Each Common As Long In {101, 102, 103, 104}   ' the common layouts, as a company's opening loads them
+            GALRAZO.MasterStuctures.LoadConfigMastOptFld(Common)
+        Next
+        For Each G As Object() In {New Object() {New frmMCGrp, "Zone Centres", 10}, New Object() {New frmContactGrp, "Zone Contacts", 110}, New Object() {New frmItmGrp, "Zone Items", 5}}
+            Dim Msgs As New List(Of String)
+            Using F As Form = CType(G(0), Form), T As Timer = AnswerYes(Msgs)
+                Dim C = Function(Name As String) F.GetType().GetProperty(Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(F)
+                F.Show()
+                CType(C("txtName"), KPTextBox).TextBox1.Text = G(1) : CType(C("txtPrimary"), KPTextBox).TextBox1.Text = "Y"
+                CType(C("txtOptFldConfig"), KPListDefault).ListBox1.SelectedIndex = 2 : CType(C("txtOptFldConfig"), KPListDefault).TextBox1.Text = "Configurable"
+                CType(C("txtAccount"), KPTextBox).TextBox1.Text = "1"
+                CType(C("KpGridW1"), KPGridW).Grid.Rows(0).Cells(0).Value = "Zone" : CType(C("KpGridW1"), KPGridW).Grid.Rows(0).Cells(1).Value = "Text"
+                F.GetType().GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {Nothing, EventArgs.Empty})
+            End Using
+            Dim Code As Long = GALRAZO.GlobalConstant.C_MS.MasterName2Code(G(1), G(2), 0)
+            Assert.True(Code <> 0, G(1) & ": " & String.Join(" | ", Msgs))
+            Assert.Equal("Zone", CStr(GALRAZO.Tests.TestCompany.Rows("Select T2 From Configuration2 Where MasterCode = " & Code & " And V1 = 1").Fields("T2").Value))
+        Next
+    End Sub
 End Class

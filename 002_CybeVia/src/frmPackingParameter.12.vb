@@ -21,9 +21,10 @@ Partial Public Class frmPackingParameter
     ''' <summary>
     ''' Copies a loaded picture into the barcode image folder as "&lt;barcode&gt;.jpg". It uses the
     ''' same cell choice as LoadBCNImage (the BCN cell when visible, else the manual one), so the
-    ''' saved file is found again under that name.
+    ''' saved file is found again under that name. A file that failed to load is not copied.
     ''' </summary>
     Private Sub ItemImage_LoadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles ItemImage.LoadCompleted
+        If e.Error IsNot Nothing Then Exit Sub
         If KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Visible = True Then
             ItemImage.Image.Save(ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath & "\" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_BCN).Value & ".jpg")
         Else

@@ -307,4 +307,29 @@ Public Class ParameterVoucherTests
             End Try
         End Using
     End Sub
+
+    ' Packing parameters: a picture picked for a line's barcode that fails to load is not copied into the barcode image
+    ' folder (the form's error picture would stand as the barcode's image); a picture that loads is.
+    <Fact>
+    Public Sub PackingParameter_PictureThatFailsToLoad_IsNotKeptAsTheBarcodeImage()
+        Dim Folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "PPImg" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(Folder)
+        GlobalConstant.ConfInventoryVij.udtInvParameterDet.udtInvParameterUBCDet.BarcodeImagePath = Folder
+        Using F As New CybeVia.frmPackingParameter
+            F.CreateControl()
+            Dim BCN As Integer = CInt(GetType(CybeVia.frmPackingParameter).GetField("GrdTag_BCN", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(F))
+            F.KpGridW1.Grid.ColumnCount = BCN + 1 : F.KpGridW1.Grid.RowCount = 1
+            F.KpGridW1.Grid.Rows(0).Cells(BCN).Value = "PP1" : F.KpGridW1.Grid.Rows(0).Cells(0).Value = "PP1"   ' the barcode cell, or the manual one (column 0) where it is hidden
+            F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(BCN)
+            F.ItemImage.Image = New Drawing.Bitmap(4, 4)
+            Dim Loaded = GetType(CybeVia.frmPackingParameter).GetMethod("ItemImage_LoadCompleted", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Loaded.Invoke(F, {F.ItemImage, New System.ComponentModel.AsyncCompletedEventArgs(New IO.FileNotFoundException(), False, Nothing)})
+            ' The copy stands in the folder, or beside it under "<folder>\PP1.jpg" where a backslash separates nothing.
+            Dim Saved = Function() IO.Directory.GetFiles(Folder).Length + IO.Directory.GetFiles(IO.Path.GetTempPath(), IO.Path.GetFileName(Folder) & "*").Length
+            Assert.Equal(0, Saved())
+            Loaded.Invoke(F, {F.ItemImage, New System.ComponentModel.AsyncCompletedEventArgs(Nothing, False, Nothing)})
+            Assert.Equal(1, Saved())
+        End Using
+        IO.Directory.Delete(Folder, True)
+    End Sub
 End Class

@@ -205,8 +205,11 @@ Partial Public Class frmEditCompany
         Application.DoEvents()
         Thread.Sleep(100)
         ' Company info is reloaded from the database so that the globals, including LastCheckDate,
-        ' match what was just saved.
+        ' match what was just saved. The reload holds no BooksFrom_Roman, where the voucher date
+        ' boxes start the year: a Roman company's is BooksFrom again, a Nepali company keeps its own.
+        Dim l_BooksFromRoman As Date = CompanyInfoIxdatix.BooksFrom_Roman
         CompanyInfoIxdatix = NewGlobalConstant.LoadCompanyInfoIxdatix
+        CompanyInfoIxdatix.BooksFrom_Roman = If(CompanyInfoIxdatix.NepaliCompany, l_BooksFromRoman, CompanyInfoIxdatix.BooksFrom)
         CompInfo.LastCheckDate = CompanyInfoIxdatix.BooksFrom
         Me.Close()
         Exit Sub

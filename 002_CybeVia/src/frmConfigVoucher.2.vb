@@ -197,7 +197,7 @@ Partial Public Class frmConfigVoucher
 
         cINff = LoadConfigInventry(1)
 
-        FirstTimeActive = True
+        FirstTimeActive = False
 
 
     End Sub

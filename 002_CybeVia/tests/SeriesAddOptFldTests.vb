@@ -60,6 +60,24 @@ Public Class SeriesAddOptFldTests
         End Try
     End Sub
 
+    ' With notional inventory off, the first showing of Series Configuration hides Notional Field with Item and sets it N.
+    <Fact>
+    Public Sub NotionalOff_FirstShowing_SetsTheNotionalFieldN()
+        TestCompany.Open()
+        Dim Was As Boolean = GlobalConstant.ConfInventoryVij.EnableNotional
+        GlobalConstant.ConfInventoryVij.EnableNotional = False
+        Try
+            Using F As New CybeVia.frmConfigVoucher
+                F.txtNotionalField.TextBox1.Text = "Y"
+                F.Show()
+                F.GetType().GetMethod("OnActivated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {EventArgs.Empty})
+                Assert.Equal("N", F.txtNotionalField.TextBox1.Text)
+            End Using
+        Finally
+            GlobalConstant.ConfInventoryVij.EnableNotional = Was
+        End Try
+    End Sub
+
     ' The optional field setup keeps each field's type as the voucher's optional field screen reads it (1 Text, 2 Numeric,
     ' 3 Date, 4 Y/N) and shows it again by its name.
     <Fact>

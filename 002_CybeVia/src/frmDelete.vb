@@ -260,11 +260,13 @@ Public Class frmDelete
             If rs1.RecordCount > 0 Then
                 tmpFyDate = rs1.Fields(0).Value
             End If
-            Dim aryFi As String() = IO.Directory.GetFiles(DBDir1 & "\" & tmpSelectCompCode, "*.dds")
+            Dim aryFi As String() = IO.Directory.GetFiles(DBDir1 & "\" & tmpSelectCompCode, "db2*.dds")
+            Array.Sort(aryFi)
             Dim i As Integer
-            For i = 0 To UBound(aryFi)
-                ' Mid from Len-5 gives the last six characters. The first .dds file whose name
-                ' does not end in "db.dds" is taken as the year file holding tran1.
+            For i = UBound(aryFi) To 0 Step -1
+                ' Mid from Len-5 gives the last six characters. The year files (db2023.dds,
+                ' db2024.dds ...) are walked from the latest name down, so the latest year's file
+                ' is taken as the one holding tran1.
                 If Mid(aryFi(i), Len(aryFi(i)) - 5) <> "db.dds" Then
                     tmpStr = aryFi(i)
                     Exit For

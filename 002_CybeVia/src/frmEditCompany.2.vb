@@ -99,7 +99,7 @@ Partial Public Class frmEditCompany
         l_UpSQLStmt = l_UpSQLStmt & ", EnableTCS= " & MasterYesNo2TrueFalse(txtTCSReporting.TextBox1.Text) & ""
         l_UpSQLStmt = l_UpSQLStmt & ", EnableTANNo= " & MasterYesNo2TrueFalse(txtTANNo.TextBox1.Text) & ""
         l_UpSQLStmt = l_UpSQLStmt & ", EnableTTDSTCS= " & MasterYesNo2TrueFalse(txtTDSTCSCircle.TextBox1.Text) & ""
-        l_UpSQLStmt = l_UpSQLStmt & ", EnableSHE= " & MasterYesNo2TrueFalse(txtCessCaption.TextBox1.Text) & ""
+        l_UpSQLStmt = l_UpSQLStmt & ", EnableSHE= " & MasterYesNo2TrueFalse(txtEduSheCess.TextBox1.Text) & ""
         l_UpSQLStmt = l_UpSQLStmt & ", PayCategory= '" & Replace(txtPayers.TextBox1.Text, "'", "''") & "'"
         l_UpSQLStmt = l_UpSQLStmt & ", CurrFormat= '" & Replace(txtCurrFormat.TextBox1.Text, "'", "''") & "'"
 

@@ -89,6 +89,34 @@ Public Class CreateCompanyTests
         End Try
     End Sub
 
+    ' Edit Company's save keeps Edu. & SHE Cess as set (CompanyInfo's EnableSHE), whatever the cess caption holds.
+    <Fact>
+    Public Sub EditCompany_Save_KeepsTheSheCessSetting()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim WasInfo As NewGlobalConstant.udtCompanyInfo = NewGlobalConstant.CompanyInfoIxdatix
+        Dim WasShe As Object = GALRAZO.GlobalConstant.KP_Query("select EnableSHE from CompanyInfo", 0).Fields(0).Value
+        Dim Said As String = ""
+        Dim WasFy As String = NewGlobalConstant.LoadDetails
+        NewGlobalConstant.LoadDetails = "FY1" : NewGlobalConstant.CompanyInfoIxdatix = NewGlobalConstant.LoadCompanyInfoIxdatix
+        Try
+            Using F As New frmEditCompany, T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each B As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                           If TypeOf B Is frmMsgYesNo Then B.GetType().GetMethod("cmdOk_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(B, {B, EventArgs.Empty}) Else Said &= If(TypeOf B Is frmMsgOk, CType(B, frmMsgOk).lblMsg.Text, B.Text) : B.Close()
+                                       Next
+                                   End Sub
+                T.Start()
+                F.Show()
+                F.txtEduSheCess.TextBox1.Text = "Y"
+                GetType(frmEditCompany).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.cmdSave, EventArgs.Empty})
+            End Using
+            Assert.True(CBool(GALRAZO.GlobalConstant.KP_Query("select EnableSHE from CompanyInfo", 0).Fields(0).Value), Said)
+        Finally
+            GALRAZO.GlobalConstant.KP_Query("update CompanyInfo set EnableSHE = ?", 0, WasShe)
+            NewGlobalConstant.CompanyInfoIxdatix = WasInfo : NewGlobalConstant.LoadDetails = WasFy
+        End Try
+    End Sub
+
     ' An impossible date typed in a Roman company-creation date box (F.Y. beginning, books commencing) is refused: Enter
     ' goes on to the form with the box, its day and its date back at the last date; a real date is taken as before.
     <Fact>

@@ -60,7 +60,7 @@ Partial Public Class frmImportVchFromExcel
             txtParty.TextBox1.Text = RS.Fields("T7").Value
             txtAccGrp.TextBox1.Text = RS.Fields("T8").Value
             txtType2.TextBox1.Text = RS.Fields("T9").Value
-            txtSaleType.TextBox1.Text = RS.Fields("T10").Value
+            txtMCGrp.TextBox1.Text = RS.Fields("T10").Value
             txtItemGrp.TextBox1.Text = RS.Fields("T11").Value
             txtTaxCategory.TextBox1.Text = RS.Fields("T12").Value
             txtMainUnit.TextBox1.Text = RS.Fields("T13").Value

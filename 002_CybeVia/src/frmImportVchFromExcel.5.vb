@@ -67,7 +67,7 @@ Partial Public Class frmImportVchFromExcel
         lst.Add(New Galaxy("T7", KP_StringValue(txtParty.TextBox1.Text())))
         lst.Add(New Galaxy("T8", KP_StringValue(txtAccGrp.TextBox1.Text())))
         lst.Add(New Galaxy("T9", KP_StringValue(txtType2.TextBox1.Text())))
-        lst.Add(New Galaxy("T10", KP_StringValue(txtSaleType.TextBox1.Text())))
+        lst.Add(New Galaxy("T10", KP_StringValue(txtMCGrp.TextBox1.Text())))
         lst.Add(New Galaxy("T11", KP_StringValue(txtItemGrp.TextBox1.Text())))
         lst.Add(New Galaxy("T12", KP_StringValue(txtTaxCategory.TextBox1.Text())))
         lst.Add(New Galaxy("T13", KP_StringValue(txtMainUnit.TextBox1.Text())))

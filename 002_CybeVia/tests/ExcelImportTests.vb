@@ -53,6 +53,30 @@ Public Class ExcelImportTests
         Assert.Equal(500.0, CDbl(Saved.Fields("amount").Value))
     End Sub
 
+    ' A format's saved default values come back when the format is chosen again, the sale type (T5) and the parent group
+    ' for new locations (T10) each in its own box.
+    <Fact>
+    Public Sub FormatDefaults_SaleTypeAndLocationGroup_ComeBackInTheirOwnBoxes()
+        TestCompany.Open()
+        Dim Sale As String = GlobalConstant.C_MS.MasterCode2Name(1183)
+        Dim F As New CybeVia.frmImportVchFromExcel
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                F.ListMaster.TextBox1.Text = "EXI Defaults"
+                F.txtSaleType.TextBox1.Text = Sale : F.txtMCGrp.TextBox1.Text = "EXI Stores"
+                F.GetType().GetMethod("saveFormat", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+                F.txtSaleType.TextBox1.Text = "" : F.txtMCGrp.TextBox1.Text = ""
+                F.ListMaster.TextBox1.Text = "" : F.ListMaster.TextBox1.Text = "EXI Defaults"
+                Assert.Equal({Sale, "EXI Stores"}, {F.txtSaleType.TextBox1.Text, F.txtMCGrp.TextBox1.Text})
+            Finally
+                F.Close() : F.Dispose()
+            End Try
+        End Using
+    End Sub
+
     ' Import From Excel Open Job Card Opening Ref: an Item_Name mapping in a row below the current cell counts, so Import
     ' goes on to its next check (the blank path) instead of refusing with "Item Is Missing.".
     <Fact>

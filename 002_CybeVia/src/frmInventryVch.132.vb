@@ -22,9 +22,9 @@ Partial Public Class frmInventryVch
         ' Total discount is the sum of the five discount amounts, rounded to 2 places. For
         ' example, 10 + 5 + 0 + 0 + 2.5 = 17.50.
         KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TotalDis).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt1).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt2).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt3).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value), 2)
-        ' The after-discount cell gets the discount total floored at zero. TotalDis keeps the
-        ' signed value.
-        AfterDisAmt = CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TotalDis).Value)
+        ' The after-discount cell keeps the price after discount that the discount step wrote,
+        ' floored at zero. TotalDis keeps the signed discount total.
+        AfterDisAmt = CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value)
         If AfterDisAmt < 0 Then AfterDisAmt = 0
         KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value = GlobalConstant.KPCurrencyFormat(AfterDisAmt, 2)
         KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TotalMrk).Value = GlobalConstant.KPCurrencyFormat(CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt1).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt2).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt3).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt4).Value) + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_MarkAmt5).Value), 2)

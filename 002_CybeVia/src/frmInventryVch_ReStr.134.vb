@@ -45,9 +45,9 @@ Partial Public Class frmInventryVch_ReStr
                       + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt4).Value) _
              + CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_DisAmt5).Value), 2)
         '----------************************************------------------------------
-        tmpTotDisc = CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TotalDis).Value)
-        ' Only the copy written to AfterDiscount is clamped at zero. TotalDis keeps a negative
-        ' sum.
+        tmpTotDisc = CDbl(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AfterDiscount).Value)
+        ' AfterDiscount keeps the price after discount that the discount step wrote, clamped at
+        ' zero. TotalDis keeps a negative sum.
         If tmpTotDisc < 0 Then
             tmpTotDisc = 0
         End If

@@ -498,9 +498,9 @@ Partial Public Class frmInventryVch
                         TotalTA = TotalTA + RsTaxDetail.Fields("TA").Value
                         strTax(2) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCG = TotalCG + RsTaxDetail.Fields("CG").Value
-                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("SG").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalSG = TotalSG + RsTaxDetail.Fields("SG").Value
-                        strTax(4) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
+                        strTax(3) = GlobalConstant.KPCurrencyFormat(RsTaxDetail.Fields("CessAmt").Value, GlobalConstant.ConfDefaultInfoVij.CurrencyDecimalPlace)
                         TotalCE = TotalCE + RsTaxDetail.Fields("CessAmt").Value
                         Taxitem = New ListViewItem(strTax)
                         TaxList.Items.Add(Taxitem)

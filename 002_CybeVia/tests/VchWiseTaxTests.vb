@@ -128,4 +128,25 @@ Public Class VchWiseTaxTests
             End Try
         End Using
     End Sub
+
+    ' Sales > Add in a VAT company on a local type with cess on: the tax summary's Cess column shows the rate's cess
+    ' amount (10), not its SGST amount (25).
+    <Fact>
+    Public Sub VatCompanyLocalTypeWithCess_TaxSummaryCessColumnShowsTheCess()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Co As CybeVia.NewGlobalConstant.udtCompanyInfo = CybeVia.NewGlobalConstant.CompanyInfoIxdatix
+        Dim Conf As ConfigurationInfo.udtGSTInfoConfiguration = GlobalConstant.ConfGSTVij
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Try
+            F.Show()
+            CybeVia.NewGlobalConstant.CompanyInfoIxdatix.GSTType = "VAT" : GlobalConstant.ConfGSTVij.EnableCess = True
+            F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.Region = 0})
+            GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, TaxRate, IGSTPer, CGSTPer, SGSTPer, Surcharge, SurchargeAmt, ACessAmt, TaxAmt, IGSTAmt, CGSTAmt, SGSTAmt) values (?, 1, 0, 5, 0, 2.5, 2.5, 1, 10, 0, 1000, 0, 25, 25)", 2, CStr(F.GetType().GetField("FormID", Flags).GetValue(F)))
+            F.GetType().GetMethod("LoadListGstDetails", Flags).Invoke(F, Nothing)
+            Assert.Equal(10.0, CDbl(F.TaxList.Items(0).SubItems(3).Text))
+        Finally
+            CybeVia.NewGlobalConstant.CompanyInfoIxdatix = Co : GlobalConstant.ConfGSTVij = Conf : F.Close() : F.Dispose()
+        End Try
+    End Sub
 End Class

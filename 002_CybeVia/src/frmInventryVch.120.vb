@@ -429,9 +429,9 @@ Partial Public Class frmInventryVch
             ' still equals the current column, so unless CurCol is above 75 the else branch moves
             ' focus to the next row.
             If KpGridW1.Grid.CurrentCell.ColumnIndex <> CurCol And KpGridW1.Grid.CurrentCell.ColumnIndex <> 75 Or CurCol > 75 Then
-                ' UPPRptr still holds the column where the scan at the top stopped, so the target
-                ' is the cell found before any recalculation ran.
-                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(UPPRptr)
+                ' CurCol holds the column found by the scan at the top (or the current column when
+                ' none was found), so the target is the cell found before any recalculation ran.
+                KpGridW1.Grid.CurrentCell = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(CurCol)
                 tmptestEnter_ProcessComplete = True
                 KpGridW1.Focus()
             Else

@@ -290,8 +290,8 @@ Partial Public Class frmInventryVch_ReStr
             ' current column is not 75) or the target is beyond 75. Otherwise the cursor wraps to
             ' the first cell of the next row.
             If (KpGridConsumed.Grid.CurrentCell.ColumnIndex <> tmpCBCCI) And (KpGridConsumed.Grid.CurrentCell.ColumnIndex <> 75) Or tmpCBCCI > 75 Then
-                ' This moves to column i from the search loop.
-                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(i)
+                ' This moves to column tmpCBCCI found by the search loop.
+                KpGridConsumed.Grid.CurrentCell = KpGridConsumed.Grid.Rows(KpGridConsumed.Grid.CurrentRow.Index).Cells(tmpCBCCI)
                 tmptestEnter_ProcessComplete = True
                 KpGridConsumed.Focus()
             Else

@@ -132,4 +132,27 @@ Public Class VoucherGridEntryTests
             Assert.Equal(-5.0, GlobalConstant.tmpAltQty)
         End Using
     End Sub
+
+    ' Enter in the price-unit list on a sale line's last column (beyond 75), with no price column after it: the cursor
+    ' stays on that cell instead of the entry stopping with an error.
+    <Fact>
+    Public Sub PriceUnitEnter_OnTheLastColumn_StaysOnIt()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Unit End Soap", .MCName = 201}, Nothing, Nothing)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        CybeVia.NewGlobalConstant.CompanyInfoIxdatix.State = "Gujarat"
+        Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9, .tmpSeriescode = 258}
+            F.Show()
+            F.GetType().GetField("STypes", Flags).SetValue(F, GlobalConstant.C_MConfig.LoadSaleTypeMaster(CLng(TestCompany.Rows("Select Code From Master1 Where Name = 'I/GST-Exempt'").Fields("Code").Value), 0))
+            Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0), Last As Integer = F.KpGridW1.Grid.ColumnCount - 1
+            F.KpGridW1.Grid.CurrentCell = Row.Cells(CInt(F.GetType().GetField("GrdTag_ItmName", Flags).GetValue(F)))
+            F.ListMasters.LBI.ListBox1.Items.Add("Unit End Soap")
+            F.ListMasters.LBI.ListBox1.SelectedIndex = 0
+            CType(F.GetType().GetMethod("ListMasters_KeyDown_Task_Async", Flags).Invoke(F, {F.ListMasters, New KeyEventArgs(Keys.Enter)}), Threading.Tasks.Task).Wait()
+            F.KpGridW1.Grid.Columns(Last).Visible = True
+            F.KpGridW1.Grid.CurrentCell = Row.Cells(Last)
+            F.GetType().GetMethod("ListPriceOn_Text_KeyDown", Flags).Invoke(F, {F.ListPriceOn, New KeyEventArgs(Keys.Enter)})
+            Assert.True(Last > 75 AndAlso F.KpGridW1.Grid.CurrentCell.ColumnIndex = Last)
+        End Using
+    End Sub
 End Class

@@ -37,8 +37,8 @@ Partial Public Class frmInventryVch
                 AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ")
                 AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ")
             Else
-                AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & AdjDetailRs.Fields("Srno").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
-                AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where   Srno = " & AdjDetailRs.Fields("Srno").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
+                AdjDetail = C_EQ.RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   ItemCode = " & AdjDetailRs.Fields("ItemCode").Value & " and ProcessCode = " & AdjDetailRs.Fields("ProcessCode").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
+                AdjTrackRs = C_EQ.RunSqlQueryReturn("select  * from TrackFinishGoods where   ItemCode = " & AdjDetailRs.Fields("ItemCode").Value & " and ProcessCode = " & AdjDetailRs.Fields("ProcessCode").Value & " and JobId   = " & SqlTextLiteral(AdjDetailRs.Fields("JobId").Value) & " ")
             End If
             If IsDBNull(AdjDetail.Fields("mqty").Value) OrElse AdjDetail.Fields("mqty").Value <= 0 Then
                 GoTo NextRecord

@@ -48,17 +48,17 @@ Partial Public Class frmInventryVch_ReStr
                 End With
             ElseIf AdjRectype = 41 And TmpVchtype = 11 Then
                 With GlobalConstant.C_EQ
-                    mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode = " & mRs.Fields("refcode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
+                    mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
                 End With
                 With GlobalConstant.C_EQ
-                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   refcode = " & mRs.Fields("refcode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
+                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   refcode in ( " & PendingRefCode & ") and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' and adjrectype in ( " & 4 & "," & 41 & "," & 28 & ")  ", 1)
                 End With
             Else
                 With GlobalConstant.C_EQ
-                    mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   Srno = " & mRs.Fields("Srno").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
+                    mCRsH = .RunSqlQueryReturn("select sum(v1) as mqty , sum(v2) as aqty, sum(v3) as sqty from TrackFinishGoods where   ItemCode = " & mRs.Fields("ItemCode").Value & " and ProcessCode = " & mRs.Fields("ProcessCode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
                 End With
                 With GlobalConstant.C_EQ
-                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   Srno = " & mRs.Fields("Srno").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
+                    mRsH = .RunSqlQueryReturn("select  * from TrackFinishGoods where   ItemCode = " & mRs.Fields("ItemCode").Value & " and ProcessCode = " & mRs.Fields("ProcessCode").Value & " and JobId   = '" & SqlQuoteText(mRs.Fields("JobId").Value) & "' ", 1)
                 End With
             End If
 

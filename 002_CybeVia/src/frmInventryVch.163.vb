@@ -180,7 +180,7 @@ Partial Public Class frmInventryVch
                 NewDisAmt1 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per1) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(NewDisAmt1, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Updated_AgainstAmount + (((NewItemListPrice * Per1) / 100) * GridNewQty), 2)
-            ElseIf DisStructureFlagAgParts(0) = "Percent" And DisStructureFlagAgValueParts(0) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(0) = "Percent Inc" Then
                 NewItemListPrice = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceAllUnit).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Per1 = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Discount1).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 NewDisAmt1 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per1) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -240,7 +240,7 @@ Partial Public Class frmInventryVch
                 ' earlier steps.
                 NewDisAmt2 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per2) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Updated_AgainstAmount + ((NewItemListPrice * Per2) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(1) = "Percent" And DisStructureFlagAgValueParts(1) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(1) = "Percent Inc" Then
                 NewDisAmt2 = GlobalConstant.KPCurrencyFormat((DM2 * Per2) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(1) = "Main Qty" Then
                 NewDisAmt2 = GlobalConstant.KPCurrencyFormat((MainQty * Per2) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -272,7 +272,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(2) = "Percent" And DisStructureFlagAgValueParts(2) = "Item ListPrice" Then
                 NewDisAmt3 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per3) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Updated_AgainstAmount + (((NewItemListPrice * Per3) / 100) * GridNewQty), 2)
-            ElseIf DisStructureFlagAgParts(2) = "Percent" And DisStructureFlagAgValueParts(2) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(2) = "Percent Inc" Then
                 NewDisAmt3 = GlobalConstant.KPCurrencyFormat((DM3 * Per3) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(2) = "Main Qty" Then
                 NewDisAmt3 = GlobalConstant.KPCurrencyFormat((MainQty * Per3) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -301,7 +301,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(3) = "Percent" And DisStructureFlagAgValueParts(3) = "Item ListPrice" Then
                 NewDisAmt4 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per4) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Updated_AgainstAmount + ((NewItemListPrice * Per4) / 100 * GridNewQty), 2)
-            ElseIf DisStructureFlagAgParts(3) = "Percent" And DisStructureFlagAgValueParts(3) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(3) = "Percent Inc" Then
                 NewDisAmt4 = GlobalConstant.KPCurrencyFormat((DM4 * Per4) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(3) = "Main Qty" Then
                 NewDisAmt4 = GlobalConstant.KPCurrencyFormat((MainQty * Per4) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -330,7 +330,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(4) = "Percent" And DisStructureFlagAgValueParts(4) = "Item ListPrice" Then
                 NewDisAmt5 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Per5) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 Updated_AgainstAmount = GlobalConstant.KPCurrencyFormat(Updated_AgainstAmount + (((NewItemListPrice * Per5) / 100) * GridNewQty), 2)
-            ElseIf DisStructureFlagAgParts(4) = "Percent" And DisStructureFlagAgValueParts(4) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(4) = "Percent Inc" Then
                 NewDisAmt5 = GlobalConstant.KPCurrencyFormat((DM5 * Per5) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(4) = "Main Qty" Then
                 NewDisAmt5 = GlobalConstant.KPCurrencyFormat((MainQty * Per5) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -446,7 +446,7 @@ Partial Public Class frmInventryVch
                 Markup1Amt = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup1) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(Markup1Amt, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 AgainstAmount = GlobalConstant.KPCurrencyFormat(AgainstAmount + ((NewItemListPrice * Markup1) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(0) = "Percent" And DisStructureFlagAgValueParts(0) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(0) = "Percent Inc" Then
                 Markup1 = GlobalConstant.KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Markup1).Value), GlobalConstant.ConfInventoryVij.ItemDiscountPriceDecimal)
                 Markup1Amt = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup1) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(Markup1Amt, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -493,7 +493,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(1) = "Percent" And DisStructureFlagAgValueParts(1) = "Item ListPrice" Then
                 NewMarkAmt2 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup2) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 AgainstAmount = GlobalConstant.KPCurrencyFormat(AgainstAmount + ((NewItemListPrice * Markup2) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(1) = "Percent" And DisStructureFlagAgValueParts(1) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(1) = "Percent Inc" Then
                 NewMarkAmt2 = GlobalConstant.KPCurrencyFormat((DM5 * Markup2) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(1) = "Main Qty" Then
                 NewMarkAmt2 = GlobalConstant.KPCurrencyFormat((MainQty * Markup2) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -525,7 +525,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(2) = "Percent" And DisStructureFlagAgValueParts(2) = "Item ListPrice" Then
                 NewMarkAmt3 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup3) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 AgainstAmount = GlobalConstant.KPCurrencyFormat(AgainstAmount + ((NewItemListPrice * Markup3) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(2) = "Percent" And DisStructureFlagAgValueParts(2) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(2) = "Percent Inc" Then
                 NewMarkAmt3 = GlobalConstant.KPCurrencyFormat((DM5 * Markup3) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(2) = "Main Qty" Then
                 NewMarkAmt3 = GlobalConstant.KPCurrencyFormat((MainQty * Markup3) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -558,7 +558,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(3) = "Percent" And DisStructureFlagAgValueParts(3) = "Item ListPrice" Then
                 NewMarkAmt4 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup4) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 AgainstAmount = GlobalConstant.KPCurrencyFormat(AgainstAmount + ((NewItemListPrice * Markup4) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(3) = "Percent" And DisStructureFlagAgValueParts(3) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(3) = "Percent Inc" Then
                 NewMarkAmt4 = GlobalConstant.KPCurrencyFormat((DM5 * Markup4) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(3) = "Main Qty" Then
                 NewMarkAmt4 = GlobalConstant.KPCurrencyFormat((MainQty * Markup4) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
@@ -591,7 +591,7 @@ Partial Public Class frmInventryVch
             ElseIf DisStructureFlagAgParts(4) = "Percent" And DisStructureFlagAgValueParts(4) = "Item ListPrice" Then
                 NewMarkAmt5 = GlobalConstant.KPCurrencyFormat((NewItemListPrice * Markup5) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 AgainstAmount = GlobalConstant.KPCurrencyFormat(AgainstAmount + ((NewItemListPrice * Markup5) / 100) * GridNewQty, 2)
-            ElseIf DisStructureFlagAgParts(4) = "Percent" And DisStructureFlagAgValueParts(4) = "Percent Inc" Then
+            ElseIf DisStructureFlagAgParts(4) = "Percent Inc" Then
                 NewMarkAmt5 = GlobalConstant.KPCurrencyFormat((DM5 * Markup5) / 100, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf DisStructureFlagAgParts(4) = "Main Qty" Then
                 NewMarkAmt5 = GlobalConstant.KPCurrencyFormat((MainQty * Markup5) / GridNewQty, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)

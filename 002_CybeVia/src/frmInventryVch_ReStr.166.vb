@@ -138,7 +138,7 @@ Partial Public Class frmInventryVch_ReStr
             DVLDisAmt1 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount1 / 100, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_DisAmt1).Value = GlobalConstant.KPCurrencyFormat(DVLDisAmt1, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLDiscount1) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(0) = "Percent" And DisValueOn(0) = "Percent Inc" Then
+        ElseIf DisStruture(0) = "Percent Inc" Then
             DVLItemListPriceAU = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_ListPriceAllUnit).Value, ConfInventoryVij.ItemPriceDecimal)
             DVLDiscount1 = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Discount1).Value, ConfInventoryVij.ItemDiscountPriceDecimal)
             DVLDisAmt1 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount1 / 100, ConfInventoryVij.ItemPriceDecimal)
@@ -197,7 +197,7 @@ Partial Public Class frmInventryVch_ReStr
             ' do not compound with earlier steps.
             DVLDisAmt2 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount2 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLDiscount2) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(1) = "Percent" And DisValueOn(1) = "Percent Inc" Then
+        ElseIf DisStruture(1) = "Percent Inc" Then
             DVLDisAmt2 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLDiscount2 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(1) = "Main Qty" Then
             ' Same per-quantity rule as step one: main quantity times the value, spread over the
@@ -233,7 +233,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(2) = "Percent" And DisValueOn(2) = "Item ListPrice" Then
             DVLDisAmt3 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount3 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + (DVLItemListPriceAU * DVLDiscount3) / 100 * ItemSubUnitQty, 2)
-        ElseIf DisStruture(2) = "Percent" And DisValueOn(2) = "Percent Inc" Then
+        ElseIf DisStruture(2) = "Percent Inc" Then
             DVLDisAmt3 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLDiscount3 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(2) = "Main Qty" Then
             DVLDisAmt3 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLDiscount3) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -262,7 +262,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(3) = "Percent" And DisValueOn(3) = "Item ListPrice" Then
             DVLDisAmt4 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount4 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + (DVLItemListPriceAU * DVLDiscount4) / 100 * ItemSubUnitQty, 2)
-        ElseIf DisStruture(3) = "Percent" And DisValueOn(3) = "Percent Inc" Then
+        ElseIf DisStruture(3) = "Percent Inc" Then
             DVLDisAmt4 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLDiscount4 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(3) = "Main Qty" Then
             DVLDisAmt4 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLDiscount4) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -291,7 +291,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(4) = "Percent" And DisValueOn(4) = "Item ListPrice" Then
             DVLDisAmt5 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLDiscount5 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + (DVLItemListPriceAU * DVLDiscount5) / 100 * ItemSubUnitQty, 2)
-        ElseIf DisStruture(4) = "Percent" And DisValueOn(4) = "Percent Inc" Then
+        ElseIf DisStruture(4) = "Percent Inc" Then
             DVLDisAmt5 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLDiscount5 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(4) = "Main Qty" Then
             DVLDisAmt5 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLDiscount5) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -401,7 +401,7 @@ Partial Public Class frmInventryVch_ReStr
             DVLMarkAmt1 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup1 / 100, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(DVLMarkAmt1, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + (DVLItemListPriceAU * DVLMarkup1) / 100 * ItemSubUnitQty, 2)
-        ElseIf DisStruture(0) = "Percent" And DisValueOn(0) = "Percent Inc" Then
+        ElseIf DisStruture(0) = "Percent Inc" Then
             DVLMarkup1 = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_Markup1).Value, ConfInventoryVij.ItemDiscountPriceDecimal)
             DVLMarkAmt1 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup1 / 100, ConfInventoryVij.ItemPriceDecimal)
             KpGridW1.Grid.Rows(GridRowIndex).Cells(GrdTag_MarkAmt1).Value = GlobalConstant.KPCurrencyFormat(DVLMarkAmt1, ConfInventoryVij.ItemPriceDecimal)
@@ -450,7 +450,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(1) = "Percent" And DisValueOn(1) = "Item ListPrice" Then
             DVLMarkAmt2 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup2 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLMarkup2) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(1) = "Percent" And DisValueOn(1) = "Percent Inc" Then
+        ElseIf DisStruture(1) = "Percent Inc" Then
             DVLMarkAmt2 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLMarkup2 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(1) = "Main Qty" Then
             DVLMarkAmt2 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLMarkup2) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -483,7 +483,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(2) = "Percent" And DisValueOn(2) = "Item ListPrice" Then
             DVLMarkAmt3 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup3 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLMarkup3) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(2) = "Percent" And DisValueOn(2) = "Percent Inc" Then
+        ElseIf DisStruture(2) = "Percent Inc" Then
             DVLMarkAmt3 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLMarkup3 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(2) = "Main Qty" Then
             DVLMarkAmt3 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLMarkup3) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -516,7 +516,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(3) = "Percent" And DisValueOn(3) = "Item ListPrice" Then
             DVLMarkAmt4 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup4 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLMarkup4) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(3) = "Percent" And DisValueOn(3) = "Percent Inc" Then
+        ElseIf DisStruture(3) = "Percent Inc" Then
             DVLMarkAmt4 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLMarkup4 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(3) = "Main Qty" Then
             DVLMarkAmt4 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLMarkup4) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)
@@ -549,7 +549,7 @@ Partial Public Class frmInventryVch_ReStr
         ElseIf DisStruture(4) = "Percent" And DisValueOn(4) = "Item ListPrice" Then
             DVLMarkAmt5 = GlobalConstant.KPCurrencyFormat(DVLItemListPriceAU * DVLMarkup5 / 100, ConfInventoryVij.ItemPriceDecimal)
             TempContraAmt = GlobalConstant.KPCurrencyFormat(TempContraAmt + ((DVLItemListPriceAU * DVLMarkup5) / 100) * ItemSubUnitQty, 2)
-        ElseIf DisStruture(4) = "Percent" And DisValueOn(4) = "Percent Inc" Then
+        ElseIf DisStruture(4) = "Percent Inc" Then
             DVLMarkAmt5 = GlobalConstant.KPCurrencyFormat(DVLBasicRateOfMU * DVLMarkup5 / 100, ConfInventoryVij.ItemPriceDecimal)
         ElseIf DisStruture(4) = "Main Qty" Then
             DVLMarkAmt5 = GlobalConstant.KPCurrencyFormat((ItemMainQty * DVLMarkup5) / ItemSubUnitQty, ConfInventoryVij.ItemPriceDecimal)

@@ -96,37 +96,37 @@ Partial Public Class frmInventryVch_ReStr
         Dim rs As New ADODB.Recordset
         Dim strSql As String
         ' Existing serial rows for this grid row are deleted first, so scanning again replaces the
-        ' entry instead of adding a second one. The row key here is row index + 1, with no 1000
-        ' offset.
-        rs = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemSerialNumer where  FormID = '" & FormID.ToString & "' and VchItemSN = " & GridRowIndex + 1 & " ")
+        ' entry instead of adding a second one. The row key here is 1000 + row index + 1, as for
+        ' every consumed row.
+        rs = C_EQ.RunTmpSqlQueryExecute("Delete from  VchItemSerialNumer where  FormID = '" & FormID.ToString & "' and VchItemSN = " & 1000 + GridRowIndex + 1 & " ")
         ' Single quotes are doubled so the scanned text stays inside the SQL literal.
         strSql = "SELECT *  FROM ItemSerialNumer  where    SerialNo = '" & Replace(BarcodeSrno, "'", "''") & "'  "
         rs = C_EQ.RunSqlQueryReturn(strSql)
         Try
         While rs.EOF = False
-            ' Values are matched to the table's columns by position, so their order must follow
-            ' the column order of VchItemSerialNumer. Alt and sub quantities are written with the
-            ' sign flipped, so an AltQty of 2 is stored as -2. Text fields go through
-            ' SqlTextLiteral.
+            ' Values are matched to the column list by position, so their order must follow that
+            ' list. Alt and sub quantities are written with the sign flipped, so an AltQty of 2 is
+            ' stored as -2. Text fields go through SqlTextLiteral.
             C_EQ.RunTmpSqlQueryExecute("Insert into  VchItemSerialNumer " & _
+                        "(FormID, vchcode, vchtype, VchNo, VchItemSN, Dated, ItemCode, MCCode, bincode, GridSN, SerialNo, AutoSrNo, MonthVal, WarrantyMonth, MainQty, AltQty, SubQty, MRP, SalePrice1, SalePrice2, SalePrice3, Des1, Des2, Des3, Des4, Des5, Des6, Des7, Des8, Des9, Des10, Des11, Des12, Des13, Des14, Des15, Des16, Des17, Des18, Des19, Des20, v1, v2, v3, v4, v5, Supplier) " & _
                         "VALUES (" & _
                         " '" & FormID & "'," & _
                         "" & ModVchCode & "," & _
                         "" & _
                         InventryVchtype & "," & _
                         "''," & _
-                        " " & KpGridW1.Grid.CurrentCell.RowIndex + 1 & _
+                        " " & 1000 + GridRowIndex + 1 & _
                         " ," & _
                         "#" & Format(vchData.VchDate, "dd-MMM-yyyy") & "# , " & _
-                        "" & vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).ItemCode & "," & _
+                        "" & rs.Fields("ItemCode").Value & "," & _
                         "" & vchData.MatCent & " ," & _
-                        "" & vchData.GridInfo(KpGridW1.Grid.CurrentCell.RowIndex).udtVchItemMCBinRef(0).Bin & " , " & _
+                        "" & rs.Fields("BinCode").Value & " , " & _
                         "" & 1 & ", '" & _
                         "" & SqlTextLiteral(rs.Fields("SerialNo").Value) & "', 0, " & _
                         "" & Month(CompanyInfoIxdatix.FYBegin) & "," & _
-                        "" & 1 & ", -1,0," & _
-                        "" & rs.Fields("AltQty").Value * -1 & ",0 ," & _
-                        "" & rs.Fields("SubQty").Value * -1 & ",0, " & _
+                        "" & 1 & ", -1," & _
+                        "" & rs.Fields("AltQty").Value * -1 & " ," & _
+                        "" & rs.Fields("SubQty").Value * -1 & ", " & _
                         rs.Fields("MRP").Value & ", " & _
                         rs.Fields("SalePrice1").Value & ", " & _
                         rs.Fields("SalePrice2").Value & " ," & _

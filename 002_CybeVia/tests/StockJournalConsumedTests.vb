@@ -83,4 +83,36 @@ Public Class StockJournalConsumedTests
             End Try
         End Using
     End Sub
+
+    ' Stock Journal > Add: a serial scanned onto the second consumed line while the item grid stays on its first line is
+    ' recorded under that consumed line's key (1000 + its line number: 1002) with the serial's own item and bin.
+    <Fact>
+    Public Sub SerialScannedOnAConsumedLine_IsRecordedUnderThatLine()
+        TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Jrnl Drill", .MCName = 201, .MainSalePrice = "50", .MainPurPrice = 50}, Nothing, Nothing)
+        Dim Item As Long = CLng(TestCompany.Rows("Select Code from Master1 where Name = 'Jrnl Drill'").Fields("Code").Value)
+        GlobalConstant.KP_Query("Delete from ItemSerialNumer where SerialNo = 'JDS-1'", 1)
+        GlobalConstant.KP_Query("Insert into ItemSerialNumer (vchcode, ItemCode, MCCode, BinCode, SerialNo, MainQty, AltQty, SubQty, MRP, SalePrice1, SalePrice2, SalePrice3, V1, V2, V3, V4, V5) values (0, ?, 201, 77, 'JDS-1', 1, 1, 1, 60, 50, 50, 50, 0, 0, 0, 0, 0)", 1, Item)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 8, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 8)}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim FormID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(Tag("GrdTag_ItmName"))
+                F.KpGridConsumed.Grid.CurrentCell = F.KpGridConsumed.Grid.Rows(1).Cells(Tag("GrdTag_ItmName"))
+                F.ListMastersConsumed.TextBox1.Text = "Jrnl Drill"
+                F.GetType().GetMethod("ListMastersConsumed_ItemToRow", Flags).Invoke(F, Nothing)
+                F.GetType().GetMethod("BarcodeSrno_setting_Consumed", Flags).Invoke(F, {"JDS-1", 1, 0, Item})
+                Dim Rs As ADODB.Recordset = GlobalConstant.KP_Query("Select VchItemSN, ItemCode, bincode from VchItemSerialNumer where FormID = ?", 2, FormID)
+                Assert.Equal({1002.0, CDbl(Item), 77.0}, {CDbl(Rs.Fields("VchItemSN").Value), CDbl(Rs.Fields("ItemCode").Value), CDbl(Rs.Fields("bincode").Value)})
+            Finally
+                F.Close() : F.Dispose()
+                GlobalConstant.KP_Query("Delete from ItemSerialNumer where SerialNo = 'JDS-1'", 1)
+            End Try
+        End Using
+    End Sub
 End Class

@@ -583,21 +583,6 @@ Partial Public Class frmInventryVch
         If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = Nothing Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = "0.00"
         If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = Nothing Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = "0.00"
 
-        ' Converted values are base amount × rate. Example: 1000 × 0.012 gives 12. Only the IGST
-        ' figure is rounded here; the others keep full precision.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
-
-
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
-        ' The multi-currency tax and net amounts are copied here, before the mode-specific pass
-        ' below rewrites TaxAmt and NetAmt. They keep the values from the earlier steps, not the
-        ' final ones. Move this block below that pass if they must match.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
 
         ' Final pass by tax mode. For tax-inclusive, non-MRP entry with TypeTrans 1, TaxAmt ends
         ' as 0 whatever the dialog branch above left in it.
@@ -628,6 +613,18 @@ Partial Public Class frmInventryVch
 
         End If
         If STypes.TaxType = 0 Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value
+        ' Converted values are base amount × rate. Example: 1000 × 0.012 gives 12. Only the IGST
+        ' figure is rounded here; the others keep full precision.
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
+
+
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
 
         ' Keeps the handler below from running after a successful pass.
         Exit Sub

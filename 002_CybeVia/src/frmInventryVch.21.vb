@@ -10,7 +10,7 @@ Partial Public Class frmInventryVch
     ''' <summary>
     ''' Recomputes one grid row after the column ColNumber has been edited. The order is: tax
     ''' amounts; price-driven amounts; quantity conversions between main, alt and sub units; free
-    ''' quantities; currency copies; a final tax pass; and NetAmt. Any exception is caught and
+    ''' quantities; a final tax pass; NetAmt; and currency copies. Any exception is caught and
     ''' dropped. Cells written before the failing step keep their new values, and UpdateRowSetting
     ''' is not reached.
     ''' </summary>
@@ -608,21 +608,6 @@ Partial Public Class frmInventryVch
                 End If
             End If
 
-            ' The foreign-currency cells are filled here, before the final tax pass and the NetAmt
-            ' step below. They therefore hold the amounts as they stand at this point, not the
-            ' values those later steps write. Only the IGST figure is rounded to 2 places; the
-            ' other products keep full precision. Example: AmtBeforTax 1000 at rate 0.5 gives 500.
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyCode).Value = tmpCurrencyCode
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyRate).Value = tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
-
-            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
             ' Final tax pass. Inclusive pricing with TypeTrans 1 keeps the amounts worked out
             ' above unchanged.
             If STypes.TaxType = 2 And (STypes.TaxInclu = True And STypes.CalMRP = False) And STypes.TypeTrans = 1 Then
@@ -675,6 +660,20 @@ Partial Public Class frmInventryVch
             If STypes.TaxType = 0 Then
                 KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value
             End If
+            ' The foreign-currency cells are filled last, after the final tax pass and the NetAmt
+            ' step, so they carry the amounts those steps wrote. Only the IGST figure is rounded to 2
+            ' places; the other products keep full precision. Example: AmtBeforTax 1000 at rate 0.5 gives 500.
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyCode).Value = tmpCurrencyCode
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyRate).Value = tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
+
+            KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
             ' This is the last step. It is passed the grid's current column index, not ColNumber.
             UpdateRowSetting(rowindex, KpGridW1.Grid.CurrentCell.ColumnIndex, 0)
         Catch ex As Exception

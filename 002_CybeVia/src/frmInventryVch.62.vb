@@ -10,8 +10,8 @@ Partial Public Class frmInventryVch
     ''' Recalculates one grid row after the cell in column ColNumber changes. When fromCurrentRow is
     ''' False, the row is the grid's current row. That index is written back to the caller's
     ''' RowNumber, because the parameter is ByRef. The steps run in a fixed order: tax split, price
-    ''' edits, the quantity cascade between main, alt and sub units, free quantities, currency
-    ''' copies, and finally the closing tax block. Each later step reads cells that the earlier ones
+    ''' edits, the quantity cascade between main, alt and sub units, free quantities, the closing
+    ''' tax block, and finally the currency copies. Each later step reads cells that the earlier ones
     ''' wrote.
     ''' </summary>
     Private Sub GridCellEditCalculate(ByRef ColNumber As Integer, Optional ByRef RowNumber As Integer = 0, Optional ByRef fromCurrentRow As Boolean = False)
@@ -1254,17 +1254,6 @@ Partial Public Class frmInventryVch
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = "0.00"
         End If
 
-        ' These currency copies are taken before the closing tax block below rewrites the tax,
-        ' taxable and net amounts. They carry the values as they stand at this point. Each one is
-        ' the base-currency cell times tmpCurrencyConRate, so 1000 at a rate of 0.5 gives 500.
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
 
 
         ' This is the closing tax block, keyed on Region, TaxType, TaxInclu and CalMRP; TypeTrans
@@ -1320,6 +1309,17 @@ Partial Public Class frmInventryVch
         If STypes.TaxType = 0 Then
             KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value
         End If
+        ' These currency copies are taken after the closing tax block above has rewritten the tax,
+        ' taxable and net amounts, so they carry the final values. Each one is the base-currency
+        ' cell times tmpCurrencyConRate, so 1000 at a rate of 0.5 gives 500.
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * tmpCurrencyConRate, 2)
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * tmpCurrencyConRate
         ' This keeps normal completion from falling into the error handler.
         Exit Sub
 err_Renamed:

@@ -496,24 +496,6 @@ Partial Public Class frmInventryVch_ReStr
         ' on the net-amount path above.
         If KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = Nothing Then KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = "0.00"
 
-        ' Foreign-currency values are base values × tmpCurrencyConRate. Example: NetAmt 1180 at
-        ' rate 0.5 gives 590. Only the IGST conversion is rounded to 2 decimals; the others keep
-        ' full precision.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
-
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-
-        ' These foreign-currency totals are taken before the tax-mode block below. That block can
-        ' still zero TaxAmt, or recompute it and NetAmt, so in those modes the _MultiCurr columns
-        ' hold the values from before that final pass.
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
-
-        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
-
         ' Tax-mode table for TaxType 2: inclusive sales (TaxInclu True, CalMRP False, TypeTrans 1)
         ' zero TaxAmt. Exclusive with TypeTrans 0 adds IGST on top. Exclusive with TypeTrans 1
         ' recomputes CGST and SGST. Every other mode zeroes IGST, cess and TaxAmt.
@@ -560,6 +542,21 @@ Partial Public Class frmInventryVch_ReStr
         If STypes.TaxType = 0 Then   'N/A
             KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value
         End If
+
+        ' Foreign-currency values are base values × tmpCurrencyConRate. Example: NetAmt 1180 at
+        ' rate 0.5 gives 590. Only the IGST conversion is rounded to 2 decimals; the others keep
+        ' full precision.
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = GlobalConstant.KPCurrencyFormat(KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
+
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
+
+        KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridConsumed.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
         ' Needed so that normal flow does not fall through into the error handler.
         Exit Sub
 err_Renamed:

@@ -615,25 +615,6 @@ Partial Public Class frmInventryVch_ReStr
         ' row recalculated now gets the rate current at the time of the call.
         KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CurrencyRate).Value = GlobalConstant.tmpCurrencyConRate
 
-        ' These foreign-currency copies are taken before the tax and net amount are recalculated
-        ' at the end of this sub. They hold the values as they stand at this point; UpdateRowSetting,
-        ' the last step, takes the tax and net copies again. Example: 1000 at rate 0.5 gives
-        ' 500.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
-        ' Only the IGST copy is rounded to 2 places. The other foreign-currency cells keep full
-        ' precision.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-
-
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
-        ' Uses NetAmt as it stands now. The net amount is set again at the end of this sub, after
-        ' this copy is taken.
-        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
-
         ' This configuration keeps the tax figures already set above. Only the net amount step
         ' below treats it differently.
         If STypes.TaxType = 2 And STypes.TaxInclu = True And STypes.CalMRP = False And STypes.TypeTrans = 1 Then
@@ -683,6 +664,22 @@ Partial Public Class frmInventryVch_ReStr
         If STypes.TaxType = 0 Then
             KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value
         End If
+
+        ' These foreign-currency copies are taken after the tax and net amount are recalculated
+        ' above, so they hold the values those steps wrote. Example: 1000 at rate 0.5 gives
+        ' 500.
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
+        ' Only the IGST copy is rounded to 2 places. The other foreign-currency cells keep full
+        ' precision.
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt_MultiCurr).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+
+
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(rowindex).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
 
         ' Passes the grid's current column, not ColNumber. It runs only when every earlier step
         ' finished without error.

@@ -1093,18 +1093,6 @@ List:
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = Nothing Then KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value = "0.00"
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = Nothing Then KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value = "0.00"
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = Nothing Then KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTPer).Value = "0.00"
-        ' The _MultiCurr cells are filled here, before the tax block below rewrites IGSTAmt,
-        ' TaxAmt and NetAmt, so they carry the values as they stand at this point. Moving this
-        ' block after the tax pass would change them. Only the IGST product is rounded; the others
-        ' keep the full product. Example: AmtBeforTax 1000 at a rate of 0.5 gives 500.
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
-        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
 
         ' Final tax pass. Region 1 uses IGST plus cess, and Region 0 uses CGST and SGST plus cess.
         ' With TaxInclu the tax is taken out of AmtBeforTax; otherwise it is added on top.
@@ -1155,6 +1143,17 @@ List:
         ' This runs after the block above, so with TaxType 0 the zero TaxAmt is replaced by
         ' NetAmt.
         If STypes.TaxType = 0 Then KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value
+        ' The _MultiCurr cells are filled here, after the tax block above has rewritten IGSTAmt,
+        ' TaxAmt and NetAmt, so they carry the final values. Only the IGST product is rounded; the
+        ' others keep the full product. Example: AmtBeforTax 1000 at a rate of 0.5 gives 500.
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_AmtBeforTax).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt_MultiCurr).Value = GlobalConstant.KPCurrencyFormat(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_IGSTAmt).Value * GlobalConstant.tmpCurrencyConRate, 2)
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ACessIGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_CGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_SGSTAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_TaxAmt).Value * GlobalConstant.tmpCurrencyConRate
+        KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt_MultiCurr).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetAmt).Value * GlobalConstant.tmpCurrencyConRate
         Exit Sub
 ' The message shows Err.Description. Err.Clear resets the error state before the method returns.
 err_priceq:

@@ -580,7 +580,7 @@ Partial Public Class frmInventryVch
             ' VAT, CGST or SGST row. XAmt2 totals TaxAmount over all sundries. XAmt is null when
             ' no such tax row exists or nothing precedes it.
             RsWork = C_EQ.RunTmpSqlQueryReturn("Select Amount" &
-            ",(Select sum(Amount) from Bsuninfo as b where  FormID = '" & FormID & "' and   Srno < (SELECT top 1 Srno from bsuninfo where  FormID = '" & FormID & "' and    Amount <> 0 and (Nature   = " & BSNature_IGST & " or Nature   = " & BSNature_VAT & " or Nature   = " & BSNature_CGST & " or Nature   = " & BSNature_SGST & " )  )) as XAmt" &
+            ",(Select sum(Amount) from Bsuninfo as b where  FormID = '" & FormID & "' and   Srno < (SELECT top 1 Srno from bsuninfo where  FormID = '" & FormID & "' and    Amount <> 0 and (Nature   = " & BSNature_IGST & " or Nature   = " & BSNature_VAT & " or Nature   = " & BSNature_CGST & " or Nature   = " & BSNature_SGST & " ) order by Srno )) as XAmt" &
             ",(Select sum(TaxAmount) from Bsuninfo as c where  FormID = '" & FormID & "' ) as XAmt2" & _
             ",(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt " & _
             " from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1")

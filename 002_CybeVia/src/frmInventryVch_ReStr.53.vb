@@ -598,7 +598,7 @@ Partial Public Class frmInventryVch_ReStr
             ' In this path XAmt sums Amount, not TaxAmount, over lines whose Srno is below that of
             ' a non-zero IGST, VAT, CGST or SGST line. XAmt2 is the TaxAmount over all lines.
             tmprs = C_EQ.RunTmpSqlQueryReturn("Select Amount," & _
-                        "(Select sum(Amount) from Bsuninfo as b where  FormID = '" & FormID & "' and   Srno < (SELECT top 1 Srno from bsuninfo where  FormID = '" & FormID & "' and    Amount <> 0 and (Nature   = " & BSNature_IGST & " or Nature   = " & BSNature_VAT & " or Nature   = " & BSNature_CGST & " or Nature   = " & BSNature_SGST & " )  )) as XAmt," & _
+                        "(Select sum(Amount) from Bsuninfo as b where  FormID = '" & FormID & "' and   Srno < (SELECT top 1 Srno from bsuninfo where  FormID = '" & FormID & "' and    Amount <> 0 and (Nature   = " & BSNature_IGST & " or Nature   = " & BSNature_VAT & " or Nature   = " & BSNature_CGST & " or Nature   = " & BSNature_SGST & " ) order by Srno )) as XAmt," & _
                         "(Select sum(TaxAmount) from Bsuninfo as c where  FormID = '" & FormID & "' ) as XAmt2," & _
                         "(Select sum(ZeroTax) from Bsuninfo where  FormID = '" & FormID & "' ) as ZAmt  from Bsuninfo where  FormID = '" & FormID & "' and  Srno = -1", 1)
 

@@ -63,6 +63,31 @@ Public Class VchWiseTaxTests
             End Try
         End Using
     End Sub
+    ' A VAT-type voucher of 1000 whose sundries are, by serial, 100 freight, a 40 VAT row and a 50 VAT row, the last one
+    ' entered first: the goods' CM2 takes the bill up to the first VAT row by serial, 1000 + 100 = 1100 on its 1000.
+    <Fact>
+    Public Sub VatTypeSundries_CM2StopsAtTheFirstTaxRowBySerial()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Dim Rate As Double = GlobalConstant.tmpCurrencyConRate
+        Try
+            Dim ID As String = "VWCM"
+            F.GetType().GetField("FormID", Flags).SetValue(F, ID)
+            F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 1, .Region = 1})
+            F.GetType().GetField("oneTimeActivate", Flags).SetValue(F, True)
+            GlobalConstant.tmpCurrencyConRate = 1
+            For Each R In {({-1, 0, 1000}), ({3, GlobalConstant.BSNature_VAT, 50}), ({1, 0, 100}), ({2, GlobalConstant.BSNature_VAT, 40})}
+                GlobalConstant.KP_Query("Insert into BSunInfo (FormID, SrNo, Nature, Amount, TaxAmount, ZeroTax) values (?, ?, ?, ?, 0, 0)", 2, ID, R(0), R(1), R(2))
+            Next
+            GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, ActualAmt) values (?, 0, 0, 1000)", 2, ID)
+            F.GetType().GetMethod("UpdateGSTTax", Flags).Invoke(F, {True})
+            Assert.Equal(1100.0, CDbl(GlobalConstant.KP_Query("Select CM2 from GSTSummary where FormID = ?", 2, ID).Fields("CM2").Value))
+        Finally
+            GlobalConstant.tmpCurrencyConRate = Rate
+            F.Dispose()
+        End Try
+    End Sub
     ' F2 on a local type's voucher with a CGST row: the local region is RegionsInfo's Abroad, so the save asks nothing of
     ' a wrong tax type (CGST/SGST is asked of only on an inter-state, India, type).
     <Fact>

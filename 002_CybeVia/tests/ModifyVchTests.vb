@@ -68,16 +68,19 @@ Public Class ModifyVchTests
         Line.MoveNext()
         Assert.Equal({22.5, 22.5, 45, 945}, {"CGSTAmt", "SGSTAmt", "TaxAmt", "NetAmt"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
     End Sub
-    ' Sale type changed to a tax-inclusive MRP type within the state (ChangeTypeToGst): 2 x 590 at 9% CGST and 9% SGST
-    ' backs 180 of tax out of the 1180, 90 to CGST and 90 to SGST (not 180 to each).
-    <Fact>
-    Public Sub MrpInclusiveLocalType_SplitsTheTaxBetweenCGSTAndSGST()
+    ' Sale type changed to a tax-inclusive MRP type (ChangeTypeToGst), 2 x 590 at 18% on a voucher in a foreign currency
+    ' at 0.5: 180 of tax is backed out of the 1180. Within the state CGST and SGST take 90 each (not 180 each), 45 in the
+    ' currency; inter-state IGST takes the 180, 90 in the currency.
+    <Theory>
+    <InlineData(0, "CGSTAmt", "SGSTAmt", 90.0)>
+    <InlineData(1, "IGSTAmt", "GSTIGST_AMT", 180.0)>
+    Public Sub MrpInclusiveType_BacksTheTaxOutOfTheMrpByRate(Region As Integer, Tax As String, Tax2 As String, Amt As Double)
         TestCompany.Open()
         Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
         F.GetType().GetField("FormID", Flags).SetValue(F, "MVMR")
-        F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 2, .Region = 0, .TaxInclu = True, .CalMRP = True, .TaxMRPMode = 0})
-        GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, ListPriceMU, NetPriceAllUnit, CurrencyRate, ItemOrginalTaxCategory_IGST, ItemOrginalTaxCategory_CGST, ItemOrginalTaxCategory_SGST) values ('MVMR', 0, 2, 590, 590, 1, 18, 9, 9)", 2)
+        F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 2, .Region = Region, .TaxInclu = True, .CalMRP = True, .TaxMRPMode = 0})
+        GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, ListPriceMU, NetPriceAllUnit, CurrencyRate, ItemOrginalTaxCategory_IGST, ItemOrginalTaxCategory_CGST, ItemOrginalTaxCategory_SGST) values ('MVMR', 0, 2, 590, 590, 0.5, 18, 9, 9)", 2)
         Using T As New Timer With {.Interval = 200}
             AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
             T.Start()
@@ -87,8 +90,8 @@ Public Class ModifyVchTests
                 F.Dispose()
             End Try
         End Using
-        Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select CGSTAmt, SGSTAmt, GSTCGST_AMT, GSTSGST_AMT from Tran2 where FormID = 'MVMR'", 2)
-        Assert.Equal({90.0, 90.0, 90.0, 90.0}, {"CGSTAmt", "SGSTAmt", "GSTCGST_AMT", "GSTSGST_AMT"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
+        Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select * from Tran2 where FormID = 'MVMR'", 2)
+        Assert.Equal({Amt, Amt, Amt / 2}, {Tax, Tax2, Tax & "_MultiCurr"}.Select(Function(C) Math.Round(CDbl(Line.Fields(C).Value), 6)))
     End Sub
     ' Sales > Add on L/GST-ItemWise, a line of 10 of an item at 5% GST whose Net Amt is typed as 850 (GridCellEditCalculate,
     ' its tax dialog closed): CGST and SGST 21.25 each on the 850, tax 42.50, and no IGST on the local line.

@@ -111,6 +111,8 @@ Public Class CreateCompanyTests
                 GetType(frmEditCompany).GetMethod("cmdSave_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.cmdSave, EventArgs.Empty})
             End Using
             Assert.True(CBool(GALRAZO.GlobalConstant.KP_Query("select EnableSHE from CompanyInfo", 0).Fields(0).Value), Said)
+            ' and the company it reloads still starts the voucher date boxes' year at its books' start
+            Assert.Equal(NewGlobalConstant.CompanyInfoIxdatix.BooksFrom, NewGlobalConstant.CompanyInfoIxdatix.BooksFrom_Roman)
         Finally
             GALRAZO.GlobalConstant.KP_Query("update CompanyInfo set EnableSHE = ?", 0, WasShe)
             NewGlobalConstant.CompanyInfoIxdatix = WasInfo : NewGlobalConstant.LoadDetails = WasFy

@@ -85,11 +85,11 @@ Partial Public Class frmInventryVch
                 Do While Not rsOld.EOF
                     vchData.GridInfo(tmpR1).ListPriceMU = rsOld.Fields("v3").Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = rsOld.Fields("v3").Value
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     vchData.GridInfo(tmpR1).ListPriceMU = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value
-                    C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails SET MainPrice= " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & "  where FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
+                    C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails SET MainPrice= " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & KPCurrencyFormat(rsOld.Fields("v3").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & "  where FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
                     rsOld.MoveNext()
                 Loop
             ElseIf vchData.ParameterPriceLst = 3 Then
@@ -105,11 +105,11 @@ Partial Public Class frmInventryVch
 
                     vchData.GridInfo(tmpR1).ListPriceMU = rsOld.Fields("v4").Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = rsOld.Fields("v4").Value
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value = KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                    KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                     vchData.GridInfo(tmpR1).ListPriceMU = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_ListPriceMU).Value
                     vchData.GridInfo(tmpR1).NetPriceAllUnit = KpGridW1.Grid.Rows(tmpR1).Cells(GrdTag_NetPriceAllUnit).Value
-                    C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails SET MainPrice= " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & KPCurrencyFormat(rsOld.Fields("v2").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & "  where FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
+                    C_EQ.RunTmpSqlQueryExecute("update  VchItemParameterDetails SET MainPrice= " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , AltPrice = " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SubPrice = " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice1 = " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice2 = " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & " , SalePrice3 = " & KPCurrencyFormat(rsOld.Fields("v4").Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal) & "  where FormID = '" & FormID & "' and ItemSrno = " & GridRowIndex + 1 & " ", 1)
                     rsOld.MoveNext()
                 Loop
             End If

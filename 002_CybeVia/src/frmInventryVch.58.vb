@@ -444,9 +444,10 @@ Partial Public Class frmInventryVch
         End If
 
         ' When the line's Unit matches one of the three units, this replaces the running ListPrice
-        ' with that unit's list price cell. From here on the steps start from the cell value, not
-        ' from what the discount slots left. The per-unit net price cells written above keep their
-        ' values.
+        ' with that unit's list price cell, which ListPriceAllUnit takes. When that Unit is also
+        ' the pricing unit, the discounted price the slots left is taken back after it, so the
+        ' steps below start from it. The per-unit net price cells written above keep their values.
+        Dim DiscountedPrice As Double = ListPrice
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
 
             ListPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value
@@ -465,6 +466,7 @@ Partial Public Class frmInventryVch
         ' ListPriceAllUnit takes 2 decimals while NetPriceAllUnit uses the configured item price
         ' decimals, so the two cells can differ in rounding.
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAllUnit).Value = KPCurrencyFormat(ListPrice, 2)
+        If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then ListPrice = DiscountedPrice
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(ListPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         TempListPrice = ListPrice

@@ -436,9 +436,11 @@ Partial Public Class frmInventryVch_ReStr
 
 
         ' ItemPrice is reset here to the list price of the line's Unit, whichever branch ran
-        ' above. Values from the discount steps reach the rest of the method only through the grid
-        ' cells they wrote. If Unit matches none of the three units, ItemPrice keeps its last
+        ' above, and ListPriceAllUnit takes it. When the line has a structure and that Unit is also
+        ' the pricing unit, the discounted price the steps left is taken back after it for the
+        ' rest of the method. If Unit matches none of the three units, ItemPrice keeps its last
         ' value.
+        Dim DiscountedPrice As Double = ItemPrice
         If KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_MainUnit).Value Then
             ItemPrice = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceMU).Value
             ItemmrP = ItemPrice
@@ -450,6 +452,7 @@ Partial Public Class frmInventryVch_ReStr
         ' ListPriceAllUnit is kept at 2 places, while NetPriceAllUnit uses the configured item
         ' price decimals.
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_ListPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, 2)
+        If Len(KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_DisStructure).Value) > 0 And KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_PerUnitSelection).Value Then ItemPrice = DiscountedPrice
         KpGridW1.Grid.Rows(RowNumber).Cells(GrdTag_NetPriceAllUnit).Value = GlobalConstant.KPCurrencyFormat(ItemPrice, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
 
         ItemmrP = ItemPrice

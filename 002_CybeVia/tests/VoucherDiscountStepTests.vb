@@ -6,7 +6,8 @@ Imports Xunit
 
 ' Sales > Add on a series with Item-wise Discount on a structure of two steps, 10% of the item price and a
 ' multiplication factor, and no markup: a line of 10 at 100 with 10 typed in Discount1 (Enter) is worth 900 in its
-' working tran2 row; the markup steps do not take the discount structure's step kinds.
+' working tran2 row, and still is when the line is worked again from its structure; the markup steps do not take
+' the discount structure's step kinds.
 Public Class VoucherDiscountStepTests
     <Fact>
     Public Sub DiscountStepKinds_AreNotTakenByTheMarkups()
@@ -42,6 +43,10 @@ Public Class VoucherDiscountStepTests
                 Enter("GrdTag_Discount1", "10")
                 Dim Line As ADODB.Recordset = GlobalConstant.KP_Query("Select NetAmt from Tran2 where FormID = '" & CStr(F.GetType().GetField("FormID", Flags).GetValue(F)) & "' and SrNo = 0", 2)
                 Assert.Equal(900.0, CDbl(Line.Fields("NetAmt").Value))
+                ' Working the line again from its structure (as a price list change does) keeps the discount.
+                F.GetType().GetMethod("CalculateDis", Flags).Invoke(F, {0, True})
+                Line = GlobalConstant.KP_Query("Select NetAmt, AfterDiscount from Tran2 where FormID = '" & CStr(F.GetType().GetField("FormID", Flags).GetValue(F)) & "' and SrNo = 0", 2)
+                Assert.Equal({900.0, 90.0, 100.0}, {CDbl(Line.Fields("NetAmt").Value), CDbl(Line.Fields("AfterDiscount").Value), CDbl(Row.Cells(Tag("GrdTag_ListPriceAllUnit")).Value)})
             End Using
         Finally
             GlobalConstant.C_Config.SaveSeriesPlain(258, Before)

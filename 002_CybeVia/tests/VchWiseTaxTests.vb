@@ -88,6 +88,25 @@ Public Class VchWiseTaxTests
             F.Dispose()
         End Try
     End Sub
+    ' Sales > Add, a line of 1000 and a bill sundry of 50 that affects the cost of goods: the line's cost after sundries
+    ' is 1050.
+    <Fact>
+    Public Sub SundryAffectingGoods_ReachesTheLineCost()
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Try
+            F.Show()
+            Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+            F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0})
+            GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty, NotionalAmt, NetAmt, NetPriceAllUnit, ItemDisStrature, ItemMarkStrature) values (?, 0, 10, 0, 1000, 100, 0, 0)", 2, ID)
+            GlobalConstant.KP_Query("Insert into BSunInfo (FormID, SrNo, BSCode, Amount, AffectGoodsInSale) values (?, 0, 1162, 50, -1)", 2, ID)
+            F.GetType().GetMethod("CalculateBinNetValue", Flags).Invoke(F, Nothing)
+            Assert.Equal(1050.0, CDbl(GlobalConstant.KP_Query("Select ItemCostPriceBSundryAdjustment from Tran2 where FormID = ? and SrNo = 0", 2, ID).Fields(0).Value))
+        Finally
+            F.Close() : F.Dispose()
+        End Try
+    End Sub
     ' F2 on a local type's voucher with a CGST row: the local region is RegionsInfo's Abroad, so the save asks nothing of
     ' a wrong tax type (CGST/SGST is asked of only on an inter-state, India, type).
     <Fact>

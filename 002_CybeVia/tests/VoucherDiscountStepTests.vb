@@ -93,4 +93,27 @@ Public Class VoucherDiscountStepTests
             GlobalConstant.KP_Query("Delete from DisStructure where mastercode = 9602", 1)
         End Try
     End Sub
+    ' Update Discount on a line of 2 Box (12 Pcs a box) at 120 a box, priced per Pcs, with a 10% item price step: the
+    ' amount is 2 boxes at 108, 216.
+    <Fact>
+    Public Sub UpdateDiscount_AltUnitLinePricedPerMainUnit_AmountIsFromAltQty()
+        TestCompany.Open()
+        GlobalConstant.KP_Query("Delete from DisStructure where mastercode = 9602", 1)
+        GlobalConstant.KP_Query("Insert into DisStructure (mastercode, srno, discaption, naturedisc, ValueCalOn, accpost, accheadpost, AffectCostGoods) values (9602, 1, 'Trade', 0, 0, 0, 0, 0)", 1)
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Try
+            Using F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+                F.Show()
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                For Each C In {({"MainUnit", "Pcs"}), ({"AltUnit", "Box"}), ({"SubUnit", ""}), ({"Unit", "Box"}), ({"PerUnitSelection", "Pcs"}), ({"DisStructure", "9602"}), ({"Discount1", "10"}), ({"ListPriceMU", "10"}), ({"ListPriceAU", "120"}), ({"Qty", "2"}), ({"AltQty", "2"}), ({"MainQty", "24"}), ({"NetAmt", "0"})}
+                    Row.Cells(Tag("GrdTag_" & C(0))).Value = C(1)
+                Next
+                F.GetType().GetMethod("CalculateDis_Re", Flags).Invoke(F, {0, True})
+                Assert.Equal(216.0, CDbl(Row.Cells(Tag("GrdTag_NetAmt")).Value))
+            End Using
+        Finally
+            GlobalConstant.KP_Query("Delete from DisStructure where mastercode = 9602", 1)
+        End Try
+    End Sub
 End Class

@@ -267,6 +267,40 @@ Public Class ParameterVoucherTests
         End Using
     End Sub
 
+    ' A barcode scanned on a sale line with parameter price list 2, its batch priced date-wise at 21, 22 and 23 (v2, v3 and
+    ' v4): the line and its parameter row take list 2's 22, not the first list's 21.
+    <Fact>
+    Public Sub BarcodeScanned_PriceList2_TakesThatListsDateWisePrice()
+        GALRAZO.Tests.TestCompany.Open()
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Para Lungi", .MCName = 201}, Nothing, Nothing)
+        Dim Item As Long = CLng(GALRAZO.Tests.TestCompany.Rows("Select Code from Master1 where Name = 'Para Lungi'").Fields("Code").Value)
+        GlobalConstant.KP_Query("Insert into ItemParameterDetails (vchcode, Vchtype, ItemCode, MasterCode1, BinCode, BatchNo, BCN, LotNo, Narration, Para1, MainQty, MainPrice, AltPrice, SubPrice, MRP, SalePrice1, SalePrice2, SalePrice3, ListPrice, Discount, Markup, Amount, Supplier, v1, v3, ExpDated, MfgDated) " &
+                                "values (0, 2, ?, 201, ?, 'PVS-2', 'PVS-2', '', '', '', 5, 10, 10, 10, 12, 11, 11, 11, 10, 0, 0, 50, 1083, 0, 0, ?, ?)", 1, Item, GlobalConstant.C_MS.MasterMC2BinDefCode(201), New Date(2025, 12, 31), New Date(2024, 4, 1))
+        GlobalConstant.KP_Query("Delete from DateWisePriceStracture where UBCBatch = 'PVS-2'", 0)
+        GlobalConstant.KP_Query("Insert into DateWisePriceStracture (Type, ItemCode, Dated, v1, v2, v3, v4, UBCBatch) values (4, ?, ?, 12, 21, 22, 23, 'PVS-2')", 0, Item, New Date(2024, 4, 1))
+        Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 9}, Model As String = CybeVia.CompInfo.KP_Model
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                CybeVia.CompInfo.KP_Model = "Acc_Model"   ' as an Access company reads its dates
+                Dim ID As String = CStr(F.GetType().GetField("FormID", Flags).GetValue(F))
+                Dim Data As Reflection.FieldInfo = F.GetType().GetField("vchData", Flags), Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = Data.GetValue(F)
+                Vch.ParameterPriceLst = 2 : Vch.VchDate = New Date(2024, 4, 10) : Data.SetValue(F, Vch)
+                GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, ItemCode, MatCentCode, MainQty, FreeMU) values (?, 0, ?, 201, 1, 0)", 2, ID, Item)
+                F.KpGridW1.Grid.CurrentCell = F.KpGridW1.Grid.Rows(0).Cells(0)
+                F.GetType().GetMethod("BCNParameter_setting", Flags).Invoke(F, {"PVS-2", 0, Item})
+                Dim Price As Double = CDbl(F.KpGridW1.Grid.Rows(0).Cells(CInt(F.GetType().GetField("GrdTag_ListPriceMU", Flags).GetValue(F))).Value)
+                Assert.Equal({22.0, 22.0}, {Price, CDbl(GlobalConstant.KP_Query("Select MainPrice from VchItemParameterDetails where FormID = ?", 2, ID).Fields(0).Value)})
+            Finally
+                F.Close() : F.Dispose() : CybeVia.CompInfo.KP_Model = Model
+                GlobalConstant.KP_Query("Delete from DateWisePriceStracture where UBCBatch = 'PVS-2'", 0)
+            End Try
+        End Using
+    End Sub
+
     ' On the twin voucher form, a lot picked on a line (LotParameter_setting) and then a barcode scanned on the first
     ' consumed line (BCNParameter_setting_Consumed), their stock rows with the parameter "Ram's": the line's working
     ' row and parameter row (ItemSrno 1) and the consumed line's own parameter row (ItemSrno 1001) keep it.

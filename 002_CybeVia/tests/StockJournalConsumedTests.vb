@@ -115,4 +115,38 @@ Public Class StockJournalConsumedTests
             End Try
         End Using
     End Sub
+    ' Stock Journal > Add with a second store (Jrnl Yard) shown, consumed lines filled from a bill of material: each
+    ' line's bin row takes its stock from Jrnl Yard's bin into Main Store's bin.
+    <Fact>
+    Public Sub ConsumedLinesFromABom_WithASecondStore_GoIntoTheMaterialCentresBin()
+        TestCompany.Open()
+        If TestCompany.Rows("Select Code from Master1 where MasterType = 11 and Name = 'Jrnl Yard'").EOF Then MasterConfig.SetMCMaster(New MasterConfig.udtMasterMC With {.Name = "Jrnl Yard", .PrintName = "Jrnl Yard", .AliasName = ""})
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Jrnl Pot", .MCName = 201}, Nothing, Nothing)
+        MasterConfig.SetItemMaster(New NewMasterService.udtMasterItem With {.Name = "Jrnl Sand", .MCName = 201}, Nothing, Nothing)
+        Dim Code = Function(N As String) CLng(TestCompany.Rows("Select Code from Master1 where Name = '" & N & "'").Fields("Code").Value)
+        Dim Yard As Long = Code("Jrnl Yard")
+        For Each B In {({"990711", "Main Store", "201"}), ({"990712", "Jrnl Yard", CStr(Yard)})}   ' each store's own bin
+            TestCompany.Exec("Insert into Master1 (Code, MasterType, Name, ParentGrp) values (" & B(0) & ", " & GlobalConstant.ConstMasterBin & ", '" & B(1) & "', " & B(2) & ")")
+        Next
+        MasterConfig.SetBomMaster(New MasterConfig.udtMasterBOM With {.Name = "Jrnl Pot BOM", .ItemProduce = Code("Jrnl Pot"), .Qty = "1", .udtMasterBOMRawConsumedDetails = {New MasterConfig.udtMasterBOMRawConsumedDetailsRow With {.MasterCode = Code("Jrnl Sand"), .Qty = 2, .Type = 1, .ParamYesNo = "False"}, New MasterConfig.udtMasterBOMRawConsumedDetailsRow}})
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As New CybeVia.frmInventryVch With {.InventryVchtype = 8, .tmpSeriescode = GlobalConstant.C_MS.MasterSeriesName2Code("Main", 8)}
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            Try
+                F.Show()
+                F.txtMatCent2.Visible = True : F.txtMatCent2.TextBox1.Text = "Jrnl Yard"
+                Dim VchField As FieldInfo = F.GetType().GetField("vchData", Flags)
+                Dim Vch As InventryVoucherUDT.TranSaleVchHeaderDetails = CType(VchField.GetValue(F), InventryVoucherUDT.TranSaleVchHeaderDetails)
+                Vch.MatCent = 201 : VchField.SetValue(F, Vch)
+                F.GetType().GetMethod("F4BomSetting_consumed", Flags).Invoke(F, {"Jrnl Pot BOM", 0, 1.0})
+                Dim Bin As ADODB.Recordset = GlobalConstant.KP_Query("Select MasterCode1, MasterCode2, TargetBin from VchBinItem where FormID = ? and GridSrNo = 1001", 2, CStr(F.GetType().GetField("FormID", Flags).GetValue(F)))
+                Assert.Equal({CDbl(Yard), 990712.0, 990711.0}, {CDbl(Bin.Fields(0).Value), CDbl(Bin.Fields(1).Value), CDbl(Bin.Fields(2).Value)})
+            Finally
+                F.Close() : F.Dispose()
+                TestCompany.Exec("Delete from Master1 where Code in (990711, 990712)")
+            End Try
+        End Using
+    End Sub
 End Class

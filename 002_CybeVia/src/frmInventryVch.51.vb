@@ -160,15 +160,15 @@ Partial Public Class frmInventryVch
                     ' all other types it keeps the sign of the quantity share.
                     If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                         If IsDBNull(RsWork.Fields("tmpCGST_BS").Value) And IsDBNull(RsWork.Fields("tmpCGST_BS").Value) Then
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         End If
                     Else
                         If IsDBNull(RsWork.Fields("tmpCGST_BS").Value) And IsDBNull(RsWork.Fields("tmpCGST_BS").Value) Then
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         End If
                     End If
                 End If
@@ -182,15 +182,15 @@ Partial Public Class frmInventryVch
                     ' get a negated additional cess.
                     If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                         If IsDBNull(RsWork.Fields("tmpIGST_BS").Value) Then
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         End If
                     Else
                         If IsDBNull(RsWork.Fields("tmpIGST_BS").Value) Then
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         Else
-                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
+                            C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & RsWork.Fields("tmpBSACess").Value / tmpProductMainQty & " * ItmMainQty ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'")
                         End If
                     End If
                 End If

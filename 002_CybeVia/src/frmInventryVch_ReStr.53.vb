@@ -213,15 +213,15 @@ Partial Public Class frmInventryVch_ReStr
                         ' TotItmQty 10 and ItmMainQty 4 give 20, or -20 for a listed type.
                         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                             If IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True And IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True Then
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             Else
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             End If
                         Else
                             If IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True And IsDBNull(tmprs.Fields("tmpCGST_BS").Value) = True Then
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             Else
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             End If
                         End If
 
@@ -239,15 +239,15 @@ Partial Public Class frmInventryVch_ReStr
                         ' voucher types negated.
                         If InventryVchtype = 9 Or InventryVchtype = 11 Or InventryVchtype = 12 Or InventryVchtype = 40 Or InventryVchtype = 41 Or InventryVchtype = 5 Or InventryVchtype = 31 Or InventryVchtype = 26 Or InventryVchtype = 10 Then
                             If IsDBNull(tmprs.Fields("tmpIGST_BS").Value) = True Then
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             Else
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty * -1 ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             End If
                         Else
                             If IsDBNull(tmprs.Fields("tmpIGST_BS").Value) = True Then
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             Else
-                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,Surcharge = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
+                                C_EQ.RunTmpSqlQueryExecute("UPDATE GSTSummary set  ACessAmt = " & tmprs.Fields("tmpBSACess").Value / TotItmQty & " * ItmMainQty  ,ACessRate = " & STypes.AdCess & " where  FormID = '" & FormID & "'", 1)
                             End If
                         End If
 

@@ -88,6 +88,36 @@ Public Class VchWiseTaxTests
             F.Dispose()
         End Try
     End Sub
+    ' A local type on the single tax path with cess 1% and additional cess 3%, and a bill with a cess line and an
+    ' additional cess line: the tax summary keeps the cess rate 1 and takes the additional cess rate 3; so does the twin form.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub LocalTypeWithAdditionalCess_KeepsTheCessRate(Twin As Boolean)
+        TestCompany.Open()
+        Dim Flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim F As Form
+        If Twin Then F = New CybeVia.frmInventryVch_ReStr With {.InventryVchtype = 9} Else F = New CybeVia.frmInventryVch With {.InventryVchtype = 9}
+        Dim Rate As Double = GlobalConstant.tmpCurrencyConRate
+        Try
+            Dim ID As String = "VWAC" & Twin.ToString()
+            F.GetType().GetField("FormID", Flags).SetValue(F, ID)
+            F.GetType().GetField("STypes", Flags).SetValue(F, New MasterConfig.udtMasterSalePurchaseType With {.TaxType = 0, .Region = 0, .Cess = "1", .AdCess = "3"})
+            F.GetType().GetField("oneTimeActivate", Flags).SetValue(F, True)
+            GlobalConstant.tmpCurrencyConRate = 1
+            For Each R In {({-1, 0, 1000}), ({1, GlobalConstant.BSNature_CessonGST, 10}), ({2, GlobalConstant.BSNature_AddCessonGST, 6})}
+                GlobalConstant.KP_Query("Insert into BSunInfo (FormID, SrNo, Nature, Amount, TaxAmount, ZeroTax) values (?, ?, ?, ?, 0, 1000)", 2, ID, R(0), R(1), R(2))
+            Next
+            GlobalConstant.KP_Query("Insert into Tran2 (FormID, SrNo, MainQty) values (?, 1, 2)", 2, ID)
+            GlobalConstant.KP_Query("Insert into GSTSummary (FormID, SrNo, VchCode, ActualAmt, ItmMainQty) values (?, 1, 0, 1000, 2)", 2, ID)
+            F.GetType().GetMethod("UpdateGSTTax", Flags).Invoke(F, {True})
+            Dim Row As ADODB.Recordset = GlobalConstant.KP_Query("Select Surcharge, ACessRate from GSTSummary where FormID = ?", 2, ID)
+            Assert.Equal({1.0, 3.0}, {CDbl(Row.Fields("Surcharge").Value), CDbl(Row.Fields("ACessRate").Value)})
+        Finally
+            GlobalConstant.tmpCurrencyConRate = Rate
+            F.Dispose()
+        End Try
+    End Sub
     ' Sales > Add, a line of 1000 and a bill sundry of 50 that affects the cost of goods: the line's cost after sundries
     ' is 1050.
     <Fact>

@@ -508,7 +508,7 @@ Partial Public Class frmProductionPlanning
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_Order_CrLevel).Value = KPCurrencyFormat(ItemWiseMinQty, 2)
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_ActualStock).Value = KPCurrencyFormat(StkAtMachine, 2)
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_PendingProdOrder).Value = KPCurrencyFormat(StkatProdOrder, 2)
-                            KpGridW1.Grid.Rows(Indx).Cells(GrdTag_PendingWorkOrder).Value = KPCurrencyFormat(0, 2)
+                            KpGridW1.Grid.Rows(Indx).Cells(GrdTag_PendingWorkOrder).Value = KPCurrencyFormat(StkatWorkOrder, 2)
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_PendingSaleOrder).Value = KPCurrencyFormat(StackatSale, 2)
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_EffectiveStock).Value = KPCurrencyFormat(EffectiveStocktoUse, 2)
                             KpGridW1.Grid.Rows(Indx).Cells(GrdTag_Defficiency).Value = KPCurrencyFormat(ItemWiseMinQty - EffectiveStocktoUse, 2)

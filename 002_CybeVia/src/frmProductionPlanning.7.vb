@@ -313,7 +313,7 @@ Partial Public Class frmProductionPlanning
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_Order_CrLevel).Value = KPCurrencyFormat(ordLevel, 2)
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_ActualStock).Value = KPCurrencyFormat(totBalance, 2)
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_PendingProdOrder).Value = KPCurrencyFormat(totPrdQty, 2)
-                        KpGridW1.Grid.Rows(k).Cells(GrdTag_PendingWorkOrder).Value = KPCurrencyFormat(0, 2)
+                        KpGridW1.Grid.Rows(k).Cells(GrdTag_PendingWorkOrder).Value = KPCurrencyFormat(totWorkQty, 2)
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_PendingSaleOrder).Value = KPCurrencyFormat(totSaleQty, 2)
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_EffectiveStock).Value = KPCurrencyFormat(totStock, 2)
                         KpGridW1.Grid.Rows(k).Cells(GrdTag_Defficiency).Value = KPCurrencyFormat(ordLevel - totStock, 2)

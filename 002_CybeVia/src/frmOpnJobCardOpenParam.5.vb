@@ -67,6 +67,7 @@ Partial Public Class FrmOpnJobCardOpenParam
                         KpGridW1.Grid.Rows(i).Cells(k).Value = Nothing
                     Next k
                 Next i
+                LoadGridModify(CInt(Temp_GridSrNo))
                 Exit Sub
             End If
         ElseIf e.KeyCode = Keys.F2 Then

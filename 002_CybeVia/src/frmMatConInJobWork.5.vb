@@ -146,8 +146,8 @@ Partial Public Class frmMatConInJobWork
     End Sub
 
     ''' <summary>
-    ''' Fills grid cells from Method 1 job records that share this row's Refcode. Voucher types 4,
-    ''' 39 and 2 read RecType 801, while 11 and 9 read RecType 803.
+    ''' Fills grid rows starting at rowIndex, one row per Method 1 job record that shares this row's
+    ''' Refcode. Voucher types 4, 39 and 2 read RecType 801, while 11 and 9 read RecType 803.
     ''' </summary>
     Private Sub SetJobIDInfo(ByVal rowIndex As Integer)
         Dim Sn As String
@@ -212,7 +212,7 @@ Partial Public Class frmMatConInJobWork
             KpGridW1.Grid.Rows(row).Cells(GrdTag_Par4).Value = Rs.Fields("Para4").Value
             KpGridW1.Grid.Rows(row).Cells(GrdTag_Par5).Value = Rs.Fields("Para5").Value
             KpGridW1.Grid.Rows(row).Cells(GrdTag_TrackingId).Value = Rs.Fields("TrackingId").Value
-
+            row = row + 1
             Rs.MoveNext()
         End While
         Rs.Close()

@@ -273,4 +273,32 @@ Public Class ProductionPlanningTests
             F.Close() : F.Dispose()
         End Try
     End Sub
+
+    ' Listing only the shortfalls, the item and parameter sheets show the pending work order that their effective stock
+    ' counts: 4 on a work order against a reorder level of 10.
+    <Fact>
+    Public Sub ShortfallsOnly_ShowThePendingWorkOrder()
+        Dim M As Long() = AdvanceReportTests.Masters("PlanWOS")
+        TestCompany.Exec("Update Master1 set B15 = -1 where code = " & M(0))
+        TestCompany.Exec("Insert Into ItemCriticalLevel (code, mccode, minqty, ReOrdQty, MaxQty) Values (" & M(0) & ", 201, 5, 10, 20)")
+        TestCompany.Exec("Insert Into ParamCriticalLevel (ItemCode, SrNo, MCCode, Param1, Param2, Param3, Param4, Param5, MinLevel, ReOrderLevel, MaxLevel) Values (" & M(0) & ", 1, 0, 'Red', '', '', '', '', 5, 10, 20)")
+        TestCompany.Exec("Insert Into VchItemRef (vchcode, VchType, method, rectype, refcode, ItemCode, MCCode, BinCode, PartyCode, Dated, MainQty, vchno, Para1, Para2, Para3, Para4, Para5) Values (0, 30, 1, 41, " & -M(0) & ", " & M(0) & ", 201, 0, " & M(1) & ", #10-Apr-2024#, 4, 'WO1', 'Red', '', '', '', '')")
+        Dim WorkOrders As Boolean = GlobalConstant.ConfInventoryVij.EnableWorkOrder
+        GlobalConstant.ConfInventoryVij.EnableWorkOrder = True
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-IN")
+        Try
+            For Each Id As String In {"MaketoStockItemWise", "MaketoStockParamWise"}
+                Dim F As New CybeVia.frmProductionPlanning With {.ReportId = Id, .ReportFilters = New ArrayList From {"ONE", "", "PlanWOS Item", "ALL", "", "", "30-04-2024", "N", "N", "Y", "Reorder", "Work Order", "N"}}
+                F.Show()
+                F.GetType().GetMethod("frmProductionPlanning_Activated", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, EventArgs.Empty})
+                Assert.Equal(Id & " 4.00", Id & " " & F.KpGridW1.Grid.Rows(0).Cells(14).Value)
+                F.Close() : F.Dispose()
+            Next
+        Finally
+            TestCompany.Exec("Delete From VchItemRef Where ItemCode = " & M(0))
+            GlobalConstant.ConfInventoryVij.EnableWorkOrder = WorkOrders
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+    End Sub
 End Class

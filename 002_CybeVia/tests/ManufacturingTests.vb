@@ -220,4 +220,29 @@ Public Class ManufacturingTests
         End Using
         Assert.Equal(Before, Rates())
     End Sub
+
+    ' The job card opening's parameter screen: F12 Paste after a Copy puts the stored parameter rows in place of the typed
+    ' ones instead of leaving the grid empty.
+    <Fact>
+    Public Sub JobCardOpeningParameters_Paste_LoadsTheCopiedRows()
+        TestCompany.Open()
+        GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from OpenJobCardOpnParam", 1)
+        GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Insert into OpenJobCardOpnParam ([Dated],[VchType],[VchCode],[ItemSrno],[Srno],[PartyCode],[MainQty],[AltQty],[SubQty],[MRP],[SP1],[SP2],[SP3],[Price],[Amount],[Para1],[Para2],[Para3],[Para4],[Para5]) Values (#01-Apr-2024#, 0, 0, 1, 1, 0, 2, 0, 0, 0, 0, 0, 0, 0, 0, 'Red', '', '', '', '')", 1)
+        Dim Copied As Long = CybeVia.GlobalVariables.Temp_VchCode
+        Using F As New CybeVia.FrmOpnJobCardOpenParam With {.ItemGridSrno = 1}, T As New Timer With {.Interval = 200}
+            Try
+                F.Show()
+                F.KpGridW1.Grid.Rows(0).Cells(0).Value = "Blue"
+                CybeVia.GlobalVariables.Temp_VchCode = 0 : CybeVia.GlobalVariables.Temp_GridSrNo = 1
+                AddHandler T.Tick, Sub() Application.OpenForms.OfType(Of CybeVia.frmMsgYesNo)().ToList().ForEach(Sub(Q) Q.GetType().GetMethod("cmdCancel_Click", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Q, {Q, EventArgs.Empty}))
+                T.Start()
+                F.GetType().GetMethod("frmItemPurchaseParameter_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F, New KeyEventArgs(Keys.F12)})
+                Assert.Equal("Red", F.KpGridW1.Grid.Rows(0).Cells(0).Value)
+            Finally
+                CybeVia.GlobalVariables.Temp_VchCode = Copied
+                GlobalConstant.C_EQ.RunTmpSqlQueryExecute("Delete from OpenJobCardOpnParam", 1)
+                F.Close()
+            End Try
+        End Using
+    End Sub
 End Class

@@ -418,7 +418,11 @@ Public Class frmRCMGSTPost
 
         ' The table is replaced as a whole. All stored rows are deleted, then every grid row up to
         ' the first blank RCM Nature is inserted again. The grid must therefore hold every row
-        ' that is meant to remain.
+        ' that is meant to remain. This runs in one transaction: a row that fails rolls the delete
+        ' back, so the stored rows stay.
+        If GlobalConntion.KP_Tmp_Conn.State = 0 Then GlobalConntion.KP_Tmp_Conn.Open()
+        GlobalConntion.KP_Tmp_Conn.BeginTrans()
+        Try
         tmpstr = "Delete from RCMGSTPost"
         C_EQ.RunTmpSqlQueryExecute(tmpstr, 1)
         For M = 0 To KpGridW1.Grid.Rows.Count - 1
@@ -447,6 +451,11 @@ Public Class frmRCMGSTPost
             tmpstr = tmpstr & "," & CDbl(KpGridW1.Grid.Rows(M).Cells(GrdTag_StateCode).Value) & "," & C_MS.MasterName2Code(KpGridW1.Grid.Rows(M).Cells(GrdTag_UnitCode).Value, 8, 0) & ")"
             C_EQ.RunTmpSqlQueryExecute(tmpstr, 1)
         Next
+        Catch
+            GlobalConntion.KP_Tmp_Conn.RollbackTrans()
+            Throw
+        End Try
+        GlobalConntion.KP_Tmp_Conn.CommitTrans()
         ' YesNoClick 1 tells the caller the rows were saved. Every other way out of the form sets
         ' 0.
         YesNoClick = 1

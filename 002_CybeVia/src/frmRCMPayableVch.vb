@@ -278,10 +278,10 @@ Public Class frmRCMPayableVch
                 CompInfo.YesNoClick = 0
             End If
 
-        Else
+        End If
 
-            ' The voucher screen opens only when no voucher exists for the date and at least one
-            ' line was written.
+            ' The voucher screen opens when no voucher exists for the date or the user chose to
+            ' continue, and at least one line was written.
             If i > 1 Then
                 FrmAccountingVch.KpBackScreen1.lblTitleSeries.Text = "Series Name : " + txtSeries.TextBox1.Text
                 FrmAccountingVch.tmpSeriesName = txtSeries.TextBox1.Text
@@ -289,15 +289,13 @@ Public Class frmRCMPayableVch
                 SelectVchSeriesCode = C_MS.MasterName2Code(txtSeries.TextBox1.Text, 21, 16)
                 FrmAccountingVch.tmpSeriescode = SelectVchSeriesCode
                 FrmAccountingVch.Vchtype = 16
-                ' This is always 0 here, because this branch runs only when no voucher was found.
+                ' 0 when no voucher was found; otherwise the existing voucher opens for modifying.
                 FrmAccountingVch.ModVchCode = tmpModVchCode
                 FrmAccountingVch.TempFromRCMReport = True
                 FrmAccountingVch.ShowDialog()
                 FrmAccountingVch.Dispose()
 
             End If
-
-        End If
 
     End Sub
 

@@ -128,6 +128,17 @@ ErrL:
         ' The highlighted list entry replaces any partly typed text as the chosen item.
         ListMaster.TextBox1.Text = ListMaster.ListBox1.Text
 
+        ' This runs before the row is filled, so an empty pick leaves the row's cells as they were.
+        If ListMaster.TextBox1.Text = "" Then
+            YesNoClick = 0
+            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
+            frmMsgOk.lblTitle.Text = "Invalid Data !"
+            frmMsgOk.lblMsg.Text = "No Item Found"
+            frmMsgOk.ShowDialog(Me)
+            frmMsgOk.Dispose()
+        End If
+        If ListMaster.TextBox1.Text = "" Then Exit Sub
+
         Dim Itm As NewMasterService.udtMasterItem
         Itm = C_NMS.LoadItemMaster(C_MS.MasterName2Code(ListMaster.TextBox1.Text, 6, 0), "", False, 0, 9, Nothing, 0)
 
@@ -185,18 +196,6 @@ ErrL:
         ElseIf Itm.subConType = 3 Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ConFTypeSU).Value = KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Unit).Value & "/" & KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubUnit).Value
         End If
-
-        ' This runs after the row has already been filled from the lookup, so an empty pick has
-        ' overwritten those cells before the message appears.
-        If ListMaster.TextBox1.Text = "" Then
-            YesNoClick = 0
-            frmMsgOk.MsgImg.Image = My.Resources.AutoNo
-            frmMsgOk.lblTitle.Text = "Invalid Data !"
-            frmMsgOk.lblMsg.Text = "No Item Found"
-            frmMsgOk.ShowDialog(Me)
-            frmMsgOk.Dispose()
-        End If
-        If ListMaster.TextBox1.Text = "" Then Exit Sub
 
         ' When no visible column follows, RCIdx still equals the current column, so the cursor
         ' goes to column 0 of the next row. Otherwise i equals RCIdx and the cursor moves to that

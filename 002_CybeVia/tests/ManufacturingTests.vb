@@ -245,4 +245,22 @@ Public Class ManufacturingTests
             End Try
         End Using
     End Sub
+
+    ' Raw material entry: Enter in the item picker with no entry selected, on a row holding an item, shows "No Item Found"
+    ' and leaves the row's item and quantity.
+    <Fact>
+    Public Sub RawMaterialItemPicker_EmptyPick_KeepsTheRow()
+        TestCompany.Open()
+        Using F As New CybeVia.frmRawMaterial, T As New Timer With {.Interval = 200}
+            Open(F)
+            Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+            Row.Cells(0).Value = "RM Kept Item" : Row.Cells(1).Value = "5.00"
+            F.KpGridW1.Grid.CurrentCell = Row.Cells(0)
+            F.ListMaster.ListBox1.Items.Clear()
+            AddHandler T.Tick, Sub() Application.OpenForms.OfType(Of CybeVia.frmMsgOk)().ToList().ForEach(Sub(M) M.Close())
+            T.Start()
+            F.GetType().GetMethod("ListMaster_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.ListMaster, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal({"RM Kept Item", "5.00"}, {CStr(Row.Cells(0).Value), CStr(Row.Cells(1).Value)})
+        End Using
+    End Sub
 End Class

@@ -584,8 +584,7 @@ Partial Public Class frmInventryVch
             txtType2.Visible = False
             lblType2.Visible = False
         End If
-        ' For expense vouchers the process field follows the manufacture and process settings. The
-        ' check just below still hides it for every kind other than an issue slip.
+        ' For expense vouchers the process field follows the manufacture and process settings.
         If InventryVchtype = InvVchType.Expenses Then
             If GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement Then
                 lblJobProcess.Visible = True
@@ -642,12 +641,12 @@ Partial Public Class frmInventryVch
         End If
 
         ' This runs for every voucher kind and hides the process field unless the voucher is an
-        ' issue slip with all three settings on. Only the job-work-in and process-out blocks below
-        ' can show it again.
+        ' issue slip with all three settings on; the job work modes and expense vouchers keep what
+        ' the blocks above set. The job-work-in and process-out blocks below can show it again.
         If InventryVchtype = InvVchType.Issue_Slip And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
-        Else
+        ElseIf InventryVchtype <> InvVchType.Expenses And txtMode.TextBox1.Text <> "Issued for Job Work" And txtMode.TextBox1.Text <> "Received for Job Work" Then
             lblJobProcess.Visible = False
             txtJobProcess.Visible = False
         End If

@@ -553,13 +553,12 @@ Partial Public Class frmInventryVch
                 lblType2.Visible = False
             End If
         End If
-        ' This block runs for every voucher type, and its Else hides the job process pair. So
-        ' whatever the job-work, type 8 and type 5 blocks above decided, only type 5 with all
-        ' three flags on keeps the pair visible past this point. The type 40 and 41 blocks below
-        ' are the only other places that can show it again.
+        ' This block runs for every voucher type: type 5 with all three flags on shows the job
+        ' process pair, and every other type hides it, except the job-work modes and type 8, which
+        ' keep what the blocks above decided. The type 40 and 41 blocks below can show it again.
         If InventryVchtype = 5 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True : txtJobProcess.Visible = True
-        Else
+        ElseIf InventryVchtype <> 8 And txtMode.TextBox1.Text <> "Issued for Job Work" And txtMode.TextBox1.Text <> "Received for Job Work" Then
             lblJobProcess.Visible = False : txtJobProcess.Visible = False
         End If
         If InventryVchtype = 40 Then

@@ -633,14 +633,14 @@ Partial Public Class frmInventryVch_ReStr
 
         End If
 
-        ' This check runs for every voucher type and decides process-field visibility after all
-        ' earlier branches, including the job-work branch and the type 8 check. For any type other
-        ' than 5 it hides lblJobProcess and txtJobProcess, and only the type 40 and 41 blocks
-        ' below can show them again.
+        ' This check runs for every voucher type. Type 5 with all three flags on shows
+        ' lblJobProcess and txtJobProcess; any other type hides them, except the job-work modes
+        ' and type 8, which keep what the branches above decided. The type 40 and 41 blocks below
+        ' can show them again.
         If (InventryVchtype = 5 And ConfInventoryVij.EnableManufactureFeatures And ConfInventoryVij.EnableProcessManagement And ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood = True) Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
-        Else
+        ElseIf InventryVchtype <> 8 And txtMode.TextBox1.Text <> "Issued for Job Work" And txtMode.TextBox1.Text <> "Received for Job Work" Then
             lblJobProcess.Visible = False
             txtJobProcess.Visible = False
         End If

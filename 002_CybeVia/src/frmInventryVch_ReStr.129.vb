@@ -588,14 +588,13 @@ Partial Public Class frmInventryVch_ReStr
             End If
         End If
 
-        ' This runs for every voucher kind, so it overrides the process visibility set above,
-        ' including for job work modes. Only kind 5 with manufacture, process management and
-        ' CreateStkTransferRefWorkOrderInputGood keeps the field. Only the kind 40 and 41 blocks
-        ' below can show it again.
+        ' Kind 5 with manufacture, process management and CreateStkTransferRefWorkOrderInputGood
+        ' shows the field. Every other voucher hides it, except the job work modes and kind 8,
+        ' which keep the visibility set above. The kind 40 and 41 blocks below can show it again.
         If InventryVchtype = 5 And GlobalConstant.ConfInventoryVij.EnableManufactureFeatures And GlobalConstant.ConfInventoryVij.EnableProcessManagement And GlobalConstant.ConfInventoryVij.udtInvWorkOrderDet.CreateStkTransferRefWorkOrderInputGood Then
             lblJobProcess.Visible = True
             txtJobProcess.Visible = True
-        Else
+        ElseIf InventryVchtype <> 8 And txtMode.TextBox1.Text <> "Issued for Job Work" And txtMode.TextBox1.Text <> "Received for Job Work" Then
             lblJobProcess.Visible = False
             txtJobProcess.Visible = False
         End If

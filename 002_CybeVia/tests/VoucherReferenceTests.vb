@@ -56,4 +56,29 @@ Public Class VoucherReferenceTests
                            Assert.Equal(100.0, CDbl(Row.Cells(Tag("GrdTag_AmtBeforTax")).Value))
                        End Sub)
     End Sub
+
+    ' Delivery challan > Add with manufacture features and process management on, mode "Issued for Job Work" chosen: the
+    ' process field shows beside the job ID and due date, on both voucher forms.
+    <Fact>
+    Public Sub JobWorkMode_ShowsTheProcessField()
+        TestCompany.Open()
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        Using T As New Timer With {.Interval = 200}
+            AddHandler T.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(o) o.Modal).ToList().ForEach(Sub(o) o.Close())
+            T.Start()
+            For Each F As Form In {New CybeVia.frmInventryVch With {.InventryVchtype = 11}, New CybeVia.frmInventryVch_ReStr With {.InventryVchtype = 11}}
+                Try
+                    F.Show()
+                    GlobalConstant.ConfInventoryVij.EnableManufactureFeatures = True : GlobalConstant.ConfInventoryVij.EnableProcessManagement = True
+                    Dim Mode As CybeVia.KPListDefault = F.Controls.Find("txtMode", True)(0), Process As Control = F.Controls.Find("txtJobProcess", True)(0)
+                    Mode.TextBox1.Text = "Issued for Job Work"
+                    Assert.True(Process.Visible, F.Name & ": mode changed")
+                    F.GetType().GetMethod("ModifyMode_Change", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F, Nothing)
+                    Assert.True(Process.Visible, F.Name & ": mode redone")
+                Finally
+                    F.Close() : F.Dispose() : GlobalConstant.ConfInventoryVij = Conf
+                End Try
+            Next
+        End Using
+    End Sub
 End Class

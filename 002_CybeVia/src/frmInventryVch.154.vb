@@ -88,11 +88,11 @@ Partial Public Class frmInventryVch
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_AltUnit).Value Then 'Alternate unit
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_AltQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(I).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_SubUnit).Value Then 'Sub unit
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_MainQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(I).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value) / CDbl(KpGridW1.Grid.Rows(I).Cells(GrdTag_SubQty).Value), GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(I).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(I).Cells(GrdTag_NetAmt).Value
             UpdateRowSetting(I, GrdTag_NetPriceAllUnit, 0)

@@ -89,11 +89,11 @@ Partial Public Class frmInventryVch_ReStr
             ElseIf KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltUnit).Value Then
                 KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AltQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             ElseIf KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_Unit).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubUnit).Value Then
                 KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_ListPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
                 KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceAllUnit).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
-                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_MainQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
+                KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetPriceSU).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value / KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_SubQty).Value, GlobalConstant.ConfInventoryVij.ItemPriceDecimal)
             End If
             KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_AmtBeforTax).Value = KpGridW1.Grid.Rows(R.Index).Cells(GrdTag_NetAmt).Value
             UpdateRowSetting(R.Index, GrdTag_NetPriceAllUnit, 0)

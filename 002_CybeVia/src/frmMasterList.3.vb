@@ -212,8 +212,8 @@ Partial Public Class frmMasterList
             ms_items(0) = "" : ms_items(1) = "" : ms_items(2) = ""
 
             ms_items(0) = Rs.Fields("name").Value
-            ms_items(1) = Rs.Fields("alias").Value
-            ms_items(2) = Rs.Fields("pgrp").Value
+            If Not IsDBNull(Rs.Fields("alias").Value) Then ms_items(1) = Rs.Fields("alias").Value
+            If Not IsDBNull(Rs.Fields("pgrp").Value) Then ms_items(2) = Rs.Fields("pgrp").Value
 
             lvi1 = New ListViewItem(ms_items)
             lvi1.Tag = Rs.Fields("code").Value & ";"

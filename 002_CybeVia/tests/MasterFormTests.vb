@@ -450,6 +450,24 @@ Public Class MasterFormTests
         End Try
     End Sub
 
+    ' A material centre saved without an alias or a parent group is listed (the null fields threw and the list stopped).
+    <Fact>
+    Public Sub MaterialCentreList_CentreWithoutAliasOrGroup_IsListed()
+        GALRAZO.Tests.TestCompany.Open()
+        GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code = 98832")
+        GALRAZO.Tests.TestCompany.Exec("Insert Into Master1 ([Code],[MasterType],[Name],[PrintName],[ParentGrp]) Values (98832, 11, 'ML Yard', 'ML Yard', 0)")
+        Try
+            Using F As New frmMasterList
+                F.filter1 = "ALL"
+                F.Show()
+                GetType(frmMasterList).GetMethod("LoadMCMaster", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, Nothing)
+                Assert.Contains("ML Yard", F.MastList.Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
+            End Using
+        Finally
+            GALRAZO.Tests.TestCompany.Exec("Delete From Master1 Where Code = 98832")
+        End Try
+    End Sub
+
     ' Enter on the description of Party Wise Item Code's last row leaves the cursor there (it moved to a row past the
     ' grid and threw).
     <Fact>

@@ -100,6 +100,7 @@ Public Class frmMasterAltF3
 
             End If
 
+            i = i + 1
             rsMasterNavigate.MoveNext()
         End While
 

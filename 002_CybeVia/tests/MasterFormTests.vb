@@ -468,6 +468,28 @@ Public Class MasterFormTests
         End Try
     End Sub
 
+    ' The master menu leaves out a master the user has no right to when the first master is allowed (every row
+    ' followed the first row's right).
+    <Fact>
+    Public Sub MasterMenu_SecondMasterWithoutRight_IsLeftOut()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = CompInfo.MasterTreeSetting
+        Try
+            Using F As New frmMasterAltF3
+                CompInfo.MasterTreeSetting = GALRAZO.UserControl.MasterTreeSetting().Select(Function(S) If(S = "", S, "True" & S.Substring(S.IndexOf(ChrW(177))))).ToArray()
+                F.LoadMasterTV()
+                Dim First = F.MasterTV.Nodes(0).Text, Second = F.MasterTV.Nodes(1).Text
+                CompInfo.MasterTreeSetting(Array.FindIndex(CompInfo.MasterTreeSetting, Function(S) S.EndsWith(ChrW(177) & Second))) = "False"
+                F.LoadMasterTV()
+                Dim Shown = F.MasterTV.Nodes.Cast(Of TreeNode).Select(Function(T) T.Text).ToList()
+                Assert.Contains(First, Shown)
+                Assert.DoesNotContain(Second, Shown)
+            End Using
+        Finally
+            CompInfo.MasterTreeSetting = Was
+        End Try
+    End Sub
+
     ' Enter on the description of Party Wise Item Code's last row leaves the cursor there (it moved to a row past the
     ' grid and threw).
     <Fact>

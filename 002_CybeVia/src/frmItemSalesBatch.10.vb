@@ -234,8 +234,8 @@ Partial Public Class frmItemSalesBatch
             KpGridW1.Grid.CurrentCell.Value = txtDate.TextBox1.Text
             ' Sets the expiry cell only when a manufacture date is entered, to that date plus
             ' ManufacDays, formatted dd-MM-yyyy. With ManufacDays = 30, expiry is 30 days after
-            ' manufacture. CDate throws if the cell text is not a date.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(DateAdd("d", Val(ManufacDays), CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value)), "dd-MM-yyyy")
+            ' manufacture. A cleared or incomplete date that is not a date leaves expiry as it is.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate AndAlso IsDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value) Then KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(DateAdd("d", Val(ManufacDays), CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value)), "dd-MM-yyyy")
             txtDate.Visible = False
             System.Windows.Forms.Application.DoEvents()
             If DateInValidate_Control = True Then Exit Sub

@@ -152,4 +152,28 @@ Public Class BatchVoucherTests
             GALRAZO.Tests.TestCompany.Exec("Update ColumnConfig Set Width = 9 Where Type = 'Batch_Out' And TagName = 'Grid_Font_Size'")
         End Try
     End Sub
+
+    ' A manufacture date cleared in the sale batch screen's date editor and left with Enter keeps the row's expiry
+    ' date, and the screen goes on (the expiry is worked out only from a date).
+    <Fact>
+    Public Sub SaleBatchScreen_ClearedManufactureDate_KeepsTheExpiry()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Conf As ConfigurationInfo.udtInventoryConfiguration = GlobalConstant.ConfInventoryVij
+        GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainManuFacturingDate = True : GlobalConstant.ConfInventoryVij.udtInvBatchDet.MaintainExpDate = True
+        Dim F As New CybeVia.frmItemSalesBatch With {.FormID = "SBMFG", .ItemGridSrno = 1, .MCCode = 201, .Dated = New Date(2024, 4, 2), .ManufDated = New Date(2024, 4, 2)}
+        Try
+            F.Show()
+            Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+            Dim R As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+            R.Cells(Tag("GrdTag_ExpDate")).Value = "31-12-2025"
+            F.KpGridW1.Grid.CurrentCell = R.Cells(Tag("GrdTag_ManufDate"))
+            F.txtDate.TextBox1.Text = ""
+            F.GetType().GetMethod("txtDate_Text_KeyDown", Flags).Invoke(F, {F.txtDate, New KeyEventArgs(Keys.Enter)})
+            Assert.Equal("31-12-2025", CStr(R.Cells(Tag("GrdTag_ExpDate")).Value))
+        Finally
+            F.Close() : F.Dispose()
+            GlobalConstant.ConfInventoryVij = Conf
+        End Try
+    End Sub
 End Class

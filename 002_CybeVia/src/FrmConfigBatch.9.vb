@@ -251,9 +251,9 @@ Partial Public Class FrmConfigBatch
             End If
             ' A new manufacture date rewrites the expiry date as manufacture date plus
             ' ManufacDays, so 30 days turns the 5th into the 4th or 5th of the next month. Expiry
-            ' type 0 gives dd-MM-yyyy, type 1 gives month-year text, and any other type leaves
-            ' expiry untouched.
-            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate Then
+            ' type 0 gives dd-MM-yyyy, type 1 gives month-year text, and any other type, or a
+            ' manufacture date that is not a date (cleared or incomplete), leaves expiry untouched.
+            If KpGridW1.Grid.CurrentCell.ColumnIndex = GrdTag_ManufDate AndAlso IsDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value) Then
                 If GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 0 Then
                     KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ExpDate).Value = Format(DateAdd("d", Val(ManufacDays), CDate(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_ManufDate).Value)), "dd-MM-yyyy")
                 ElseIf GlobalConstant.ConfInventoryVij.udtInvBatchDet.ExpiryDateType = 1 Then

@@ -8,10 +8,11 @@ Partial Public Class frmItemSaleParameter
     ''' </summary>
     Private Sub GridCellEditCalculate(ByRef ColNumber As Integer)
 
-        ' For any edited column, the line amounts are first worked out from the current net price.
-        ' The quantity used depends on ListPriceAppliedOn. For example, a quantity of 3 at a price
-        ' of 12.50 gives 37.50. A ListPriceAppliedOn value other than 0, 1 or 2 leaves both
-        ' amounts unchanged.
+        ' For any edited column but the amount, the line amounts are first worked out from the
+        ' current net price. The quantity used depends on ListPriceAppliedOn. For example, a
+        ' quantity of 3 at a price of 12.50 gives 37.50. A ListPriceAppliedOn value other than 0, 1
+        ' or 2 leaves both amounts unchanged.
+        If ColNumber <> GrdTag_GrdAmount Then
         If ListPriceAppliedOn = 0 Then
             ' GrdAmount and Amount are always given the same value in this method.
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_MainQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value, 2)
@@ -22,6 +23,7 @@ Partial Public Class frmItemSaleParameter
         ElseIf ListPriceAppliedOn = 2 Then
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdAmount).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value, 2)
             KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_Amount).Value = KPCurrencyFormat(KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_SubQty).Value * KpGridW1.Grid.Rows(KpGridW1.Grid.CurrentRow.Index).Cells(GrdTag_GrdPrice).Value, 2)
+        End If
         End If
 
 

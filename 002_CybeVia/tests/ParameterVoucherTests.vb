@@ -366,4 +366,28 @@ Public Class ParameterVoucherTests
         End Using
         IO.Directory.Delete(Folder, True)
     End Sub
+
+    ' An amount typed on a sale parameter row (price 5 on a main quantity of 2) stays as typed, and the row's price is
+    ' worked out from it: 30 over 2 gives 15.
+    <Fact>
+    Public Sub SaleParameterRow_TypedAmount_GivesThePrice()
+        GALRAZO.Tests.TestCompany.Open()
+        GlobalConstant.KP_Query("Insert into ParameterConfig (ItemGrpCode, numberofparameter, P1, v1, v6) values (-1, 1, ?, 10, 0)", 1, "Size")
+        Try
+            Using F As New CybeVia.frmItemSaleParameter With {.FormID = "ISPA", .Vchtype = 9, .ItemGridSrno = 1, .MainQty = 2, .MCCode = 201, .Dated = New Date(2024, 4, 2),
+                                                            .MainUnit = "Pcs", .AltUnit = "Pcs", .SubUnit = "Pcs"}
+                FormKeys.Show(F)
+                Dim Flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                Dim Tag = Function(N As String) CInt(F.GetType().GetField(N, Flags).GetValue(F))
+                Dim Row As DataGridViewRow = F.KpGridW1.Grid.Rows(0)
+                F.KpGridW1.Grid.CurrentCell = Row.Cells(Tag("GrdTag_MainQty"))
+                Row.Cells(Tag("GrdTag_MainQty")).Value = "2.00" : Row.Cells(Tag("GrdTag_GrdPrice")).Value = "5.00" : Row.Cells(Tag("GrdTag_GrdAmount")).Value = "30.00"
+                F.GetType().GetMethod("GridCellEditCalculate", Flags).Invoke(F, {Tag("GrdTag_GrdAmount")})
+                Assert.Equal({"15.00", "30.00"}, {CStr(Row.Cells(Tag("GrdTag_GrdPrice")).Value), CStr(Row.Cells(Tag("GrdTag_GrdAmount")).Value)})
+                F.Hide()
+            End Using
+        Finally
+            GlobalConstant.KP_Query("Delete from ParameterConfig where ItemGrpCode = -1", 1)
+        End Try
+    End Sub
 End Class

@@ -163,7 +163,7 @@ ErrPart:
             If ConfUserControl.MasterDetails.MaterialCenter_Modify = False Then Exit Sub
             'Modify Master
             frmMC.KpBackScreen1.lblTitle.Text = "Modify Matarial Center Master"
-            frmMC.ModMasterCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, 6, 0)
+            frmMC.ModMasterCode = C_MS.MasterName2Code(ListMaster.TextBox1.Text, 11, 0)
             frmMC.ShowDialog(Me)
             frmMC.Dispose()
             If Not Master_AltM = "" Then

@@ -761,4 +761,30 @@ Public Class MasterFormTests
             Assert.Equal("Zone", CStr(GALRAZO.Tests.TestCompany.Rows("Select T2 From Configuration2 Where MasterCode = " & Code & " And V1 = 1").Fields("T2").Value))
         Next
     End Sub
+
+    ' Alt+M on a material centre named in the item opening stock's centre list opens that centre for modification.
+    <Fact>
+    Public Sub ItemOpeningCentreList_AltM_OpensThatCentre()
+        GALRAZO.Tests.TestCompany.Open()
+        Dim Was = ConfUserControl.MasterDetails
+        Dim Opened As Long = -1
+        Try
+            ConfUserControl.MasterDetails.MaterialCenter_Modify = True
+            Using F As New frmItemOpnRef2 With {.ItemName = "Opening Item", .MainUnit = "Pcs", .AltUnit = "Pcs", .SubUnit = "Pcs"}, T As New Timer With {.Interval = 200}
+                AddHandler T.Tick, Sub()
+                                       For Each M As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToArray()
+                                           If TypeOf M Is frmMC Then Opened = CType(M, frmMC).ModMasterCode
+                                           M.DialogResult = DialogResult.Cancel
+                                       Next
+                                   End Sub
+                F.Show()
+                T.Start()
+                F.ListMaster.TextBox1.Text = CStr(GALRAZO.Tests.TestCompany.Rows("Select Name from Master1 where Code = 201").Fields("Name").Value)
+                GetType(frmItemOpnRef2).GetMethod("ListMaster_Text_KeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(F, {F.ListMaster, New KeyEventArgs(Keys.Alt Or Keys.M)})
+            End Using
+        Finally
+            ConfUserControl.MasterDetails = Was
+        End Try
+        Assert.Equal(201L, Opened)
+    End Sub
 End Class
